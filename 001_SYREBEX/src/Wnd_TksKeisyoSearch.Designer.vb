@@ -1,0 +1,699 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Wnd_TksKeisyoSearch
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_TksKeisyoSearch))
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.SelTxt1 = New System.Windows.Forms.Label()
+        Me.SelTxt2 = New System.Windows.Forms.Label()
+        Me.CodeLbl1 = New System.Windows.Forms.Label()
+        Me.CodeLbl2 = New System.Windows.Forms.Label()
+        Me.CodeLbl3 = New System.Windows.Forms.Label()
+        Me.CodeLbl6 = New System.Windows.Forms.Label()
+        Me.CodeLbl5 = New System.Windows.Forms.Label()
+        Me.CodeLbl4 = New System.Windows.Forms.Label()
+        Me.CodeLbl12 = New System.Windows.Forms.Label()
+        Me.CodeLbl11 = New System.Windows.Forms.Label()
+        Me.CodeLbl10 = New System.Windows.Forms.Label()
+        Me.CodeLbl9 = New System.Windows.Forms.Label()
+        Me.CodeLbl8 = New System.Windows.Forms.Label()
+        Me.CodeLbl7 = New System.Windows.Forms.Label()
+        Me.CodeLbl15 = New System.Windows.Forms.Label()
+        Me.CodeLbl14 = New System.Windows.Forms.Label()
+        Me.CodeLbl13 = New System.Windows.Forms.Label()
+        Me.NameLbl1 = New System.Windows.Forms.Label()
+        Me.NameLbl2 = New System.Windows.Forms.Label()
+        Me.NameLbl3 = New System.Windows.Forms.Label()
+        Me.NameLbl4 = New System.Windows.Forms.Label()
+        Me.NameLbl5 = New System.Windows.Forms.Label()
+        Me.NameLbl10 = New System.Windows.Forms.Label()
+        Me.NameLbl9 = New System.Windows.Forms.Label()
+        Me.NameLbl8 = New System.Windows.Forms.Label()
+        Me.NameLbl7 = New System.Windows.Forms.Label()
+        Me.NameLbl6 = New System.Windows.Forms.Label()
+        Me.NameLbl15 = New System.Windows.Forms.Label()
+        Me.NameLbl14 = New System.Windows.Forms.Label()
+        Me.NameLbl13 = New System.Windows.Forms.Label()
+        Me.NameLbl12 = New System.Windows.Forms.Label()
+        Me.NameLbl11 = New System.Windows.Forms.Label()
+        Me.VScroll1 = New System.Windows.Forms.VScrollBar()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.PB1 = New System.Windows.Forms.ProgressBar()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.Button4 = New System.Windows.Forms.Button()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.Button20 = New System.Windows.Forms.Button()
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Button2
+        '
+        Me.Button2.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button2.Location = New System.Drawing.Point(247, 402)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(104, 25)
+        Me.Button2.TabIndex = 2
+        Me.Button2.Text = "F9:中止"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'Button1
+        '
+        Me.Button1.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button1.Location = New System.Drawing.Point(142, 402)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(104, 25)
+        Me.Button1.TabIndex = 3
+        Me.Button1.Text = "F7:決定"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label3.Location = New System.Drawing.Point(9, 25)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(59, 16)
+        Me.Label3.TabIndex = 7
+        Me.Label3.Text = "コード"
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TextBox1.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.TextBox1.Location = New System.Drawing.Point(66, 23)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(95, 23)
+        Me.TextBox1.TabIndex = 0
+        Me.TextBox1.Text = "999999"
+        Me.TextBox1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'SelTxt1
+        '
+        Me.SelTxt1.BackColor = System.Drawing.Color.White
+        Me.SelTxt1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.SelTxt1.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.SelTxt1.Location = New System.Drawing.Point(9, 60)
+        Me.SelTxt1.Name = "SelTxt1"
+        Me.SelTxt1.Size = New System.Drawing.Size(94, 21)
+        Me.SelTxt1.TabIndex = 20
+        Me.SelTxt1.Text = "999999"
+        Me.SelTxt1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'SelTxt2
+        '
+        Me.SelTxt2.BackColor = System.Drawing.Color.White
+        Me.SelTxt2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.SelTxt2.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.SelTxt2.Location = New System.Drawing.Point(102, 60)
+        Me.SelTxt2.Name = "SelTxt2"
+        Me.SelTxt2.Size = New System.Drawing.Size(248, 21)
+        Me.SelTxt2.TabIndex = 21
+        Me.SelTxt2.Text = "メーカー名"
+        Me.SelTxt2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'CodeLbl1
+        '
+        Me.CodeLbl1.BackColor = System.Drawing.Color.White
+        Me.CodeLbl1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl1.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl1.Location = New System.Drawing.Point(9, 98)
+        Me.CodeLbl1.Name = "CodeLbl1"
+        Me.CodeLbl1.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl1.TabIndex = 22
+        Me.CodeLbl1.Text = "999999"
+        Me.CodeLbl1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl2
+        '
+        Me.CodeLbl2.BackColor = System.Drawing.Color.White
+        Me.CodeLbl2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl2.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl2.Location = New System.Drawing.Point(9, 118)
+        Me.CodeLbl2.Name = "CodeLbl2"
+        Me.CodeLbl2.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl2.TabIndex = 23
+        Me.CodeLbl2.Text = "999999"
+        Me.CodeLbl2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl3
+        '
+        Me.CodeLbl3.BackColor = System.Drawing.Color.White
+        Me.CodeLbl3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl3.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl3.Location = New System.Drawing.Point(9, 138)
+        Me.CodeLbl3.Name = "CodeLbl3"
+        Me.CodeLbl3.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl3.TabIndex = 24
+        Me.CodeLbl3.Text = "999999"
+        Me.CodeLbl3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl6
+        '
+        Me.CodeLbl6.BackColor = System.Drawing.Color.White
+        Me.CodeLbl6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl6.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl6.Location = New System.Drawing.Point(9, 198)
+        Me.CodeLbl6.Name = "CodeLbl6"
+        Me.CodeLbl6.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl6.TabIndex = 27
+        Me.CodeLbl6.Text = "999999"
+        Me.CodeLbl6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl5
+        '
+        Me.CodeLbl5.BackColor = System.Drawing.Color.White
+        Me.CodeLbl5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl5.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl5.Location = New System.Drawing.Point(9, 178)
+        Me.CodeLbl5.Name = "CodeLbl5"
+        Me.CodeLbl5.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl5.TabIndex = 26
+        Me.CodeLbl5.Text = "999999"
+        Me.CodeLbl5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl4
+        '
+        Me.CodeLbl4.BackColor = System.Drawing.Color.White
+        Me.CodeLbl4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl4.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl4.Location = New System.Drawing.Point(9, 158)
+        Me.CodeLbl4.Name = "CodeLbl4"
+        Me.CodeLbl4.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl4.TabIndex = 25
+        Me.CodeLbl4.Text = "999999"
+        Me.CodeLbl4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl12
+        '
+        Me.CodeLbl12.BackColor = System.Drawing.Color.White
+        Me.CodeLbl12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl12.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl12.Location = New System.Drawing.Point(9, 318)
+        Me.CodeLbl12.Name = "CodeLbl12"
+        Me.CodeLbl12.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl12.TabIndex = 33
+        Me.CodeLbl12.Text = "999999"
+        Me.CodeLbl12.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl11
+        '
+        Me.CodeLbl11.BackColor = System.Drawing.Color.White
+        Me.CodeLbl11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl11.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl11.Location = New System.Drawing.Point(9, 298)
+        Me.CodeLbl11.Name = "CodeLbl11"
+        Me.CodeLbl11.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl11.TabIndex = 32
+        Me.CodeLbl11.Text = "999999"
+        Me.CodeLbl11.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl10
+        '
+        Me.CodeLbl10.BackColor = System.Drawing.Color.White
+        Me.CodeLbl10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl10.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl10.Location = New System.Drawing.Point(9, 278)
+        Me.CodeLbl10.Name = "CodeLbl10"
+        Me.CodeLbl10.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl10.TabIndex = 31
+        Me.CodeLbl10.Text = "999999"
+        Me.CodeLbl10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl9
+        '
+        Me.CodeLbl9.BackColor = System.Drawing.Color.White
+        Me.CodeLbl9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl9.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl9.Location = New System.Drawing.Point(9, 258)
+        Me.CodeLbl9.Name = "CodeLbl9"
+        Me.CodeLbl9.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl9.TabIndex = 30
+        Me.CodeLbl9.Text = "999999"
+        Me.CodeLbl9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl8
+        '
+        Me.CodeLbl8.BackColor = System.Drawing.Color.White
+        Me.CodeLbl8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl8.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl8.Location = New System.Drawing.Point(9, 238)
+        Me.CodeLbl8.Name = "CodeLbl8"
+        Me.CodeLbl8.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl8.TabIndex = 29
+        Me.CodeLbl8.Text = "999999"
+        Me.CodeLbl8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl7
+        '
+        Me.CodeLbl7.BackColor = System.Drawing.Color.White
+        Me.CodeLbl7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl7.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl7.Location = New System.Drawing.Point(9, 218)
+        Me.CodeLbl7.Name = "CodeLbl7"
+        Me.CodeLbl7.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl7.TabIndex = 28
+        Me.CodeLbl7.Text = "999999"
+        Me.CodeLbl7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl15
+        '
+        Me.CodeLbl15.BackColor = System.Drawing.Color.White
+        Me.CodeLbl15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl15.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl15.Location = New System.Drawing.Point(9, 378)
+        Me.CodeLbl15.Name = "CodeLbl15"
+        Me.CodeLbl15.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl15.TabIndex = 36
+        Me.CodeLbl15.Text = "999999"
+        Me.CodeLbl15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl14
+        '
+        Me.CodeLbl14.BackColor = System.Drawing.Color.White
+        Me.CodeLbl14.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl14.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl14.Location = New System.Drawing.Point(9, 358)
+        Me.CodeLbl14.Name = "CodeLbl14"
+        Me.CodeLbl14.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl14.TabIndex = 35
+        Me.CodeLbl14.Text = "999999"
+        Me.CodeLbl14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'CodeLbl13
+        '
+        Me.CodeLbl13.BackColor = System.Drawing.Color.White
+        Me.CodeLbl13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.CodeLbl13.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CodeLbl13.Location = New System.Drawing.Point(9, 338)
+        Me.CodeLbl13.Name = "CodeLbl13"
+        Me.CodeLbl13.Size = New System.Drawing.Size(94, 21)
+        Me.CodeLbl13.TabIndex = 34
+        Me.CodeLbl13.Text = "999999"
+        Me.CodeLbl13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'NameLbl1
+        '
+        Me.NameLbl1.BackColor = System.Drawing.Color.White
+        Me.NameLbl1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl1.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl1.Location = New System.Drawing.Point(102, 98)
+        Me.NameLbl1.Name = "NameLbl1"
+        Me.NameLbl1.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl1.TabIndex = 37
+        Me.NameLbl1.Text = "得意先名"
+        Me.NameLbl1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl2
+        '
+        Me.NameLbl2.BackColor = System.Drawing.Color.White
+        Me.NameLbl2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl2.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl2.Location = New System.Drawing.Point(102, 118)
+        Me.NameLbl2.Name = "NameLbl2"
+        Me.NameLbl2.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl2.TabIndex = 38
+        Me.NameLbl2.Text = "得意先名"
+        Me.NameLbl2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl3
+        '
+        Me.NameLbl3.BackColor = System.Drawing.Color.White
+        Me.NameLbl3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl3.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl3.Location = New System.Drawing.Point(102, 138)
+        Me.NameLbl3.Name = "NameLbl3"
+        Me.NameLbl3.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl3.TabIndex = 39
+        Me.NameLbl3.Text = "得意先名"
+        Me.NameLbl3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl4
+        '
+        Me.NameLbl4.BackColor = System.Drawing.Color.White
+        Me.NameLbl4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl4.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl4.Location = New System.Drawing.Point(102, 158)
+        Me.NameLbl4.Name = "NameLbl4"
+        Me.NameLbl4.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl4.TabIndex = 40
+        Me.NameLbl4.Text = "得意先名"
+        Me.NameLbl4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl5
+        '
+        Me.NameLbl5.BackColor = System.Drawing.Color.White
+        Me.NameLbl5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl5.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl5.Location = New System.Drawing.Point(102, 178)
+        Me.NameLbl5.Name = "NameLbl5"
+        Me.NameLbl5.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl5.TabIndex = 41
+        Me.NameLbl5.Text = "得意先名"
+        Me.NameLbl5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl10
+        '
+        Me.NameLbl10.BackColor = System.Drawing.Color.White
+        Me.NameLbl10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl10.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl10.Location = New System.Drawing.Point(102, 278)
+        Me.NameLbl10.Name = "NameLbl10"
+        Me.NameLbl10.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl10.TabIndex = 46
+        Me.NameLbl10.Text = "得意先名"
+        Me.NameLbl10.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl9
+        '
+        Me.NameLbl9.BackColor = System.Drawing.Color.White
+        Me.NameLbl9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl9.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl9.Location = New System.Drawing.Point(102, 258)
+        Me.NameLbl9.Name = "NameLbl9"
+        Me.NameLbl9.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl9.TabIndex = 45
+        Me.NameLbl9.Text = "得意先名"
+        Me.NameLbl9.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl8
+        '
+        Me.NameLbl8.BackColor = System.Drawing.Color.White
+        Me.NameLbl8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl8.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl8.Location = New System.Drawing.Point(102, 238)
+        Me.NameLbl8.Name = "NameLbl8"
+        Me.NameLbl8.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl8.TabIndex = 44
+        Me.NameLbl8.Text = "得意先名"
+        Me.NameLbl8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl7
+        '
+        Me.NameLbl7.BackColor = System.Drawing.Color.White
+        Me.NameLbl7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl7.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl7.Location = New System.Drawing.Point(102, 218)
+        Me.NameLbl7.Name = "NameLbl7"
+        Me.NameLbl7.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl7.TabIndex = 43
+        Me.NameLbl7.Text = "得意先名"
+        Me.NameLbl7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl6
+        '
+        Me.NameLbl6.BackColor = System.Drawing.Color.White
+        Me.NameLbl6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl6.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl6.Location = New System.Drawing.Point(102, 198)
+        Me.NameLbl6.Name = "NameLbl6"
+        Me.NameLbl6.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl6.TabIndex = 42
+        Me.NameLbl6.Text = "得意先名"
+        Me.NameLbl6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl15
+        '
+        Me.NameLbl15.BackColor = System.Drawing.Color.White
+        Me.NameLbl15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl15.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl15.Location = New System.Drawing.Point(102, 378)
+        Me.NameLbl15.Name = "NameLbl15"
+        Me.NameLbl15.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl15.TabIndex = 51
+        Me.NameLbl15.Text = "得意先名"
+        Me.NameLbl15.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl14
+        '
+        Me.NameLbl14.BackColor = System.Drawing.Color.White
+        Me.NameLbl14.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl14.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl14.Location = New System.Drawing.Point(102, 358)
+        Me.NameLbl14.Name = "NameLbl14"
+        Me.NameLbl14.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl14.TabIndex = 50
+        Me.NameLbl14.Text = "得意先名"
+        Me.NameLbl14.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl13
+        '
+        Me.NameLbl13.BackColor = System.Drawing.Color.White
+        Me.NameLbl13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl13.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl13.Location = New System.Drawing.Point(102, 338)
+        Me.NameLbl13.Name = "NameLbl13"
+        Me.NameLbl13.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl13.TabIndex = 49
+        Me.NameLbl13.Text = "得意先名"
+        Me.NameLbl13.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl12
+        '
+        Me.NameLbl12.BackColor = System.Drawing.Color.White
+        Me.NameLbl12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl12.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl12.Location = New System.Drawing.Point(102, 318)
+        Me.NameLbl12.Name = "NameLbl12"
+        Me.NameLbl12.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl12.TabIndex = 48
+        Me.NameLbl12.Text = "得意先名"
+        Me.NameLbl12.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'NameLbl11
+        '
+        Me.NameLbl11.BackColor = System.Drawing.Color.White
+        Me.NameLbl11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.NameLbl11.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.NameLbl11.Location = New System.Drawing.Point(102, 298)
+        Me.NameLbl11.Name = "NameLbl11"
+        Me.NameLbl11.Size = New System.Drawing.Size(248, 21)
+        Me.NameLbl11.TabIndex = 47
+        Me.NameLbl11.Text = "得意先名"
+        Me.NameLbl11.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'VScroll1
+        '
+        Me.VScroll1.Location = New System.Drawing.Point(350, 98)
+        Me.VScroll1.Name = "VScroll1"
+        Me.VScroll1.Size = New System.Drawing.Size(19, 300)
+        Me.VScroll1.TabIndex = 67
+        '
+        'Label20
+        '
+        Me.Label20.AutoSize = True
+        Me.Label20.BackColor = System.Drawing.Color.Transparent
+        Me.Label20.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label20.Location = New System.Drawing.Point(12, 82)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(59, 16)
+        Me.Label20.TabIndex = 68
+        Me.Label20.Text = "コード"
+        '
+        'Label21
+        '
+        Me.Label21.AutoSize = True
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label21.Location = New System.Drawing.Point(102, 82)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(42, 16)
+        Me.Label21.TabIndex = 69
+        Me.Label21.Text = "敬称"
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.Label5)
+        Me.Panel1.Controls.Add(Me.PB1)
+        Me.Panel1.Location = New System.Drawing.Point(293, 55)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(106, 99)
+        Me.Panel1.TabIndex = 70
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label5.ForeColor = System.Drawing.Color.Gray
+        Me.Label5.Location = New System.Drawing.Point(8, 23)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(110, 16)
+        Me.Label5.TabIndex = 17
+        Me.Label5.Text = "取得中・・・"
+        '
+        'PB1
+        '
+        Me.PB1.Location = New System.Drawing.Point(23, 42)
+        Me.PB1.Name = "PB1"
+        Me.PB1.Size = New System.Drawing.Size(71, 14)
+        Me.PB1.TabIndex = 0
+        '
+        'Timer1
+        '
+        '
+        'Button4
+        '
+        Me.Button4.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button4.Location = New System.Drawing.Point(9, 402)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(116, 25)
+        Me.Button4.TabIndex = 305
+        Me.Button4.Text = "F6:新規追加"
+        Me.Button4.UseVisualStyleBackColor = True
+        '
+        'Button3
+        '
+        Me.Button3.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button3.Location = New System.Drawing.Point(246, 22)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(101, 25)
+        Me.Button3.TabIndex = 306
+        Me.Button3.Text = "F5:再検索"
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'Button20
+        '
+        Me.Button20.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button20.Location = New System.Drawing.Point(162, 22)
+        Me.Button20.Name = "Button20"
+        Me.Button20.Size = New System.Drawing.Size(84, 25)
+        Me.Button20.TabIndex = 468
+        Me.Button20.Text = "F1:クリア"
+        Me.Button20.UseVisualStyleBackColor = True
+        '
+        'Wnd_TksKeisyoSearch
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(375, 436)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.Button4)
+        Me.Controls.Add(Me.VScroll1)
+        Me.Controls.Add(Me.NameLbl15)
+        Me.Controls.Add(Me.NameLbl14)
+        Me.Controls.Add(Me.NameLbl13)
+        Me.Controls.Add(Me.NameLbl12)
+        Me.Controls.Add(Me.NameLbl11)
+        Me.Controls.Add(Me.NameLbl10)
+        Me.Controls.Add(Me.NameLbl9)
+        Me.Controls.Add(Me.NameLbl8)
+        Me.Controls.Add(Me.NameLbl7)
+        Me.Controls.Add(Me.NameLbl6)
+        Me.Controls.Add(Me.NameLbl5)
+        Me.Controls.Add(Me.NameLbl4)
+        Me.Controls.Add(Me.NameLbl3)
+        Me.Controls.Add(Me.NameLbl2)
+        Me.Controls.Add(Me.NameLbl1)
+        Me.Controls.Add(Me.CodeLbl15)
+        Me.Controls.Add(Me.CodeLbl14)
+        Me.Controls.Add(Me.CodeLbl13)
+        Me.Controls.Add(Me.CodeLbl12)
+        Me.Controls.Add(Me.CodeLbl11)
+        Me.Controls.Add(Me.CodeLbl10)
+        Me.Controls.Add(Me.CodeLbl9)
+        Me.Controls.Add(Me.CodeLbl8)
+        Me.Controls.Add(Me.CodeLbl7)
+        Me.Controls.Add(Me.CodeLbl6)
+        Me.Controls.Add(Me.CodeLbl5)
+        Me.Controls.Add(Me.CodeLbl4)
+        Me.Controls.Add(Me.CodeLbl3)
+        Me.Controls.Add(Me.CodeLbl2)
+        Me.Controls.Add(Me.CodeLbl1)
+        Me.Controls.Add(Me.SelTxt2)
+        Me.Controls.Add(Me.SelTxt1)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Label20)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.Button20)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Wnd_TksKeisyoSearch"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "敬称の検索"
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents SelTxt1 As System.Windows.Forms.Label
+    Friend WithEvents SelTxt2 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl1 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl2 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl3 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl6 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl5 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl4 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl12 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl11 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl10 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl9 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl8 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl7 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl15 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl14 As System.Windows.Forms.Label
+    Friend WithEvents CodeLbl13 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl1 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl2 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl3 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl4 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl5 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl10 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl9 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl8 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl7 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl6 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl15 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl14 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl13 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl12 As System.Windows.Forms.Label
+    Friend WithEvents NameLbl11 As System.Windows.Forms.Label
+    Friend WithEvents VScroll1 As System.Windows.Forms.VScrollBar
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents PB1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button20 As System.Windows.Forms.Button
+End Class
