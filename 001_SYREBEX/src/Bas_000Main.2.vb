@@ -861,7 +861,7 @@ Partial Module Bas_000Main
         Cfg.Monitor3TksLeft = Val(GetIni("MON3TKS", "LEFT", "", F))
 
         'Tks:Height
-        Cfg.Monitor3TksHeight = Val(GetIni("MONTKS", "HEIGHT", "", F))
+        Cfg.Monitor3TksHeight = Val(GetIni("MON3TKS", "HEIGHT", "", F))
         'Tks:Width
         Cfg.Monitor3TksWidth = Val(GetIni("MON3TKS", "WIDTH", "", F))
 
@@ -877,7 +877,7 @@ Partial Module Bas_000Main
         Cfg.Monitor3ItemLeft = Val(GetIni("MON3ITEM", "LEFT", "", F))
 
         'Item:Height
-        Cfg.Monitor3ItemHeight = Val(GetIni("MONITEM", "HEIGHT", "", F))
+        Cfg.Monitor3ItemHeight = Val(GetIni("MON3ITEM", "HEIGHT", "", F))
         'Item:Width
         Cfg.Monitor3ItemWidth = Val(GetIni("MON3ITEM", "WIDTH", "", F))
 
@@ -894,7 +894,7 @@ Partial Module Bas_000Main
         Cfg.Monitor3ItemClassLeft = Val(GetIni("MON3ITEMCLASS", "LEFT", "", F))
 
         'ItemClass:Height
-        Cfg.Monitor3ItemClassHeight = Val(GetIni("MONITEMCLASS", "HEIGHT", "", F))
+        Cfg.Monitor3ItemClassHeight = Val(GetIni("MON3ITEMCLASS", "HEIGHT", "", F))
         'ItemClass:Width
         Cfg.Monitor3ItemClassWidth = Val(GetIni("MON3ITEMCLASS", "WIDTH", "", F))
         
@@ -909,7 +909,7 @@ Partial Module Bas_000Main
         Cfg.Monitor3StaffLeft = Val(GetIni("MON3STAFF", "LEFT", "", F))
 
         'Staff:Height
-        Cfg.Monitor3StaffHeight = Val(GetIni("MONSTAFF", "HEIGHT", "", F))
+        Cfg.Monitor3StaffHeight = Val(GetIni("MON3STAFF", "HEIGHT", "", F))
         'Staff:Width
         Cfg.Monitor3StaffWidth = Val(GetIni("MON3STAFF", "WIDTH", "", F))
 

@@ -425,7 +425,7 @@ Partial Module Bas_000Main
         PutIni("URISEARCHWND", "HEIGHT", Cfg.UriSearchHeight.ToString(), wFPath)
 
         For i As Short = 0 To 50
-            PutIni("URISEARCHWND", "CLM" & i.ToString("00"), Cfg.TksKarteWndCLMSize(i).ToString(), wFPath)
+            PutIni("URISEARCHWND", "CLM" & i.ToString("00"), Cfg.UriSearchCLMSize(i).ToString(), wFPath)
         Next
         PutIni("URIWND", "IMGINIFOLDER", Cfg.UriImgIniFolder, wFPath)
 

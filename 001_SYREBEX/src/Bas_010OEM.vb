@@ -29,15 +29,10 @@ Module Bas_010OEM
 
 
     ''' <summary>
-    ''' Only edition 2 has its own sales window; all other values use Wnd_Uri.
+    ''' Every edition uses Wnd_Uri (edition 2 is never set).
     ''' </summary>
     Public Sub ProductMode_Wnd_Uri_Show(p2 As Integer, p3 As String, p4 As String)
         Select Case Cfg.ClientProductMode
-            Case 2
-
-                Dim uriForZalvinia As New Wnd_Uri_for_zalvinia
-                uriForZalvinia.Show(p2, p3, p4)
-
             Case Else
 
                 Dim uriWnd As New Wnd_Uri
@@ -48,21 +43,21 @@ Module Bas_010OEM
     End Sub
 
     ''' <summary>
-    ''' Edition 3 and the default branch open the same Wnd_Tks_for_Pj. Edition 4 and any unknown
-    ''' value therefore get the QUADABEX customer window too; only edition 2 differs.
+    ''' Every edition opens the same customer window Wnd_Tks (the edition copies Wnd_Tks_for_Pj and
+    ''' Wnd_Tks_for_zalvinia are not built).
     ''' </summary>
     Public Sub ProductMode_Wnd_Tks_Show(p2 As Integer, p3 As String, Tel1 As String, Tel2 As String, Tel3 As String)
 
         Select Case Cfg.ClientProductMode
             Case 2
-                Dim tksForZalvinia As New Wnd_Tks_for_zalvinia
+                Dim tksForZalvinia As New Wnd_Tks
                 tksForZalvinia.Show(p2, p3, Tel1, Tel2, Tel3)
             Case 3
-                Dim tksForPj As New Wnd_Tks_for_Pj
+                Dim tksForPj As New Wnd_Tks
                 tksForPj.Show(p2, p3, Tel1, Tel2, Tel3)
 
             Case Else
-                Dim tksForPj As New Wnd_Tks_for_Pj
+                Dim tksForPj As New Wnd_Tks
                 tksForPj.Show(p2, p3, Tel1, Tel2, Tel3)
         End Select
 
@@ -75,15 +70,15 @@ Module Bas_010OEM
     Public Function ProductMode_Wnd_Tks_ShowDialog(Owner As System.Windows.Forms.IWin32Window, p3 As Integer, p4 As String) As System.Windows.Forms.DialogResult
         Select Case Cfg.ClientProductMode
             Case 2
-                Dim tksForZalvinia As New Wnd_Tks_for_zalvinia
+                Dim tksForZalvinia As New Wnd_Tks
                 Return tksForZalvinia.ShowDialog(Owner, p3, p4)
 
             Case 3
-                Dim tksForPj As New Wnd_Tks_for_Pj
+                Dim tksForPj As New Wnd_Tks
                 Return tksForPj.ShowDialog(Owner, p3, p4)
 
             Case Else
-                Dim tksForPj As New Wnd_Tks_for_Pj
+                Dim tksForPj As New Wnd_Tks
                 Return tksForPj.ShowDialog(Owner, p3, p4)
 
         End Select

@@ -683,8 +683,8 @@ Module Bas_570_CTI
                 End If
             Else
                 If Val(_getini("SOFTWARE\MITEBEX\CTI", "ONOFF")) = 1 Then
-                    If LenDir(Application.StartupPath & "\\NCJCTI.EXE") = True Then
-                        System.Diagnostics.Process.Start(Application.StartupPath & "\\NCJCTI.EXE")
+                    If LenDir(Application.StartupPath & "\NJCCTI.exe") = True Then
+                        System.Diagnostics.Process.Start(Application.StartupPath & "\NJCCTI.exe")
                     End If
                 End If
             End If
@@ -752,7 +752,7 @@ Module Bas_570_CTI
         End If
     End Function
 
-    Private Declare Auto Function FindWindow Lib "user32.dll" Alias "FindWindow" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Private Declare Auto Function FindWindow Lib "user32.dll" Alias "FindWindow" (<MarshalAs(UnmanagedType.LPTStr)> ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
     Declare Auto Function PostMessage Lib "user32.dll" (ByVal hwd As IntPtr, ByVal msg As IntPtr, ByVal wpara As IntPtr, ByVal lpara As IntPtr) As IntPtr
     Declare Auto Function RegisterWindowMessage Lib "user32.dll" (ByVal msgid As String) As IntPtr
 

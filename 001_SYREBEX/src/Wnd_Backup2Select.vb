@@ -182,14 +182,14 @@ Public Class Wnd_Backup2Select
                 If Pt + St < FDATASIZE Then
                     ' The choice is taken only when SX_Msgbox returns 64. Any other answer leaves
                     ' the dialog open.
-                    If SX_Msgbox("環境設定に" & GetShortFileName(FDATA(Pt + St)) & "を指定します", MsgBoxStyle.YesNo, APPNAME) = 64 Then
+                    If SX_Msgbox("環境設定に" & GetShortFileName(FDATA(Pt + St)) & "を指定します", 5, APPNAME) = 64 Then
                         Cfg.WinStr(2) = FDATA(Pt + St)
                         ' Setting DialogResult on a modal form closes it.
                         Me.DialogResult = System.Windows.Forms.DialogResult.OK
                     End If
                 End If
             Case 2  'F9:中止
-                If SX_Msgbox("環境設定はリストアされません", MsgBoxStyle.YesNo, APPNAME) = 64 Then
+                If SX_Msgbox("環境設定はリストアされません", 5, APPNAME) = 64 Then
                     Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
                     Me.Close()
                 End If
@@ -202,6 +202,32 @@ Public Class Wnd_Backup2Select
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Call FunctionMenu(2)
+    End Sub
+
+    '一覧の表示
+    Private Sub Data_View()
+        Dim i As Integer
+        For i = 1 To 15
+            If Pt + i - 1 < FDATASIZE Then
+                FLbl(i).Text = (Pt + i).ToString
+                NLbl(i).Text = System.IO.Path.GetFileName(FDATA(Pt + i - 1))
+            Else
+                FLbl(i).Text = ""
+                NLbl(i).Text = ""
+            End If
+            '選択行の色
+            If i - 1 = St Then
+                FLbl(i).ForeColor = Color.Aqua
+                FLbl(i).BackColor = Color.Black
+                NLbl(i).ForeColor = Color.Aqua
+                NLbl(i).BackColor = Color.Black
+            Else
+                FLbl(i).ForeColor = Color.SeaGreen
+                FLbl(i).BackColor = Color.White
+                NLbl(i).ForeColor = Color.SeaGreen
+                NLbl(i).BackColor = Color.White
+            End If
+        Next
     End Sub
 
     Private Function FLbl(ByVal Index As Integer) As System.Windows.Forms.Label

@@ -154,7 +154,7 @@ Partial Public Class Wnd_Item
                     Prn2g(101, i, "単価D", e, G, FONT1, BRUSH1)
                     Prn2g(108, i, "単価E", e, G, FONT1, BRUSH1)
                     Prn2g(115, i, "単位", e, G, FONT1, BRUSH1)
-                    Prn2g(120, i, "単位", e, G, FONT1, BRUSH1)
+                    Prn2g(120, i, "割引", e, G, FONT1, BRUSH1)
                     Prn2g(125, i, "ポイント", e, G, FONT1, BRUSH1)
                     PrnL3g(1, i, 1, i + 1, e, G, FONT1, PEN1)
                     PrnL3g(8, i, 8, i + 1, e, G, FONT1, PEN1)

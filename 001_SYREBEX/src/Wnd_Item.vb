@@ -100,6 +100,9 @@ Partial Public Class Wnd_Item
         Try
             If CEditFlag <> 0 Then
                 Select Case Index
+                    Case 3
+                        ' 技術小分類から種別・税区分・ポイント・割引を引き継ぐ
+                        ItemClassDataSet()
                     Case Else
                 End Select
             End If
@@ -603,5 +606,647 @@ Partial Public Class Wnd_Item
         End Try
 
     End Sub
+
+#Region "画面の表示・初期処理"
+    ' テキストボックス開始・終了インデックス
+    Dim TxtStart As Integer
+    Dim TxtEnd As Integer
+    ' 編集されているか？（0:されていないとき、0以外:されているとき）
+    Dim EditFlag As Integer
+    Dim Key_Alt As Integer
+    Dim Key_Ctrl As Integer
+    ' 0:新規  1:OpenIndex の商品を開く
+    Dim OpenMode As Integer
+    Dim OpenIndex As String
+
+    ' カーソルの移動順（使えない項目は飛ばす）
+    Private ReadOnly TxtOrder() As Integer = {1, 2, 3, 4, 5, 6, 20, 7, 8, 9, 10, 11, 12, 13, 14, 15, 21, 22, 16, 17, 18, 19}
+
+    ' 登録する列（テキストボックス 1～22 の順）
+    Private ReadOnly TxtCols() As String = {"Code", "ItemClass1Code", "ItemClass2Code", "Flag", "Name", "Kana", "TaxMode", "Tanka1", "Tanka2", "Tanka3", "Tanka4", "Tanka5", "Unit", "PointMode", "Point", "NebikiMode", "Nebiki1", "Nebiki2", "Nebiki3", "ShortName", "WEnabled", "WorkTime"}
+
+    ''' <summary>
+    ''' 商品マスタを開く。p1 = 0:新規  1:p2 の [Index] の商品を表示
+    ''' </summary>
+    Public Overloads Sub Show(ByVal p1 As Integer, ByVal p2 As String)
+        OpenMode = p1
+        OpenIndex = p2
+        MyBase.Show()
+    End Sub
+
+    Private Sub Wnd_Item_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim Which As Integer
+
+        Try
+            Me.Cursor = Cursors.WaitCursor
+
+            TABLENAME = "[Item]"
+            WNDNAME = "技術(商品)"
+            MSGBOXAPPNAME = APPNAME & "(" & WNDNAME & ")"
+            Me.Text = MSGBOXAPPNAME
+            Me.Icon = ProductMode_SetIcon()
+
+            If Cfg.ItemWndLeft = 0 And Cfg.ItemWndTop = 0 Then
+                Call WindowSetCenter(Me)
+            Else
+                Me.Location = New Point(Cfg.ItemWndLeft, Cfg.ItemWndTop)
+            End If
+            Call WindowChkCenter(Me, 0)
+
+            ' ポイントの項目（初期値_P 1:金額に応じて 2:商品ごと 3:付与しない）
+            PointEnabled = 1
+            PointP1 = Val(SystemValueGet("初期値_P"))
+
+            TxtStart = 1
+            TxtEnd = 22
+            TxtInitialize = 1
+            ReDim TxtBkColor(TxtEnd)
+            ReDim D(100000)
+
+            Call SetWndTabs(Me)                         'すべてのテキストボックスにメソッドを設定
+            For Which = TxtStart To TxtEnd
+                AddHandler TextBox(Which).TextChanged, AddressOf TextBox_Change
+                AddHandler TextBox(Which).GotFocus, AddressOf TextBox_GotFocus
+                AddHandler TextBox(Which).LostFocus, AddressOf TextBox_LostFocus
+                AddHandler TextBox(Which).PreviewKeyDown, AddressOf TextBox_PreviewKeyDown
+                TxtBkColor(Which) = TextBox(Which).BackColor
+            Next
+
+            ' 商品名の読みをフリガナ欄へ
+            clsTextBox5Furi = New SYREBEX.IMEComp.Furigana(TextBox(5))
+            AddHandler clsTextBox5Furi.Converted, AddressOf clsFurigana_Converted
+
+            Panel1.Visible = False
+
+            Call WindowExitDisable(Me)
+            Call WndButtonInitialize(Me, 1)      'ファンクションボタンの設定
+
+            Me.Cursor = Cursors.Default
+            Me.KeyPreview = True
+            Me.ActiveControl = TextBox(TxtInitialize)
+
+            If OpenMode = 1 And OpenIndex <> "" Then
+                Call Data_Set(OpenIndex)
+            Else
+                Call Data_Init()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub Wnd_Item_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Try
+            If Me.WindowState = FormWindowState.Normal Then
+                Cfg.ItemWndLeft = Me.Left
+                Cfg.ItemWndTop = Me.Top
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Function TextBox(ByVal index As Integer) As System.Windows.Forms.TextBox
+        Return CType(Me.Controls("TextBox" & index.ToString()), System.Windows.Forms.TextBox)
+    End Function
+#End Region
+
+#Region "キー処理"
+    Private Sub Wnd_Item_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        Dim RefarenceMoveChk As Integer
+        RefarenceMoveChk = 0
+
+        Select Case e.KeyCode
+            Case Keys.Escape                            'ESC（入力前に戻す）
+                TextBox(St).Text = TxtBeforeStr
+                TextBox(St).SelectionStart = TextBox(St).Text.Length
+                TextBox(St).SelectionLength = 0
+            Case Keys.Up                                'カーソル移動
+                Call RefarenceCursorMove(1)
+                TextBox(St).Focus()
+            Case Keys.Down
+                If Key_Shift = 1 Or Key_Alt = 1 Then
+                    Call RefarenceInput(St)
+                    TextBox(St).Focus()
+                    RefarenceMoveChk = -1
+                Else
+                    Call RefarenceCursorMove(0)
+                    TextBox(St).Focus()
+                End If
+            Case Keys.Enter
+                If Key_Shift = 1 Then
+                    Call RefarenceCursorMove(1)
+                Else
+                    Call RefarenceCursorMove(0)
+                End If
+                TextBox(St).Focus()
+            Case Keys.PageUp
+                If Key_Alt = 1 Then
+                    Call FunctionMenu(10)
+                Else
+                    Call FunctionMenu(11)
+                End If
+            Case Keys.PageDown
+                If Key_Alt = 1 Then
+                    Call FunctionMenu(13)
+                Else
+                    Call FunctionMenu(12)
+                End If
+            Case Keys.F1
+                Call FunctionMenu(1)
+            Case Keys.F2                                '全選択・toggle()
+                If TextBox(St).SelectionLength = 0 Then
+                    TextBox(St).SelectAll()
+                Else
+                    TextBox(St).SelectionLength = 0
+                    TextBox(St).SelectionStart = Len(TextBox(St).Text)
+                End If
+            Case Keys.F3
+                Call FunctionMenu(3)
+            Case Keys.F4
+                Call FunctionMenu(4)
+                RefarenceMoveChk = -1
+            Case Keys.F5
+                Call FunctionMenu(5)
+            Case Keys.F6
+                Call FunctionMenu(6)
+            Case Keys.F7
+                Call FunctionMenu(7)
+            Case Keys.F9
+                If (e.KeyData And Keys.Shift) = Keys.Shift And (e.KeyData And Keys.Control) = Keys.Control Then
+                    Call WindowSetCenter(Me)
+                Else
+                    Call FunctionMenu(9)
+                End If
+        End Select
+
+        Key_Shift = 0
+        Key_Alt = 0
+        Key_Ctrl = 0
+        If RefarenceMoveChk = 0 Then
+            If (e.KeyData And Keys.Shift) = Keys.Shift Then Key_Shift = 1
+            If (e.KeyData And Keys.Alt) = Keys.Alt Then Key_Alt = 1
+            If (e.KeyData And Keys.Control) = Keys.Control Then Key_Ctrl = 1
+        End If
+    End Sub
+
+    Private Sub Wnd_Item_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+        If e.KeyChar = ControlChars.Cr Then e.Handled = True
+        If e.KeyChar = Chr(27) Then e.Handled = True
+    End Sub
+
+    Private Sub Wnd_Item_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+        Try
+            Key_Shift = 0
+            If (e.KeyData And Keys.Shift) = Keys.Shift Then Key_Shift = 1
+            Key_Alt = 0
+            If (e.KeyData And Keys.Alt) = Keys.Alt Then Key_Alt = 1
+            Key_Ctrl = 0
+            If (e.KeyData And Keys.Control) = Keys.Control Then Key_Ctrl = 1
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' カーソル移動　0:下　1:上（TxtOrder の順に、使えない項目は飛ばす）
+    ''' </summary>
+    Private Sub RefarenceCursorMove(ByVal MoveKey As Integer)
+        Dim Pos As Integer
+        Dim N As Integer
+
+        Pos = Array.IndexOf(TxtOrder, St)
+        For N = 1 To TxtOrder.Length
+            If MoveKey = 0 Then
+                If Pos >= TxtOrder.Length - 1 Then Exit For
+                Pos = Pos + 1
+            Else
+                If Pos <= 0 Then Exit For
+                Pos = Pos - 1
+            End If
+            If TextBox(TxtOrder(Pos)).Enabled And TextBox(TxtOrder(Pos)).Visible Then
+                St = TxtOrder(Pos)
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 参照（F4・▼）：技術分類・技術小分類・単位を検索画面から選ぶ
+    ''' </summary>
+    Private Sub RefarenceInput(ByVal Index As Integer)
+        Try
+            Select Case Index
+                Case 2
+                    Dim f1 As New Wnd_ItemClass1Search
+                    If f1.ShowDialog(Me, 0, "") = DialogResult.OK Then
+                        TextBox(2).Text = Cfg.WinStr(2)
+                        Call ItemClassDataSet()
+                    End If
+                Case 3
+                    Dim f2 As New Wnd_ItemClass2Search
+                    If f2.ShowDialog(Me, 0, "", TextBox(2).Text) = DialogResult.OK Then
+                        TextBox(3).Text = Cfg.WinStr(2)
+                        Call ItemClassDataSet()
+                    End If
+                Case 13
+                    Dim f3 As New Wnd_ItemUnitSearch
+                    If f3.ShowDialog(Me, 0) = DialogResult.OK Then
+                        TextBox(13).Text = UnitName(Cfg.WinStr(2))
+                    End If
+            End Select
+        Catch ex As Exception
+        End Try
+        Key_Shift = 0
+        Key_Alt = 0
+        Key_Ctrl = 0
+    End Sub
+
+    ' 単位マスタのコードから単位名（商品は単位名を持つ）
+    Private Function UnitName(ByVal Code As String) As String
+        Dim cm As OleDbCommand
+        Dim dr As OleDbDataReader
+        Dim RtnStr As String = ""
+        Try
+            cm = Db.CreateCommand
+            cm.CommandText = "SELECT * FROM [Unit] WHERE [Code]=?"
+            cm.Parameters.AddWithValue("?", Code)
+            dr = cm.ExecuteReader
+            If dr.Read Then RtnStr = SRtrim(dr.Item("Name"))
+            dr.Close()
+        Catch ex As Exception
+        End Try
+        UnitName = RtnStr
+    End Function
+
+    Private Sub TextBox_Change(ByVal sender As Object, ByVal e As EventArgs)
+        Dim Index As Integer
+        Index = CInt(CType(sender, System.Windows.Forms.TextBox).Name.Substring("TextBox".Length))
+
+        Try
+            EditFlag = -1
+            CEditFlag = -1
+            Select Case Index
+                Case 2
+                    HLbl2.Text = ItemClass1_GetName(TextBox(2).Text)
+                Case 3
+                    HLbl3.Text = ItemClass2_GetName(TextBox(3).Text)
+                Case 4
+                    Call FlagModeView()
+            End Select
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 種別（1:通常 2:割引 3:Ｐ利用）とポイントの設定で、使う項目だけを入力できるようにする
+    ''' </summary>
+    Private Sub FlagModeView()
+        Dim Which As Integer
+        Dim Flag As Integer = Val(TextBox(4).Text)
+
+        For Which = 7 To 22
+            Select Case Which
+                Case 7 To 15, 21, 22
+                    TextBox(Which).Enabled = (Flag <> 2 And Flag <> 3)
+                Case 16, 17
+                    TextBox(Which).Enabled = (Flag = 2)
+                Case 18, 19
+                    TextBox(Which).Enabled = (Flag = 3)
+            End Select
+            If Which <> 20 Then
+                Me.Controls("Label" & Which).ForeColor = IIf(TextBox(Which).Enabled, Color.Black, Color.Silver)
+            End If
+        Next
+        ' ポイント：付与しないときは項目なし、金額に応じてのときは付与ポイントなし
+        TextBox(14).Visible = Not (PointEnabled = 0 Or PointP1 = 3)
+        Label14.Visible = TextBox(14).Visible
+        HLbl14.Visible = TextBox(14).Visible
+        TextBox(15).Visible = TextBox(14).Visible And PointP1 <> 1
+        Label15.Visible = TextBox(15).Visible
+        HLbl15.Visible = TextBox(15).Visible
+    End Sub
+#End Region
+
+#Region "データ処理"
+    '-------------------------------------------------------------------------------
+    '　機能：新規入力の状態にする
+    '-------------------------------------------------------------------------------
+    Private Sub Data_Init()
+        Dim Which As Integer
+        Try
+            For Which = TxtStart To TxtEnd
+                TextBox(Which).Text = ""
+            Next
+            TextBox(4).Text = "1"
+            TextBox(7).Text = SystemValueGet("初期値_税計算")
+            TextBox(14).Text = "1"
+            TextBox(16).Text = "1"
+            TextBox(21).Text = "1"
+            SetNew = -1
+            IndexCode = ""
+            Button3.Enabled = False
+            Call FlagModeView()
+            EditFlag = 0
+            St = TxtInitialize
+            TextBox(St).Focus()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    '-------------------------------------------------------------------------------
+    '　機能：[Index] の商品を画面に読み込む
+    '-------------------------------------------------------------------------------
+    Private Sub Data_Set(ByVal Index As String)
+        Dim cm As OleDbCommand
+        Dim dr As OleDbDataReader
+        Dim Which As Integer
+        Try
+            cm = Db.CreateCommand
+            cm.CommandText = "SELECT * FROM " & TABLENAME & " WHERE [Index]=?"
+            cm.Parameters.AddWithValue("?", Index)
+            dr = cm.ExecuteReader
+            If dr.Read Then
+                For Which = TxtStart To TxtEnd
+                    TextBox(Which).Text = SRtrim(dr.Item(TxtCols(Which - 1)))
+                Next
+                SetNew = 0
+                IndexCode = Index
+                Button3.Enabled = True
+            End If
+            dr.Close()
+        Catch ex As Exception
+        End Try
+        Call FlagModeView()
+        EditFlag = 0
+    End Sub
+
+    '-------------------------------------------------------------------------------
+    '　機能：登録前の入力チェック
+    '　Mode = -1 登録（F7）　Mode = 0 変更があれば登録するか聞く
+    '　返値   0：正常（登録した・登録しない）　-1：異常（画面に残る）
+    '-------------------------------------------------------------------------------
+    Private Function Data_SaveChk(ByVal Mode As Integer) As Integer
+        Dim Abnm As Integer = 0
+        Dim IdxBack As Integer = St
+        Dim Err As String = ""
+        Dim Result As Integer = 0
+
+        If EditFlag <> 0 Then
+            If Mode = 0 Then
+                If SX_Msgbox("入力内容が変更されています。登録しますか？", 17, MSGBOXAPPNAME) = 128 Then
+                    EditFlag = 0
+                    Return 0
+                End If
+            End If
+            If TextBox(1).Text.Length = 0 Then
+                Abnm = -1 : Err = Err & "コードが入力されていません" & vbCr : IdxBack = 1
+            ElseIf Item_ChkEnabled(TextBox(1).Text) And Item_GetIndex(TextBox(1).Text) <> IndexCode Then
+                Abnm = -1 : Err = Err & "このコードは既に使われています" & vbCr : IdxBack = 1
+            End If
+            If TextBox(2).Text.Length > 0 And Not ItemClass1_ChkEnabled(TextBox(2).Text) Then
+                Abnm = -1 : Err = Err & "技術分類が登録されていません" & vbCr : IdxBack = 2
+            End If
+            If TextBox(3).Text.Length > 0 And Not ItemClass2_ChkEnabled(TextBox(3).Text) Then
+                Abnm = -1 : Err = Err & "技術小分類が登録されていません" & vbCr : IdxBack = 3
+            End If
+            If TextBox(4).Text.Length > 0 And (Val(TextBox(4).Text) < 1 Or Val(TextBox(4).Text) > 3) Then
+                Abnm = -1 : Err = Err & "種別は 1～3 で入力してください" & vbCr : IdxBack = 4
+            End If
+            If TextBox(5).Text.Length = 0 Then
+                Abnm = -1 : Err = Err & "技術(商品)名が入力されていません" & vbCr : IdxBack = 5
+            End If
+            If Abnm = 0 Then
+                If Data_Save() <> 0 Then Result = -1
+            Else
+                Call SX_Msgbox(Err, 8, MSGBOXAPPNAME)
+                St = IdxBack
+                TextBox(St).Focus()
+                Result = -1
+            End If
+        End If
+        Data_SaveChk = Result
+    End Function
+
+    '-------------------------------------------------------------------------------
+    '　機能：登録（新規・修正）　返値 0:正常 -1:異常
+    '-------------------------------------------------------------------------------
+    Private Function Data_Save() As Integer
+        Dim cm As OleDbCommand
+        Dim dr As OleDbDataReader
+        Dim tr As OleDbTransaction = Nothing
+        Dim NowStr As String = DateTime.Now.ToString(TIMESTR1)
+        Dim Which As Integer
+
+        Data_Save = -1
+        ' 略称が空のときは商品名（レシート・POS の表示名）
+        If TextBox(20).Text.Length = 0 Then TextBox(20).Text = TextBox(5).Text
+        Try
+            If SetNew = -1 Then
+                '新しいIndex（最大＋１）
+                cm = Db.CreateCommand
+                cm.CommandText = "SELECT * FROM " & TABLENAME & " ORDER BY [Index] DESC"
+                dr = cm.ExecuteReader
+                IndexCode = (1).ToString(INDEXKETA)
+                If dr.Read Then IndexCode = (Val(SRtrim(dr.Item("Index"))) + 1).ToString(INDEXKETA)
+                dr.Close()
+            End If
+
+            tr = Db.BeginTransaction
+            cm = Db.CreateCommand
+            cm.Transaction = tr
+            If SetNew = -1 Then
+                ' 税率・端数処理は初期値
+                cm.CommandText = "INSERT INTO " & TABLENAME & "([" & String.Join("],[", TxtCols) & "],[CODEINDEX],[VIEWINDEX],[EDITCL],[EDITDateTime],[Index],[TaxPar],[TaxFrac],[PEnabled],[ADDCL],[ADDDateTime]) VALUES (" & String.Join(",", Enumerable.Repeat("?", TxtCols.Length + 10).ToArray()) & ")"
+            Else
+                cm.CommandText = "UPDATE " & TABLENAME & " SET [" & String.Join("]=?,[", TxtCols) & "]=?,[CODEINDEX]=?,[VIEWINDEX]=?,[EDITCL]=?,[EDITDateTime]=? WHERE [Index]=?"
+            End If
+            For Which = TxtStart To TxtEnd
+                cm.Parameters.AddWithValue("?", TextBox(Which).Text)
+            Next
+            cm.Parameters.AddWithValue("?", Val(TextBox(1).Text).ToString(INDEXKETA))
+            cm.Parameters.AddWithValue("?", Val(TextBox(1).Text).ToString(INDEXKETA))
+            cm.Parameters.AddWithValue("?", Cfg.ClientNo)
+            cm.Parameters.AddWithValue("?", NowStr)
+            cm.Parameters.AddWithValue("?", IndexCode)
+            If SetNew = -1 Then
+                cm.Parameters.AddWithValue("?", SystemValueGet("初期値_税率"))
+                cm.Parameters.AddWithValue("?", SystemValueGet("初期値_税端数処理"))
+                cm.Parameters.AddWithValue("?", "1")
+                cm.Parameters.AddWithValue("?", Cfg.ClientNo)
+                cm.Parameters.AddWithValue("?", NowStr)
+            End If
+            cm.ExecuteNonQuery()
+            tr.Commit()
+
+            SetNew = 0
+            Cfg.WinStr(2) = TextBox(1).Text
+            EditFlag = 0
+            Data_Save = 0
+        Catch ex As Exception
+            Try
+                tr.Rollback()
+            Catch ex2 As Exception
+            End Try
+            If SetNew = -1 Then IndexCode = ""
+            Call SX_Msgbox("登録できませんでした" & vbCr & ex.Message, 8, MSGBOXAPPNAME)
+        End Try
+    End Function
+
+    '-------------------------------------------------------------------------------
+    '　機能：表示中の商品を削除　返値 0:正常 -1:異常
+    '-------------------------------------------------------------------------------
+    Private Function Data_Delete() As Integer
+        Dim cm As OleDbCommand
+        Dim tr As OleDbTransaction = Nothing
+
+        Data_Delete = -1
+        Try
+            tr = Db.BeginTransaction
+            cm = Db.CreateCommand
+            cm.Transaction = tr
+            cm.CommandText = "DELETE FROM " & TABLENAME & " WHERE [Index]=?"
+            cm.Parameters.AddWithValue("?", IndexCode)
+            cm.ExecuteNonQuery()
+            tr.Commit()
+            Data_Delete = 0
+        Catch ex As Exception
+            Try
+                tr.Rollback()
+            Catch ex2 As Exception
+            End Try
+            Call SX_Msgbox("削除できませんでした" & vbCr & ex.Message, 8, MSGBOXAPPNAME)
+        End Try
+    End Function
+#End Region
+
+#Region "ファンクション"
+    '-------------------------------------------------------------------------------
+    '   F1 出力　F3 削除　F4 参照　F5 検索　F6 新規　F7 登録　F9 終了
+    '   10 最初　11 前　12 次　13 最後
+    '-------------------------------------------------------------------------------
+    Private Sub FunctionMenu(ByVal Index As Integer)
+        Select Case Index
+            Case 1
+                If Data_SaveChk(0) = 0 Then
+                    Dim f As New Wnd_OutputSel
+                    If f.ShowDialog(Me, Me.Top, Me.Left, WNDNAME) = DialogResult.OK Then
+                        Call OutputExecute(Val(Cfg.WinStr(4)))
+                    End If
+                End If
+            Case 3
+                If SetNew = 0 Then
+                    If SX_Msgbox("表示中の" & WNDNAME & "を削除します。よろしいですか？", 17, MSGBOXAPPNAME) = 64 Then
+                        If Data_Delete() = 0 Then Call Data_Init()
+                    End If
+                End If
+            Case 4
+                Call RefarenceInput(St)
+                TextBox(St).Focus()
+            Case 5
+                If Data_SaveChk(0) = 0 Then
+                    Dim f As New Wnd_ItemSearch
+                    If f.ShowDialog(Me, 0, "", 0) = DialogResult.OK Then
+                        Call Data_Set(Cfg.WinStr(1))
+                    End If
+                    St = TxtInitialize
+                    TextBox(St).Focus()
+                End If
+            Case 6
+                If Data_SaveChk(0) = 0 Then Call Data_Init()
+            Case 7
+                If Data_SaveChk(-1) = 0 Then
+                    If Me.Modal Then
+                        ' 検索画面の新規追加から：新しいコードは Cfg.WinStr(2)
+                        Me.DialogResult = DialogResult.OK
+                        Me.Close()
+                    Else
+                        Call Data_Init()
+                    End If
+                End If
+            Case 9
+                If Data_SaveChk(0) = 0 Then
+                    Me.DialogResult = DialogResult.Cancel
+                    Me.Close()
+                End If
+            Case 10 To 13
+                If Data_SaveChk(0) = 0 Then
+                    Select Case Index
+                        Case 10 : Call RecMoveTop()
+                        Case 11 : Call RecMovePrevious()
+                        Case 12 : Call RecMoveNext()
+                        Case 13 : Call RecMoveBottom()
+                    End Select
+                End If
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' 一覧の出力（Wnd_OutputSel の Cfg.WinStr(4) 0:印刷 1:プレビュー 2:Excel 3:CSV）。
+    ''' 時間がかかるときは BackgroundWorker1 が Panel1 を出す
+    ''' </summary>
+    Private Sub OutputExecute(ByVal Kind As Integer)
+        InvokeCounter = 0
+        If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
+        Try
+            Select Case Kind
+                Case 0
+                    Call ListPrn(0)
+                Case 1
+                    InvokeCounter = 1
+                    Call ListPrn(1)
+                Case 2
+                    Call ExcelOutput(WNDNAME & "リスト")
+                Case 3
+                    Call CSVOutput(WNDNAME & "リスト")
+            End Select
+        Catch ex As Exception
+            SX_Msgbox(ex.Message, 8, MSGBOXAPPNAME)
+        End Try
+        InvokeCounter = 1
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Call FunctionMenu(1)
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Call FunctionMenu(3)
+    End Sub
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Call FunctionMenu(4)
+    End Sub
+
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        Call FunctionMenu(5)
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Call FunctionMenu(6)
+    End Sub
+
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        Call FunctionMenu(7)
+    End Sub
+
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        Call FunctionMenu(9)
+    End Sub
+
+    ' |< < > >|：10 最初　11 前　12 次　13 最後
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click, Button11.Click, Button12.Click, Button13.Click
+        Call FunctionMenu(CInt(CType(sender, Button).Name.Substring("Button".Length)))
+    End Sub
+
+    ' ▼：技術分類(2)・技術小分類(3)・単位(13)
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click, Button15.Click, Button16.Click
+        Select Case CType(sender, Button).Name
+            Case "Button14" : St = 2
+            Case "Button15" : St = 3
+            Case Else : St = 13
+        End Select
+        TextBox(St).Focus()
+        Call RefarenceInput(St)
+        TextBox(St).Focus()
+    End Sub
+#End Region
 
 End Class

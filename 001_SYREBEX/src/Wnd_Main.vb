@@ -431,7 +431,7 @@ Public Class Wnd_Main
                     If PassWordCheck = 0 Then
                         Try
                             Dim frm As System.Windows.Forms.Form
-                            For Each frm In System.Windows.Forms.Application.OpenForms
+                            For Each frm In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToArray()
                                 ' The main form is skipped here because it is closed last, after
                                 ' its owned information windows. That final Close raises
                                 ' FormClosing, which saves the position and offers the backup.

@@ -105,7 +105,7 @@ Public Class Wnd_MainSub_DataMent
                 Dim dialog_BackUp As New Wnd_BackUp1
                 Call dialog_BackUp.ShowDialog()
             Case 2
-                If SX_Msgbox("データベースの修復を試みます。よろしいですか？", 17, APPNAME) = vbYes Then
+                If SX_Msgbox("データベースの修復を試みます。よろしいですか？", 17, APPNAME) = 64 Then
 
                     Dim dialog_ForceRepire As New Wnd_BackUp5
                     Call dialog_ForceRepire.ShowDialog(Me)
@@ -215,11 +215,9 @@ Public Class Wnd_MainSub_DataMent
     Private Sub RepireMDB()
 
         Dim JE As JRO.JetEngine
-        ' JetEngine is created from its CLSID rather than with New.
-        Dim JE_CLSID = New System.Guid("DE88C160-FF2C-11D1-BB6F-00C04FAE22DA")
         Dim DoesFileLock As Int16
 
-        JE = Activator.CreateInstance(Type.GetTypeFromCLSID(JE_CLSID))
+        JE = New JRO.JetEngine
 
         Dim Path As String
         Path = "LocalBackUp"
@@ -301,7 +299,7 @@ Public Class Wnd_MainSub_DataMent
     ''' hm5Folder must end with a separator and must not be Cfg.DataPath.
     ''' </summary>
     Public Sub hm5tohm6DB(ByVal hm5Folder As String)
-        If SX_Msgbox("Ver5からデータをコンバートします", vbYesNo + vbInformation + vbDefaultButton1, Me.Text) = vbYes Then
+        If SX_Msgbox("Ver5からデータをコンバートします", vbYesNo + vbInformation + vbDefaultButton1, Me.Text) = 64 Then
 
 
             Label1.Text = "ｺﾝﾊﾞｰﾄ中"

@@ -725,7 +725,7 @@ ERR_:
 
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -837,7 +837,7 @@ ERR_:
 
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -1109,7 +1109,6 @@ ERR_:
         myPen.Dispose()
         Font.Dispose()
         FontMincyo.Dispose()
-        MyGraphic.Dispose()
 
         ' Resetting once the last row is drawn lets the preview's own print, or a second run,
         ' start again from page 1.

@@ -282,7 +282,7 @@ ERR_TRAP:
             If Cfg.Monitor2LostStr(8).Length > 0 Then
                 Str2 = Str2 & "(" & RightStr(Cfg.Monitor2LostStr(8), 8) & "基準)"
             End If
-            Me.Label2.Text = "来店予想リスト(" & Str2 & ")"
+            Me.Label2.Text = "失客・未来店者リスト(" & Str2 & ")"
 
 
             ListView1.Columns.Add("最終来店", Cfg.Monitor2LostCLMSize(1), HorizontalAlignment.Right) '1
@@ -1363,7 +1363,6 @@ ERR_TRAP:
         Pn.Dispose()
         fnt.Dispose()
         fntMC.Dispose()
-        g.Dispose()
         ' Reset once all rows are printed, so a later Print or preview starts from the first row.
         If PrnLine >= PrnMax Then
             PrnLine = 0

@@ -161,9 +161,7 @@ Public Class Wnd_Monitor2_New_List
                 End If
             Next
 
-            Call WindowChkCenter(Me)
-
-            Call ListView1_wkupdate()
+            Call WindowChkCenter(Me, 1)
 
             TxtStart = True
             TxtEnd = True
@@ -171,7 +169,7 @@ Public Class Wnd_Monitor2_New_List
 
             Call SetWndTabs(Me)
             Call WindowExitDisable(Me)
-            Call WndButtonInitialize(Me)
+            Call WndButtonInitialize(Me, 1)
             Cursor = System.Windows.Forms.Cursors.Default
 
             Me.KeyPreview = True
@@ -1222,7 +1220,6 @@ Public Class Wnd_Monitor2_New_List
 
             pFont.Dispose()
             pFont2.Dispose()
-            g.Dispose()
 
             ' Resetting after the last page lets the same PrintDocument run again from the top.
             ' The preview dialog relies on this when its print button renders the pages a second

@@ -842,7 +842,7 @@ Public Class Wnd_Monitor2_RepeatStaff_List
             wCells = wWorksheet.cells
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -948,7 +948,7 @@ Public Class Wnd_Monitor2_RepeatStaff_List
 
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -1185,7 +1185,6 @@ Public Class Wnd_Monitor2_RepeatStaff_List
         p1.Dispose()
         font_G.Dispose()
         font_M.Dispose()
-        gr.Dispose()
         ' Once all rows are printed the counters are reset, so another pass, such as printing from
         ' the preview, starts again at the first page.
         If (PrnLine >= PrnMax) Then

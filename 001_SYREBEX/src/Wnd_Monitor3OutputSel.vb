@@ -196,14 +196,6 @@ Public Class Wnd_Monitor3OutputSel
         Call FunctionMenu(4)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call FunctionMenu(5)
-    End Sub
-
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call FunctionMenu(6)
-    End Sub
-
     Private Sub Button99_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button99.Click
         Call FunctionMenu(99)
     End Sub

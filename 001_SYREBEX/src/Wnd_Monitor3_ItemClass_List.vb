@@ -825,7 +825,7 @@ Public Class Wnd_Monitor3_ItemClass_List
 
             Try
                 PB2.Minimum = 0            ' 最小
-                PB2.Maximum = TKSDMLISTDATASize - 1       ' 最大（設定後、PBが表示される）
+                PB2.Maximum = ListView1.Items.Count - 1       ' 最大（設定後、PBが表示される）
                 PB2.Value = 0               'カレント
                 PB2.Visible = True 'プログレスバー 表示
                 Button14.Visible = True
@@ -924,7 +924,7 @@ Public Class Wnd_Monitor3_ItemClass_List
             sr = New StreamWriter(wb, True, System.Text.Encoding.Default)
             Try
                 PB2.Minimum = 0            ' 最小
-                PB2.Maximum = TKSDMLISTDATASize - 1       ' 最大（設定後、PBが表示される）
+                PB2.Maximum = ListView1.Items.Count - 1       ' 最大（設定後、PBが表示される）
                 PB2.Value = 0               'カレント
                 PB2.Visible = True 'プログレスバー 表示
                 Button14.Visible = True
@@ -1145,7 +1145,6 @@ Public Class Wnd_Monitor3_ItemClass_List
         lPen.Dispose()
         wkF.Dispose()
         wkF2.Dispose()
-        g.Dispose()
         ' Resets paging state after the last page so the same document can run again, as when
         ' printing from the preview window. Without it, a second run would start past the end and
         ' print only empty pages.

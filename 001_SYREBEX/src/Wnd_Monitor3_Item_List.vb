@@ -905,7 +905,7 @@ Public Class Wnd_Monitor3_Item_List
             Dim xlG As Object = xlF.cells
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -1028,7 +1028,7 @@ Public Class Wnd_Monitor3_Item_List
 
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -1291,7 +1291,6 @@ Public Class Wnd_Monitor3_Item_List
         shectbrush.Dispose()
         pFont1.Dispose()
         pFont2.Dispose()
-        g.Dispose()
 
         ' Resetting after the last page lets the preview's print button, or a later print, start
         ' again from the first row.

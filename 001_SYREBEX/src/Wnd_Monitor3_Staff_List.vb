@@ -975,7 +975,7 @@ Public Class Wnd_Monitor3_Staff_List
 
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -1095,7 +1095,7 @@ Public Class Wnd_Monitor3_Staff_List
 
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -1348,7 +1348,6 @@ Public Class Wnd_Monitor3_Staff_List
         PN.Dispose()
         PF_GOTHIC.Dispose()
         PF_MINCYO.Dispose()
-        g.Dispose()
         '---
         If PrnLine >= PrnMax Then
             ' Counters go back to zero once all rows are printed. A later print, or a print

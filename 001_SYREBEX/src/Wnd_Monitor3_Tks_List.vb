@@ -192,7 +192,7 @@ Public Class Wnd_Monitor3_Tks_List
             Next
 
             'タイトルバーの宣言
-            WindowChkCenter(Me)
+            WindowChkCenter(Me, 1)
 
             TxtStart = 1
             TxtEnd = 1
@@ -206,7 +206,7 @@ Public Class Wnd_Monitor3_Tks_List
             WindowExitDisable(Me)
 
             'ボタン宣言
-            WndButtonInitialize(Me)
+            WndButtonInitialize(Me, 1)
 
             Me.Cursor = Cursors.Default
 
@@ -1299,7 +1299,6 @@ Public Class Wnd_Monitor3_Tks_List
         P.Dispose()
         MS_Gothic.Dispose()
         MS_Mincho.Dispose()
-        G.Dispose()
 
         If PrnLine >= PrnMax Then
             PrnLine = 0

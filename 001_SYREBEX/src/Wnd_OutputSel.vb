@@ -107,7 +107,7 @@ Public Class Wnd_OutputSel
                 ' The second dialog sets Cfg.WinStr(4) itself ("0" print, "1" preview). This
                 ' dialog closes only when that one returns OK, and stays open after a cancel
                 ' there.
-                If SYREBEX.Wnd_OutputSel2.ShowDialog(Me, Me.Top, Me.Left, _p4) = System.Windows.Forms.DialogResult.OK Then
+                If wndWnd_OutputSel2.ShowDialog(Me, Me.Top, Me.Left, _p4) = System.Windows.Forms.DialogResult.OK Then
 
                     Cfg.YesNo = 0
 

@@ -395,12 +395,12 @@ Partial Public Class Wnd_POS_Regi
                         Catch ex As Exception
                             Tran.Rollback()
                             '失敗した場合　別の番号を取得する
-                            TextBox(1).Text = GetNewDenNum(IndexCode)
+                            DenNum = GetNewDenNum(IndexCode)
                             ID = IndexCode
                         End Try
 
                     Catch ex As Exception
-                        System.Diagnostics.Debugger.Break()
+                        Throw
 
                     End Try
                 Loop
@@ -572,6 +572,7 @@ Partial Public Class Wnd_POS_Regi
             SetNew = 0
 
         Catch ex As Exception
+            MDBWriteWaitEnd()
         End Try
 
         AddNewLbl.Visible = False

@@ -910,7 +910,7 @@ Public Class Wnd_POS_Regi2
         e.HasMorePages = False
 
         RSP_MainPrn(sender, SerialPort1, e.Graphics, e.Graphics.VisibleClipBounds.Width, _
-                    0, ID, U1, U2, U3, SLabel9.Text, SLabel10.Text, SLabel11.Text, SLabel12.Text)
+                    ID, 0, U1, U2, U3, SLabel9.Text, SLabel10.Text, SLabel11.Text, SLabel12.Text)
 
     End Sub
     Private drawFlag As Boolean = False

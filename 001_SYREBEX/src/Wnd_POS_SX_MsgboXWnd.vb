@@ -189,7 +189,7 @@ Public Class Wnd_POS_SX_MsgboXWnd
         Button = CType(Me.Controls("Button" & index.ToString), Button)
     End Function
 
-    Private Sub Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         System.Windows.Forms.Application.DoEvents()
         Dim Index As Integer
         Dim WK As String

@@ -246,7 +246,7 @@ Public Class Wnd_Reserve
             Me.Cursor = Cursors.WaitCursor
             Me.Icon = ProductMode_SetIcon()
             Me.Location = New Point(CInt(Cfg.ReserveWndLeft), CInt(Cfg.ReserveWndTop))
-            Me.Size = New Size(CInt(Cfg.ReserveWndWidth), CInt(Cfg.ReserveWndHeight))
+            If Cfg.ReserveWndWidth > 0 Then Me.Size = New Size(CInt(Cfg.ReserveWndWidth), CInt(Cfg.ReserveWndHeight))
             WindowChkCenter(Me, 1)
 
             TxtStart = 1
@@ -847,7 +847,6 @@ Public Class Wnd_Reserve
         Dim O0 As Integer
         Dim O1 As Integer
         Dim Y0 As Integer
-        Dim Y1 As Integer
         O0 = xe - xi
         PrnHeight = ye - yi
         ' 日付用フォント
@@ -1045,8 +1044,10 @@ Public Class Wnd_Reserve
         g.DrawLine(pen_3, xs, yi, xe - xi, yi)
         g.DrawLine(pen_3, xs, CInt(yi + Y0 / 2), xe - xi, CInt(yi + Y0 / 2))
         ' DataGet reads DaysData, which DrawMap_0_GetOneDay rebuilt above, so the load must come
-        ' after the layout. Setting -1 keeps later repaints from querying again.
+        ' after the layout. Setting -1 keeps later repaints from querying again; it is set before
+        ' DataGet too, because the DoEvents inside DataGet dispatches a nested paint.
         If DataReLoad = 0 Then
+            DataReLoad = -1
             DataGet()
             DataReLoad = -1
         End If

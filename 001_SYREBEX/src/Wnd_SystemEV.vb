@@ -585,7 +585,7 @@ Public Class Wnd_SystemEV
                     If Cfg.DataPath <> TextBox(1).Text Then     'データパスが変更された時
                         RTN = 0
                         If Not LenDir(TextBox(1).Text & "SYREBEX.MDB") Then
-                            If SX_Msgbox("指定された場所にはﾃﾞｰﾀﾍﾞｰｽがありません。" & vbCr & "新しくつくりますか？", 17, APPNAME) = 1 Then
+                            If SX_Msgbox("指定された場所にはﾃﾞｰﾀﾍﾞｰｽがありません。" & vbCr & "新しくつくりますか？", 17, APPNAME) = 64 Then
 
                                 Try
                                     ' DataPath is switched to the new folder only while

@@ -32,7 +32,10 @@ Public Class Wnd_SystemMail
                         With Db.CreateCommand
                             Dim Tran As OleDb.OleDbTransaction
                             Tran = Db.BeginTransaction
-                            .CommandText = "SELECT  FROM [SendMail] WHERE [Status]='1'"
+                            .Transaction = Tran
+                            .CommandText = "UPDATE [SendMail] SET [Status]=?,[Result]=? WHERE [Status]='1'"
+                            .Parameters.AddWithValue("?", "2")
+                            .Parameters.AddWithValue("?", "2")
                             .ExecuteNonQuery()
                             Tran.Commit()
                         End With

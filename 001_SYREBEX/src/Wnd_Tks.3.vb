@@ -252,6 +252,7 @@ Partial Public Class Wnd_Tks
                     End If
 
                 Loop
+                rd.Close()
             Catch ex As Exception
 
             End Try
@@ -392,7 +393,7 @@ Partial Public Class Wnd_Tks
                             ListView1.Items(row).ForeColor = Color.Black
                             For idx = 1 To ListView1.Columns.Count - 1
                                 ListView1.Items(row).SubItems(idx).BackColor = Color.White
-                                ListView1.Items(row).SubItems(idx).BackColor = Color.Black
+                                ListView1.Items(row).SubItems(idx).ForeColor = Color.Black
                             Next
 
                         Case 1 '予約
@@ -418,7 +419,7 @@ Partial Public Class Wnd_Tks
                             ListView1.Items(row).ForeColor = Color.Green
                             For idx = 1 To ListView1.Columns.Count - 1
                                 ListView1.Items(row).SubItems(idx).BackColor = Color.Honeydew
-                                ListView1.Items(row).SubItems(idx).BackColor = Color.Green
+                                ListView1.Items(row).SubItems(idx).ForeColor = Color.Green
                             Next
 
                         Case 2 'メール＆ハガキ
@@ -441,7 +442,7 @@ Partial Public Class Wnd_Tks
                             ListView1.Items(row).ForeColor = Color.DarkGray
                             For idx = 1 To ListView1.Columns.Count - 1
                                 ListView1.Items(row).SubItems(idx).BackColor = Color.WhiteSmoke
-                                ListView1.Items(row).SubItems(idx).BackColor = Color.DarkGray
+                                ListView1.Items(row).SubItems(idx).ForeColor = Color.DarkGray
                             Next
 
                     End Select
@@ -521,7 +522,7 @@ Partial Public Class Wnd_Tks
                 ListView1.Items(row).ForeColor = Color.Black
                 For idx = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(row).SubItems(idx).BackColor = Color.White
-                    ListView1.Items(row).SubItems(idx).BackColor = Color.Black
+                    ListView1.Items(row).SubItems(idx).ForeColor = Color.Black
                 Next
 
                 row = row + 1
@@ -563,7 +564,7 @@ Partial Public Class Wnd_Tks
                 ListView1.Items(row).ForeColor = Color.Black
                 For idx = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(row).SubItems(idx).BackColor = Color.White
-                    ListView1.Items(row).SubItems(idx).BackColor = Color.Black
+                    ListView1.Items(row).SubItems(idx).ForeColor = Color.Black
                 Next
 
 
@@ -597,7 +598,7 @@ Partial Public Class Wnd_Tks
                 ListView1.Items(row).ForeColor = Color.Black
                 For idx = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(row).SubItems(idx).BackColor = Color.White
-                    ListView1.Items(row).SubItems(idx).BackColor = Color.Black
+                    ListView1.Items(row).SubItems(idx).ForeColor = Color.Black
                 Next
 
                 row = row + 1
@@ -625,7 +626,7 @@ Partial Public Class Wnd_Tks
                 ListView1.Items(row).ForeColor = Color.Black
                 For idx = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(row).SubItems(idx).BackColor = Color.White
-                    ListView1.Items(row).SubItems(idx).BackColor = Color.Black
+                    ListView1.Items(row).SubItems(idx).ForeColor = Color.Black
                 Next
 
                 row = row + 1
@@ -647,7 +648,7 @@ Partial Public Class Wnd_Tks
                 ListView1.Items(row).ForeColor = Color.Black
                 For idx = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(row).SubItems(idx).BackColor = Color.White
-                    ListView1.Items(row).SubItems(idx).BackColor = Color.Black
+                    ListView1.Items(row).SubItems(idx).ForeColor = Color.Black
                 Next
                 row = row + 1
 

@@ -320,7 +320,7 @@ Partial Public Class Wnd_Tks
                                     ' EditWndOpen keeps a second reservation edit window from
                                     ' opening while one is already shown.
                                     If EditWndOpen = 0 Then
-                                        Wnd_Reserve_Edit.Show(Me, 1, Idx, SRtrim(Rd("Date")), SRtrim(Rd("Time")), SRtrim(Rd("WorkTime")), SRtrim(Rd("TksCode")), SRtrim(Rd("StaffCode")), SRtrim(Rd("SectionCode")), "", L0)
+                                        Wnd_Reserve_Edit.Show(Me, 1, Idx, SRtrim(Rd("Date")), SRtrim(Rd("Time")), SRtrim(Rd("WorkTime")), SRtrim(Rd("TksCode")), SRtrim(Rd("TksName")), SRtrim(Rd("StaffCode")), "", L0)
                                         EditWndOpen = 1
                                     End If
                                     ' RunWorkerAsync throws while the worker is still busy, so the
@@ -397,8 +397,8 @@ Partial Public Class Wnd_Tks
                 L0 = ListView1.SelectedItems(0).SubItems(9).Text
                 If L0.Length > 0 Then
                     If Val(GetNumStr(L0)) >= 0 Then
-                        ' Only rows whose column 0 is empty carry photo paths.
-                        If L14 = "" Then
+                        ' Only sale rows (column 0 is " ") carry photo paths.
+                        If L14 = " " Then
                             imgPath1 = LV1Data(CInt(Val(L0))).Img1
                             imgPath2 = LV1Data(CInt(Val(L0))).Img2
                             imgPath3 = LV1Data(CInt(Val(L0))).Img3

@@ -72,7 +72,7 @@ Partial Public Class Wnd_Tks
         imgPath2 = ""
         imgPath3 = ""
 
-        Return ShowDialog()
+        Return ShowDialog(Owner)
     End Function
 
 

@@ -461,7 +461,7 @@ Partial Public Class Wnd_TksDMList_List
     End Sub
 
     Private Sub DataView()
-        Dim i As Short
+        Dim i As Integer
 
         Try
             ' The list is hidden while it fills so it does not repaint for every row.

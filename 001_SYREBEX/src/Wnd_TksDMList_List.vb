@@ -39,11 +39,12 @@ Partial Public Class Wnd_TksDMList_List
     Dim TxtEnd As Integer
 
     Dim BunsekiStop As Integer
-    Dim D() As Bas_000Main.TKSDMLISTDATATYPE
+    Const TKSDMLISTCNT As Integer = 100     'Cfg.TksDMListStr の上限
+    Dim D(100000) As Bas_000Main.TKSDMLISTDATATYPE
     Dim DSize As Integer
     Dim DBakSize As Integer
     Dim AddMode As Integer
-    Dim tmpTksDMListStr() As String
+    Dim tmpTksDMListStr(TKSDMLISTCNT) As String
 
     Public Overloads Sub Show(ByVal p2 As Integer)
         Dim i As Integer
@@ -51,8 +52,7 @@ Partial Public Class Wnd_TksDMList_List
         Me.DSize = 0
         If p2 <> 0 Then
             For i = 0 To Bas_000Main.TKSDMLISTDATASize - 1
-                ' D needs room for TKSDMLISTDATASize entries before this runs, or the assignment
-                ' throws. With p2 = 0 nothing is copied and DSize stays 0.
+                ' With p2 = 0 nothing is copied and DSize stays 0.
                 Me.D(Me.DSize) = Bas_000Main.TKSDMLISTDATA(i)
                 Me.DSize = Me.DSize + 1
             Next
@@ -192,7 +192,8 @@ Partial Public Class Wnd_TksDMList_List
 
             'ウィンドウの配置
             Me.Location = New Point(Cfg.TksDMListWndLeft, Cfg.TksDMListWndTop)
-            Me.Size = New Size(Cfg.TksDMListWndWidth, Cfg.TksDMListWndHeight)
+            ' 初回（保存値なし）はデザイナのサイズのまま（幅0で一覧が描けなくなるため）
+            If Cfg.TksDMListWndWidth > 0 And Cfg.TksDMListWndHeight > 0 Then Me.Size = New Size(Cfg.TksDMListWndWidth, Cfg.TksDMListWndHeight)
             '同一ウィンドウがある時スライドする
             For Each P In System.Windows.Forms.Application.OpenForms
                 ' Each open form with the same Name moves this one to 20 px right of and below it.
@@ -213,7 +214,6 @@ Partial Public Class Wnd_TksDMList_List
 
             '各テキストのデフォルト処理
             For i = 0 To TKSDMLISTCNT
-                ' The loop bound is inclusive, so tmpTksDMListStr needs TKSDMLISTCNT + 1 entries.
                 Me.tmpTksDMListStr(i) = Cfg.TksDMListStr(i)
             Next i
 

@@ -660,7 +660,7 @@ Public Class Wnd_TksPointList_List
 
     Private Sub DataView()
 
-        Dim a As Short
+        Dim a As Integer
 
         Try
             ' The list is hidden while it is filled, which avoids a repaint for every added item.
@@ -1105,7 +1105,6 @@ Public Class Wnd_TksPointList_List
         PenBlack.Dispose()
         Font1.Dispose()
         Font2.Dispose()
-        Graphics.Dispose()
         ' After the last page the counters go back to zero, so a later print also starts from the
         ' top.
         If e.HasMorePages = False Then

@@ -415,7 +415,7 @@ Partial Public Class Wnd_TksSearch
     Private Sub RefarenceCursorMove(ByVal MoveKey As Integer)
         If CEditFlag <> 0 Then
             Select Case St
-                Case 3
+                Case 5
                     If Cfg.TksClassSearchCodeMode = 0 Then
                         TextBox(St).Text = TksClass_Search(Me, TextBox(St).Text)
                     End If
@@ -475,6 +475,13 @@ Partial Public Class Wnd_TksSearch
 
         Try
             Select Case Index
+                Case 5
+                    Dim Wnd As New Wnd_TksClassSearch
+                    If Wnd.ShowDialog(Me, 1, "") = System.Windows.Forms.DialogResult.OK Then
+                        TextBox(Index).Text = Cfg.WinStr(2)
+                    End If
+                    TextBox(Index).SelectAll()
+
                 Case 3, 6, 7
 
 

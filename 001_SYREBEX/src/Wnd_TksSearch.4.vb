@@ -369,8 +369,8 @@ Partial Public Class Wnd_TksSearch
     End Sub
 
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
-        ' Box 3 is made current before RefarenceInput, which receives that index.
-        St = 3
+        ' Box 5 (class) is made current before RefarenceInput, which receives that index.
+        St = 5
         TextBox(St).Focus()
 
         Call RefarenceInput(St)

@@ -625,7 +625,7 @@ Public Class Wnd_TksSendMail
                         Case Else
                             Call DataSave_Log(TmpNow, "1", "1", TextBox3.Text, FileName, "", "")
                             Call DataSave_Log(TmpNowB, "1", "2", TextBox3.Text, FileName, "", "")
-                            SX_Msgbox(ID.ToString() & "件の携帯ﾒｰﾙ送信しました", 4, APPNAME)
+                            SX_Msgbox(ID.ToString() & "件のﾒｰﾙ送信しました", 4, APPNAME)
                     End Select
                 Else
                     SX_Msgbox("送信したメールはありません", 4, APPNAME)

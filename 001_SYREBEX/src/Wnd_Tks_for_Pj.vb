@@ -240,6 +240,7 @@ Partial Public Class Wnd_Tks_for_Pj
                     End If
 
                 Loop
+                dr.Close()
 
             Catch ex As Exception
 
@@ -408,7 +409,7 @@ Partial Public Class Wnd_Tks_for_Pj
 
                             For j = 1 To ListView1.Columns.Count - 1
                                 ListView1.Items(i).SubItems(j).BackColor = Color.White
-                                ListView1.Items(i).SubItems(j).BackColor = Color.Black
+                                ListView1.Items(i).SubItems(j).ForeColor = Color.Black
                             Next
                         Case 1  '予約表示
                             ListView1.Items.Add("予約", i)
@@ -439,7 +440,7 @@ Partial Public Class Wnd_Tks_for_Pj
 
                             For j = 1 To ListView1.Columns.Count - 1
                                 ListView1.Items(i).SubItems(j).BackColor = Color.Honeydew
-                                ListView1.Items(i).SubItems(j).BackColor = Color.Green
+                                ListView1.Items(i).SubItems(j).ForeColor = Color.Green
                             Next
 
                         Case 2  'メール送信
@@ -470,7 +471,7 @@ Partial Public Class Wnd_Tks_for_Pj
 
                             For j = 1 To ListView1.Columns.Count - 1
                                 ListView1.Items(i).SubItems(j).BackColor = Color.WhiteSmoke
-                                ListView1.Items(i).SubItems(j).BackColor = Color.DarkGray
+                                ListView1.Items(i).SubItems(j).ForeColor = Color.DarkGray
                             Next
 
                     End Select
@@ -565,7 +566,7 @@ Partial Public Class Wnd_Tks_for_Pj
 
                 For j = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(i).SubItems(j).BackColor = Color.White
-                    ListView1.Items(i).SubItems(j).BackColor = Color.Black
+                    ListView1.Items(i).SubItems(j).ForeColor = Color.Black
                 Next
 
                 i = i + 1
@@ -607,7 +608,7 @@ Partial Public Class Wnd_Tks_for_Pj
 
                 For j = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(i).SubItems(j).BackColor = Color.White
-                    ListView1.Items(i).SubItems(j).BackColor = Color.Black
+                    ListView1.Items(i).SubItems(j).ForeColor = Color.Black
                 Next
 
                 i = i + 1
@@ -642,7 +643,7 @@ Partial Public Class Wnd_Tks_for_Pj
 
                 For j = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(i).SubItems(j).BackColor = Color.White
-                    ListView1.Items(i).SubItems(j).BackColor = Color.Black
+                    ListView1.Items(i).SubItems(j).ForeColor = Color.Black
                 Next
                 i = i + 1
 
@@ -670,7 +671,7 @@ Partial Public Class Wnd_Tks_for_Pj
 
                 For j = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(i).SubItems(j).BackColor = Color.White
-                    ListView1.Items(i).SubItems(j).BackColor = Color.Black
+                    ListView1.Items(i).SubItems(j).ForeColor = Color.Black
                 Next
 
 
@@ -695,7 +696,7 @@ Partial Public Class Wnd_Tks_for_Pj
 
                 For j = 1 To ListView1.Columns.Count - 1
                     ListView1.Items(i).SubItems(j).BackColor = Color.White
-                    ListView1.Items(i).SubItems(j).BackColor = Color.Black
+                    ListView1.Items(i).SubItems(j).ForeColor = Color.Black
                 Next
                 i = i + 1
 

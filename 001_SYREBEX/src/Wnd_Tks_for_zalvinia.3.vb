@@ -309,6 +309,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                     End If
 
                 Loop
+                MyRd1.Close()
 
             Catch EX As System.Exception
 
@@ -481,7 +482,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                             For Cnt2 = 1 To ListView1.Columns.Count - 1
 
                                 ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.White
-                                ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.Black
+                                ListView1.Items(Cnt1).SubItems(Cnt2).ForeColor = Color.Black
 
                             Next Cnt2
                         Case 1
@@ -511,7 +512,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
 
                             For Cnt2 = 1 To ListView1.Columns.Count - 1
                                 ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.Honeydew
-                                ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.Green
+                                ListView1.Items(Cnt1).SubItems(Cnt2).ForeColor = Color.Green
                             Next Cnt2
                         Case 2
                             ListView1.Items.Add("MAIL", Cnt1)
@@ -536,7 +537,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
 
                             For Cnt2 = 1 To ListView1.Columns.Count - 1
                                 ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.WhiteSmoke
-                                ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.DarkGray
+                                ListView1.Items(Cnt1).SubItems(Cnt2).ForeColor = Color.DarkGray
                             Next Cnt2
                     End Select
 
@@ -630,7 +631,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                 For Cnt2 = 1 To ListView1.Columns.Count - 1
 
                     ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.White
-                    ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.Black
+                    ListView1.Items(Cnt1).SubItems(Cnt2).ForeColor = Color.Black
 
                 Next Cnt2
 
@@ -673,7 +674,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                 For Cnt2 = 1 To ListView1.Columns.Count - 1
 
                     ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.White
-                    ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.Black
+                    ListView1.Items(Cnt1).SubItems(Cnt2).ForeColor = Color.Black
 
                 Next Cnt2
 
@@ -707,7 +708,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                 For Cnt2 = 1 To ListView1.Columns.Count - 1
 
                     ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.White
-                    ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.Black
+                    ListView1.Items(Cnt1).SubItems(Cnt2).ForeColor = Color.Black
 
                 Next Cnt2
 
@@ -738,7 +739,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                 For Cnt2 = 1 To ListView1.Columns.Count - 1
 
                     ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.White
-                    ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.Black
+                    ListView1.Items(Cnt1).SubItems(Cnt2).ForeColor = Color.Black
 
                 Next Cnt2
 
@@ -763,7 +764,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                 For Cnt2 = 1 To ListView1.Columns.Count - 1
 
                     ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.White
-                    ListView1.Items(Cnt1).SubItems(Cnt2).BackColor = Color.Black
+                    ListView1.Items(Cnt1).SubItems(Cnt2).ForeColor = Color.Black
 
                 Next Cnt2
 

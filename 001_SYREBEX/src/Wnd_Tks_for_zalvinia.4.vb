@@ -384,7 +384,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                                         Wnd_Reserve_Edit.Show(Me, 1, _
                                                     INC, _
                                                     SRtrim(dtr.Item("Date")), SRtrim(dtr.Item("Time")), SRtrim(dtr.Item("WorkTime")), _
-                                                    SRtrim(dtr.Item("TksCode")), SRtrim(dtr.Item("StaffCode")), SRtrim(dtr.Item("SectionCode")), "", stI)
+                                                    SRtrim(dtr.Item("TksCode")), SRtrim(dtr.Item("TksName")), SRtrim(dtr.Item("StaffCode")), "", stI)
 
                                         EditWndOpen = 1
                                     End If
@@ -475,7 +475,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
 
                 If INC.Length > 0 Then
                     If Val(GetNumStr(INC)) >= 0 Then
-                        If procName = "" Then
+                        If procName = " " Then
                             imgPath1 = LV1Data(Val(INC)).Img1
                             imgPath2 = LV1Data(Val(INC)).Img2
                             imgPath3 = LV1Data(Val(INC)).Img3

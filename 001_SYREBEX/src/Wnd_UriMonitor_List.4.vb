@@ -76,9 +76,7 @@ Partial Public Class Wnd_UriMonitor_List
             Dim k As Integer
             Try
                 PB2.Minimum = 0
-                ' The bar's range comes from TKSDMLISTDATASize, not the row count, so each
-                ' increment checks Maximum first.
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True
@@ -208,7 +206,7 @@ Partial Public Class Wnd_UriMonitor_List
             StrStream = New StreamWriter(FileName, True, Encoding.Default)
             Try
                 PB2.Minimum = 0
-                PB2.Maximum = TKSDMLISTDATASize - 1
+                PB2.Maximum = ListView1.Items.Count - 1
                 PB2.Value = 0
                 PB2.Visible = True
                 Button14.Visible = True

@@ -268,7 +268,6 @@ PrintEND:
         pen1.Dispose()
         PrnFont1.Dispose()
         PrnFont2.Dispose()
-        p.Dispose()
 
         ' Reset the paging state after the last page so the next print job starts from row 0, page
         ' 1 and the first column slice.

@@ -17,15 +17,15 @@ Partial Public Class Wnd_UriMonitor_List
     ''' <summary>
     ''' Copy of Cfg.UriMonitorStr entries 0 to 30, taken when the window loads.
     ''' </summary>
-    Private mstr() As String
+    Private mstr(30) As String
     ''' <summary>
     ''' These four arrays run in parallel by index, from 0 to ItemClassListSize - 1. After
     ''' Data_Init, the last used entry is the "**" total marker.
     ''' </summary>
-    Private ItemClassList() As String
-    Private ItemClassRaiten() As Double
-    Private ItemClassTotal() As Double          '売上金額
-    Private ItemClassNinzu() As Double          '人数
+    Private ItemClassList(1000) As String
+    Private ItemClassRaiten(1000) As Double
+    Private ItemClassTotal(1000) As Double          '売上金額
+    Private ItemClassNinzu(1000) As Double          '人数
 
     ''' <summary>
     ''' Includes the "**" marker entry, so it is one more than the number of classes read.
@@ -45,6 +45,45 @@ Partial Public Class Wnd_UriMonitor_List
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
+
+    Private Sub Wnd_UriMonitor_List_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Call MemSize()
+    End Sub
+    Private Sub MemSize()
+        '**********************************************************************************
+        '   機能：ウインドウの位置・サイズと列幅を保存（列幅はモード別の配列へ）
+        '**********************************************************************************
+        Dim i As Integer
+        Dim W() As Integer
+        Try
+            If Me.WindowState = FormWindowState.Normal Then
+                Cfg.UriMonitorTop = Me.Top
+                Cfg.UriMonitorLeft = Me.Left
+                Cfg.UriMonitorWidth = Me.Width
+                Cfg.UriMonitorHeight = Me.Height
+
+                Select Case (Mode)
+                    Case 1, 3
+                        W = Cfg.UriMonitorCLMSize1
+                    Case 2, 4
+                        W = Cfg.UriMonitorCLMSize2
+                    Case 5
+                        W = Cfg.UriMonitorCLMSize3
+                    Case 6
+                        W = Cfg.UriMonitorCLMSize4
+                    Case 7
+                        W = Cfg.UriMonitorCLMSize5
+                    Case Else
+                        Exit Sub
+                End Select
+                For i = 1 To Me.ListView1.Columns.Count - 1
+                    If i > UBound(W) Then Exit For
+                    W(i) = Me.ListView1.Columns(i).Width
+                Next
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Enter and F7 both call FunctionMenu(1), the same as Button1. F1 matches Button7. F6 calls

@@ -142,7 +142,7 @@ Public Class Wnd_UriSearch_Select
             Me.Icon = ProductMode_SetIcon()
 
             Me.Location = New System.Drawing.Point(CInt(Cfg.UriSearchLeft), CInt(Cfg.UriSearchTop))
-            Me.Size = New System.Drawing.Size(CInt(Cfg.UriSearchWidth), CInt(Cfg.UriSearchHeight))
+            If Cfg.UriSearchWidth > 0 Then Me.Size = New System.Drawing.Size(CInt(Cfg.UriSearchWidth), CInt(Cfg.UriSearchHeight))
 
             For Each fm In System.Windows.Forms.Application.OpenForms
                 '自分自身なら無視

@@ -22,7 +22,7 @@ Partial Class Wnd_ZipCodeSelect
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_Backup2Select))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_ZipCodeSelect))
         Me.Button2 = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.FLbl1 = New System.Windows.Forms.Label()
@@ -513,7 +513,7 @@ Partial Class Wnd_ZipCodeSelect
         Me.TextBox1.Size = New System.Drawing.Size(18, 19)
         Me.TextBox1.TabIndex = 52
         '
-        'Wnd_Backup2Select
+        'Wnd_ZipCodeSelect
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -556,7 +556,7 @@ Partial Class Wnd_ZipCodeSelect
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "Wnd_Backup2Select"
+        Me.Name = "Wnd_ZipCodeSelect"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "郵便番号の検索"
         Me.ResumeLayout(False)

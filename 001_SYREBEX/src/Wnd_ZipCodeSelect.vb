@@ -308,6 +308,39 @@ Public Class Wnd_ZipCodeSelect
     End Sub
 
 
+    Private Sub Data_View()
+        ''-----------------------------------------------------------------------
+        ''   機能      :一覧の表示
+        ''   返り値    :なし
+        ''   機能説明  :Pt行目から15行を表示し、St行目を選択色にする
+        ''   備考      :
+        ''-----------------------------------------------------------------------
+        Dim i As Integer
+
+        For i = 1 To 15
+            If Pt + i - 1 < _ZipCode_Size Then
+                FLbl(i).Text = _ZipCode(Pt + i - 1).PostCode
+                NLbl(i).Text = _ZipCode(Pt + i - 1).Addr1
+            Else
+                FLbl(i).Text = ""
+                NLbl(i).Text = ""
+            End If
+            '   選択行の色
+            If i - 1 = St Then
+                FLbl(i).ForeColor = Color.Aqua
+                FLbl(i).BackColor = Color.Black
+                NLbl(i).ForeColor = Color.Aqua
+                NLbl(i).BackColor = Color.Black
+            Else
+                FLbl(i).ForeColor = Color.SeaGreen
+                FLbl(i).BackColor = Color.White
+                NLbl(i).ForeColor = Color.SeaGreen
+                NLbl(i).BackColor = Color.White
+            End If
+        Next
+
+    End Sub
+
     ''' <summary>
     ''' The lookup is by control name, so renaming any FLbl or NLbl label in the designer breaks it.
     ''' </summary>

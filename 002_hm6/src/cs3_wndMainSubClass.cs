@@ -451,6 +451,7 @@ namespace hm6
 			, SUB1
 			, SUB2
 			, SUB3
+			, NEW = MAIN1 //(新)の行
 		}
 		#endregion
 

@@ -103,6 +103,7 @@ namespace hm6
         void bkw_DoWork(object sender, DoWorkEventArgs e)
         {
             BackgroundWorker worker = sender as BackgroundWorker;
+            num = -1; //成功（num = 0）するまではダウンロード失敗
 
 
             //インターネット接続可能の確認

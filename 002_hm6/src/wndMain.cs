@@ -7,10 +7,7 @@ using System.Text;
 using System.Management;
 using System.Windows.Forms;
 using System.Diagnostics;
-using _110_VB6Modules;
 using System.IO;
-using renmevex;
-using database;
 using _900VB6LIKEMODULES;
 namespace hm6
 {
@@ -109,7 +106,7 @@ namespace hm6
         private void FormShown(Object sender, EventArgs e)
         {
 
-            string str = Application.StartupPath + @"\SYREBEX.exe";
+            string str = Path.Combine(Application.StartupPath, "SYREBEX.exe");
             if (v6.lenDir(str))
             {
                 Process.Start(str);

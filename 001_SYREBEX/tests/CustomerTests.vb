@@ -1,0 +1,243 @@
+' 顧客マスタ（Wnd_Tks）と顧客リスト（Wnd_TksDMList_List）：登録・修正・移動・削除・履歴・一覧・一括変更
+' 画面は本物を開き、非公開の FunctionMenu などを呼ぶ。出たメッセージボックスは文言を記録して閉じる。
+Imports System.Reflection
+
+Public Class CustomerTests
+
+    Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private Shared Msgs As New List(Of String)
+    Private Shared YesToAll As Boolean          'True=はい（1番目のボタン）で閉じる
+    Private Shared OnDialog As Action(Of Form)  'モーダル画面が開いたら一度だけ呼ぶ
+    Private Shared WithEvents Closer As Timer
+
+    Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
+        Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
+    End Function
+
+    Private Shared Function Box(ByVal F As Form, ByVal Name As String) As Control
+        Return F.Controls(Name)
+    End Function
+
+    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
+        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf F Is Wnd_SX_MsgboXWnd Then
+                Msgs.Add(SXMGX.Msg)
+                If YesToAll Then SXMGX.YesNo = 0
+                F.Close()
+            ElseIf F.Modal AndAlso OnDialog IsNot Nothing Then
+                Dim A As Action(Of Form) = OnDialog
+                OnDialog = Nothing
+                ' タイマーの外で動かす（中でメッセージボックスが出ても閉じられるように）
+                F.BeginInvoke(A, F)
+            End If
+        Next
+    End Sub
+
+    ' 新しいデータベースと設定
+    Private Shared Sub NewDb()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        Msgs.Clear()
+        YesToAll = False
+        OnDialog = Nothing
+        ' タイマーは画面を開くスレッドで作る
+        If Closer IsNot Nothing Then Closer.Dispose()
+        Closer = New Timer With {.Interval = 50}
+        Closer.Start()
+    End Sub
+
+    Private Shared Function Sql(ByVal Q As String, ParamArray P() As String) As Object
+        Dim Cmd = Db.CreateCommand()
+        Cmd.CommandText = Q
+        For Each V As String In P
+            Cmd.Parameters.AddWithValue("?", V)
+        Next
+        If Q.StartsWith("SELECT") Then Return Cmd.ExecuteScalar()
+        Return Cmd.ExecuteNonQuery()
+    End Function
+
+    Private Shared Function Open(ByVal Mode As Integer, ByVal Index As String) As Wnd_Tks
+        Dim W As New Wnd_Tks
+        W.Show(Mode, Index, "", "", "")
+        Application.DoEvents()
+        Return W
+    End Function
+
+    ' 新しい顧客を入力して登録 → 開き直すと同じ内容、修正も保存される
+    <Fact>
+    Public Sub NewCustomerSavedOpenedAndEdited()
+        NewDb()
+        Dim W As Wnd_Tks = Open(0, "")
+        Assert.Equal("1", Box(W, "TextBox1").Text)
+        Box(W, "TextBox3").Text = "山田 花子"
+        Box(W, "TextBox9").Text = "03-1234-5678"
+        Box(W, "Bikou1").Text = "一行目" & vbCrLf & "二行目"
+        Run(W, "FunctionMenu", 7)
+        Assert.Empty(Msgs)
+        Assert.Equal("0312345678", Sql("SELECT [Tel_NumOnly] FROM [Tks] WHERE [Code]=?", "1"))
+        Assert.Equal("00000001", Sql("SELECT [CODEINDEX] FROM [Tks] WHERE [Code]=?", "1"))
+        Dim Idx As String = Sql("SELECT [Index] FROM [Tks] WHERE [Code]=?", "1")
+        W.Close()
+
+        Dim W2 As Wnd_Tks = Open(1, Idx)
+        Assert.Equal("山田 花子", Box(W2, "TextBox3").Text)
+        Assert.Equal("一行目" & vbCrLf & "二行目", Box(W2, "Bikou1").Text)
+        Box(W2, "TextBox7").Text = "東京都"
+        Run(W2, "FunctionMenu", 7)
+        W2.Close()
+        Assert.Equal("東京都", Sql("SELECT [Addr1] FROM [Tks] WHERE [Code]=?", "1"))
+        Assert.Equal(1, Sql("SELECT COUNT(*) FROM [Tks]"))
+    End Sub
+
+    ' 検索画面からの新規（ShowDialog 3）は登録したコードを WinStr(2) に残して OK で閉じる
+    <Fact>
+    Public Sub NewFromSearchReturnsCode()
+        NewDb()
+        OnDialog = Sub(F As Form)
+                       Box(F, "TextBox3").Text = "佐藤"
+                       Run(F, "FunctionMenu", 7)
+                   End Sub
+        Dim W As New Wnd_Tks
+        Assert.Equal(DialogResult.OK, CType(W.ShowDialog(Nothing, 3, ""), DialogResult))
+        Assert.Equal("1", Cfg.WinStr(2))
+        Assert.Equal("佐藤", Sql("SELECT [Name] FROM [Tks] WHERE [Code]=?", "1"))
+    End Sub
+
+    ' 名前が空、コードが他の顧客と同じなら登録しない
+    <Fact>
+    Public Sub SaveRefusesEmptyNameAndDuplicateCode()
+        NewDb()
+        Dim W As Wnd_Tks = Open(0, "")
+        Run(W, "FunctionMenu", 7)
+        Assert.Contains(Msgs, Function(M) M.Contains("名前が入力されていません"))
+        Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Tks]"))
+        Box(W, "TextBox3").Text = "A"
+        Run(W, "FunctionMenu", 7)
+        W.Close()
+
+        Msgs.Clear()
+        Dim W2 As Wnd_Tks = Open(0, "")
+        Box(W2, "TextBox1").Text = "1"
+        Box(W2, "TextBox3").Text = "B"
+        Assert.Equal(-1, Run(W2, "Data_SaveChk", 1))
+        Assert.Contains(Msgs, Function(M) M.Contains("顧客コードが重複しています"))
+        Assert.Equal(1, Sql("SELECT COUNT(*) FROM [Tks]"))
+        W2.Close()
+    End Sub
+
+    ' 3 件を登録して先頭・次・最後・前へ移動し、表示中の顧客を削除すると次の顧客へ
+    <Fact>
+    Public Sub BrowseAndDelete()
+        NewDb()
+        Dim W As Wnd_Tks = Open(0, "")
+        For Each N As String In {"A", "B", "C"}
+            Box(W, "TextBox3").Text = N
+            Run(W, "FunctionMenu", 7)
+            Run(W, "FunctionMenu", 6)
+        Next
+        Run(W, "FunctionMenu", 10)
+        Assert.Equal("A", Box(W, "TextBox3").Text)
+        Run(W, "FunctionMenu", 12)
+        Assert.Equal("B", Box(W, "TextBox3").Text)
+        Run(W, "FunctionMenu", 13)
+        Assert.Equal("C", Box(W, "TextBox3").Text)
+        Run(W, "FunctionMenu", 11)
+        Assert.Equal("B", Box(W, "TextBox3").Text)
+
+        YesToAll = True
+        Run(W, "FunctionMenu", 3)
+        Assert.Equal("C", Box(W, "TextBox3").Text)
+        Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Tks] WHERE [Name]=?", "B"))
+        Assert.Equal(2, Sql("SELECT COUNT(*) FROM [Tks]"))
+        W.Close()
+    End Sub
+
+    ' 履歴：その顧客の売上明細・予約・送信メールが種類ごとに並び、メールは表示画面から削除できる
+    <Fact>
+    Public Sub HistoryShowsSalesReservationsAndMail()
+        NewDb()
+        Sql("INSERT INTO [Tks] ([Index],[Code],[Name],[CODEINDEX]) VALUES (?,?,?,?)", "00000001", "7", "田中", "00000007")
+        Sql("INSERT INTO [Uri_Main] ([Index],[Code],[Date],[TksCode],[StaffCode],[Total]) VALUES (?,?,?,?,?,?)", "00000001", "000123", "2026/12/01", "7", "", "3280")
+        Sql("INSERT INTO [Uri_Sub] ([Index],[ItemName],[Suryo]) VALUES (?,?,?)", "0000000100000000", "Cut", "1")
+        Sql("INSERT INTO [Reserve] ([Index],[Date],[Time],[WorkTime],[TksCode]) VALUES (?,?,?,?,?)", "R1", "2099/01/05", "10:00", "11:00", "7")
+        Sql("INSERT INTO [SendMail] ([Index],[Code],[Subject],[Flag],[Status],[Result]) VALUES (?,?,?,?,?,?)", "20261202093000000001", "7", "ご案内", "1", "0", "1")
+        Dim W As Wnd_Tks = Open(1, "00000001")
+        Dim LV As ListView = Box(W, "ListView1")
+        Dim Kinds As List(Of String) = LV.Items.Cast(Of ListViewItem).Select(Function(I) I.Text).ToList()
+        Assert.Equal({" ", "MAIL", "予約"}, Kinds.Take(3).ToArray())
+        Assert.Contains("Cut", LV.Items(0).SubItems(5).Text)
+
+        ' メールの行をダブルクリック → 表示画面で F3:削除 → 履歴から消える
+        LV.Items(1).Selected = True
+        YesToAll = True
+        OnDialog = Sub(F As Form) Run(F, "FunctionMenu", 3)
+        Run(W, "ListView1_DoubleClick", LV, EventArgs.Empty)
+        Assert.Equal(0, Sql("SELECT COUNT(*) FROM [SendMail]"))
+        W.Close()
+    End Sub
+
+    ' 顧客リスト：条件なしで全顧客が並び、一括変更の画面で選んだ値が選択した顧客に書かれる
+    <Fact>
+    Public Sub ListShowsCustomersAndBulkChange()
+        NewDb()
+        For I As Integer = 1 To 2
+            Sql("INSERT INTO [Tks] ([Index],[Code],[Name],[Resign],[Sex],[DMResign],[CODEINDEX]) VALUES (?,?,?,?,?,?,?)",
+                I.ToString("00000000"), I.ToString, "客" & I, "1", "1", "1", I.ToString("00000000"))
+        Next
+        For I As Integer = 0 To 100
+            Cfg.TksDMListStr(I) = ""
+        Next
+        Dim L As New Wnd_TksDMList_List
+        L.Show(0)
+        Dim LV As ListView = Box(L, "ListView1")
+        Dim T As Date = Now.AddSeconds(20)
+        Do While LV.Items.Count < 2 And Now < T
+            Application.DoEvents()
+        Loop
+        Assert.Equal(2, LV.Items.Count)
+
+        LV.Items(0).Selected = True
+        YesToAll = True
+        OnDialog = Sub(F As Form)
+                       Box(F, "TextBox1").Text = "2"
+                       Box(F, "TextBox6").Text = "2"
+                       Run(F, "FunctionMenu", 1)
+                   End Sub
+        Run(L, "FunctionMenu", 9)
+        Dim Code As String = LV.Items(0).SubItems(1).Text
+        Assert.Equal("2", Sql("SELECT [Sex] FROM [Tks] WHERE [Code]=?", Code))
+        Assert.Equal("2", Sql("SELECT [DMResign] FROM [Tks] WHERE [Code]=?", Code))
+        Assert.Equal("1", Sql("SELECT [Sex] FROM [Tks] WHERE [Code]<>?", Code))
+        L.Close()
+    End Sub
+
+    ' 施術イメージに描いて保存すると同じ jpg に残る
+    <Fact>
+    Public Sub ImageEditDrawsIntoJpg()
+        NewDb()
+        Dim F As String = Cfg.DataPath & "DefImg1.jpg"
+        Using B As New Bitmap(200, 200)
+            Using G As Graphics = Graphics.FromImage(B)
+                G.Clear(Color.White)
+            End Using
+            B.Save(F, Imaging.ImageFormat.Jpeg)
+        End Using
+        Cfg.UriImgColor = 0
+        Cfg.UriImgPen = 0
+        Cfg.UriImgWide = 3
+        OnDialog = Sub(D As Form)
+                       Run(D, "DrawLine", New Point(10, 100), New Point(190, 100))
+                       Run(D, "FunctionMenu", 7)
+                   End Sub
+        Dim W As New Wnd_UriImageEdit
+        Assert.Equal(DialogResult.OK, W.ShowDialog(Nothing, 1, F))
+        Using B As New Bitmap(F)
+            Assert.True(B.GetPixel(100, 100).R < 100)
+            Assert.True(B.GetPixel(100, 20).R > 200)
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,224 @@
+' プリンタと装置の設定（Wnd_OutputPrnSetting_*）、タックシール（Wnd_OutputPrnSeal）、バーコードラベル、起動時の装置テスト
+' 設定画面は本物を開いて非公開の FunctionMenu を呼び、登録した値で印刷側の PrintPage を 100dpi のビットマップ
+' （1/100 インチ＝1 ピクセル、1mm ≒ 3.94 ピクセル）に描かせて位置を見る。メッセージボックスは文言を記録して閉じる。
+Imports System.Drawing.Printing
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Text
+
+<Collection("Database")>
+Public Class PrinterSettingTests
+
+    Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private Shared Msgs As New List(Of String)
+    Private Shared Dialogs As New Queue(Of Action(Of Form))  'モーダル画面が開くたびに先頭を一度呼ぶ
+    Private Shared WithEvents Closer As Timer
+
+    Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
+        Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
+    End Function
+
+    Private Shared Sub SetField(ByVal O As Object, ByVal Name As String, ByVal V As Object)
+        O.GetType().GetField(Name, NP).SetValue(O, V)
+    End Sub
+
+    Private Shared Function GetField(ByVal O As Object, ByVal Name As String) As Object
+        Return O.GetType().GetField(Name, NP).GetValue(O)
+    End Function
+
+    ' 画面を開いて欄に書く（"TextBox3" → "2" など）
+    Private Shared Function Open(ByVal F As Form, ParamArray Values() As String) As Form
+        F.Show()
+        Application.DoEvents()
+        For i As Integer = 0 To Values.Length - 1 Step 2
+            F.Controls(Values(i)).Text = Values(i + 1)
+        Next
+        Return F
+    End Function
+
+    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
+        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf F Is Wnd_SX_MsgboXWnd Then
+                Msgs.Add(SXMGX.Msg)
+                SXMGX.YesNo = 0                     'はい（1番目のボタン）で閉じる
+                F.Close()
+            ElseIf F.Modal AndAlso F.Visible AndAlso F.Tag Is Nothing AndAlso Dialogs.Count > 0 Then
+                F.Tag = "done"
+                Dim A As Action(Of Form) = Dialogs.Dequeue()
+                F.BeginInvoke(Sub() A(F))
+            End If
+        Next
+    End Sub
+
+    Private Shared Sub NewDb()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        Msgs.Clear()
+        Dialogs.Clear()
+        If Closer Is Nothing Then
+            Closer = New Timer With {.Interval = 50}
+            Closer.Start()
+        End If
+    End Sub
+
+    Private Shared Sub AddTks(ByVal Index As String, ByVal Code As String, ByVal Name As String)
+        Dim Cmd = Db.CreateCommand()
+        Cmd.CommandText = "INSERT INTO [Tks] ([Index],[Code],[Name],[Keisyo],[Post],[Addr1],[Addr2]) VALUES (?,?,?,?,?,?,?)"
+        For Each V As String In {Index, Code, Name, "様", "100-0001", "Chiyoda 1-1", "Room 2"}
+            Cmd.Parameters.AddWithValue("?", V)
+        Next
+        Cmd.ExecuteNonQuery()
+    End Sub
+
+    ' 紙 W x H（1/100 インチ）のビットマップに Obj の PrintPage を描かせる
+    Private Shared Function PrintPage(ByVal Obj As Object, ByVal W As Integer, ByVal H As Integer, Optional ByRef More As Boolean = False) As Bitmap
+        Dim Bmp As New Bitmap(W, H)
+        Bmp.SetResolution(100, 100)
+        Dim G As Graphics = Graphics.FromImage(Bmp)
+        G.Clear(Color.White)
+        Dim E As New PrintPageEventArgs(G, New Rectangle(0, 0, W, H), New Rectangle(0, 0, W, H), New PageSettings)
+        Run(Obj, "PrintDocument1_PrintPage", GetField(Obj, "_PrintDocument1"), E)
+        More = E.HasMorePages
+        Return Bmp
+    End Function
+
+    ' 範囲に黒っぽい点があるか
+    Private Shared Function Ink(ByVal B As Bitmap, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Boolean
+        For X As Integer = X1 To X2
+            For Y As Integer = Y1 To Y2
+                If B.GetPixel(X, Y).R < 128 Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
+    ' 一般帳票：登録した１頁の行数（2）で５件の一覧表（保有ポイント一覧）が次の頁に続く。負の行数は受け付けない。
+    <Fact>
+    Public Sub PublicSettingCutsListPages()
+        NewDb()
+        Dim W As Form = Open(New Wnd_OutputPrnSetting_Pub, "TextBox3", "-1")
+        Run(W, "FunctionMenu", 1)
+        Assert.Contains("１頁の行数は 0以上で設定してください。", Msgs)
+        Assert.Equal(0.0F, Cfg.PrnPublicLineMax)
+
+        W.Controls("TextBox3").Text = "2"
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal(2.0F, Cfg.PrnPublicLineMax)
+
+        For i As Integer = 0 To 4
+            TKSDMLISTDATA(i).Code = (i + 1).ToString
+            TKSDMLISTDATA(i).Name = "Customer " & i
+        Next
+        Dim L As New Wnd_TksPointList_List
+        SetField(L, "PrnLine", 0)
+        SetField(L, "PrnMax", 5)
+        Dim More As Boolean
+        PrintPage(L, 827, 1169, More)
+        Assert.True(More)                                       '標準（60行）なら５件は１頁に入る
+    End Sub
+
+    ' はがき宛名：フォントの選択画面で選んだフォントと向きを登録すると、顧客リストが待つ設定済みの印（PrnHagakiSetting）が立つ。
+    <Fact>
+    Public Sub HagakiSettingTakesPickedFont()
+        NewDb()
+        Dim Picked As String = ""
+        Dim W As Form = Open(New Wnd_OutputPrnSetting_Hagaki, "TextBox1", "3")
+        Run(W, "FunctionMenu", 1)
+        Assert.Contains("用紙の向きは 1または2 で設定してください。", Msgs)
+        Assert.Equal(0, Cfg.PrnHagakiSetting)
+
+        Dialogs.Enqueue(Sub(F)
+                            Dim LB As ListBox = F.Controls("ListBox1")
+                            Dim Until As Date = Now.AddSeconds(10)
+                            Do While LB.Items.Count = 0 And Now < Until          '一覧はタイマーで読み込まれる
+                                Application.DoEvents()
+                            Loop
+                            LB.SelectedIndex = LB.Items.Count - 1
+                            Picked = LB.SelectedItem
+                            CType(F.Controls("Button1"), Button).PerformClick()
+                        End Sub)
+        Run(W, "FunctionMenu", 5)
+        Assert.Equal(Picked, W.Controls("FontLbl").Text)
+        W.Controls("TextBox1").Text = "2"
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal(Picked, Cfg.PrnHagakifont)
+        Assert.Equal(2, Cfg.PrnHagakiPort)
+        Assert.Equal(1, Cfg.PrnHagakiSetting)
+    End Sub
+
+    ' タックシール：登録した割付け（3列×7段、余白 10mm）と１件２枚で、２人分が４枚のシールに並ぶ。
+    <Fact>
+    Public Sub SealLabelsFollowSealSetting()
+        NewDb()
+        AddTks("00000001", "1", "Yamada Taro")
+        AddTks("00000002", "2", "Suzuki Hanako")
+        Dim W As Form = Open(New Wnd_OutputPrnSetting_Seal, "TextBox4", "10", "TextBox5", "10", "TextBox6", "3", "TextBox7", "7", "TextBox11", "2")
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal(1, Cfg.PrnSealSetting)
+
+        Dim S As New Wnd_OutputPrnSeal
+        SetField(S, "SealCode", "0000000100000002")
+        Run(S, "Data_Get")
+        Dim More As Boolean
+        Dim B As Bitmap = PrintPage(S, 827, 1169, More)
+
+        ' シールは 63.3mm × 39.6mm、中身は内側 3mm から
+        Assert.True(Ink(B, 51, 51, 290, 190))                   '１列目１段（Yamada）
+        Assert.True(Ink(B, 550, 51, 790, 190))                  '３列目１段（Suzuki、１枚目）
+        Assert.True(Ink(B, 51, 207, 290, 340))                  '１列目２段（Suzuki、２枚目）
+        Assert.False(Ink(B, 300, 200, 826, 1168))               '５枚目からは空き
+        Assert.False(More)
+    End Sub
+
+    ' 顧客バーコード：コードの範囲の顧客が 1＋コード8桁＋000＋ﾁｪｯｸﾃﾞｼﾞｯﾄ の JAN になり、44面ラベルに名前とともに並ぶ。
+    <Fact>
+    Public Sub CustomerBarcodeLabels()
+        NewDb()
+        AddTks("00000001", "5", "Yamada Taro")
+        AddTks("00000002", "6", "Suzuki Hanako")
+        AddTks("00000003", "70", "Sato Jiro")
+        Dim W As Form = Open(New Wnd_OutputPrnSetting_Bar1, "TextBox1", "5", "TextBox2", "6", "TextBox6", "1")
+        CType(GetField(W, "_PrintDocument1"), PrintDocument).PrintController = New PreviewPrintController
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal(1, Cfg.PrnBarNamePrnMode)
+        Assert.Equal({"1000000050004", "1000000060003"}, CType(GetField(W, "PrnCode"), List(Of String)).ToArray)
+
+        SetField(W, "PrnPos", 0)
+        Dim B As Bitmap = PrintPage(W, 827, 1169)
+        ' ラベルは 48.3mm × 25.4mm、左上 8.4mm・8.8mm から。バーは 4mm 右・7mm 下から 11mm
+        Assert.True(Ink(B, 34, 40, 200, 58))                    '名前
+        Assert.False(Ink(B, 34, 64, 48, 100))                   'バーの左は空き
+        Assert.True(Ink(B, 49, 64, 52, 100))                    '左のガードバー
+        Assert.True(Ink(B, 224, 64, 380, 100))                  '２枚目のバー
+        Assert.False(Ink(B, 400, 0, 826, 1168))                 '３枚目からは空き
+    End Sub
+
+    ' 起動時の装置テスト：レシートプリンタの設定（接続 4：IP）で試し印刷がこの機械の受け口に届く。
+    <Fact>
+    Public Sub DeviceTestPrintsTestReceipt()
+        NewDb()
+        Dim L As New TcpListener(IPAddress.Loopback, 0)
+        L.Start()
+        Dim Port As String = CType(L.LocalEndpoint, IPEndPoint).Port.ToString
+        Dim W As Form = Open(New Wnd_OutputPrnSetting_Res1, "TextBox1", "1", "TextBox3", "4", "TextBox10", "127.0.0.1", "TextBox11", Port, "TextBox22", "Thank you")
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal(4, Cfg.ResheetPrn_Connect)
+
+        Dim T As New Wnd_Main_PrnTest
+        Run(T, "Button5_Click", T, EventArgs.Empty)
+        Dim Got As New MemoryStream
+        Using C As TcpClient = L.AcceptTcpClient()
+            C.GetStream().CopyTo(Got)
+        End Using
+        L.Stop()
+        Dim S As String = Encoding.GetEncoding("Shift_JIS").GetString(Got.ToArray)
+        Assert.Contains("テスト印刷", S)
+        Assert.Contains("Thank you", S)
+        Assert.Empty(Msgs)
+    End Sub
+
+End Class

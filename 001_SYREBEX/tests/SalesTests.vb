@@ -1,0 +1,316 @@
+' 売上伝票（Wnd_Uri）・伝票検索・POS レジ（Wnd_POS_Regi）・予約（Wnd_Reserve_Edit／一覧／表示設定）
+' 画面は本物を開き、非公開の FunctionMenu などを呼ぶ。出たメッセージボックスは文言を記録して閉じる。
+Imports System.Reflection
+
+Public Class SalesTests
+
+    Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private Shared Msgs As New List(Of String)
+    Private Shared YesToAll As Boolean          'True=はい（1番目のボタン）で閉じる
+    Private Shared Dialogs As New Queue(Of Func(Of Form, Boolean))  'モーダル画面が開いたら先頭を True を返すまで呼ぶ
+    Private Shared WithEvents Closer As Timer
+
+    Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
+        Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
+    End Function
+
+    Private Shared Function Box(ByVal F As Form, ByVal Name As String) As Control
+        Return F.Controls(Name)
+    End Function
+
+    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
+        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf F Is Wnd_SX_MsgboXWnd OrElse TypeOf F Is Wnd_POS_SX_MsgboXWnd Then
+                Msgs.Add(SXMGX.Msg)
+                If YesToAll Then SXMGX.YesNo = 0
+                F.Close()
+            ElseIf F.Modal AndAlso F.Visible AndAlso F.Tag Is Nothing AndAlso Dialogs.Count > 0 Then
+                F.Tag = "busy"
+                If Dialogs.Peek()(F) Then
+                    Dialogs.Dequeue()
+                Else
+                    F.Tag = Nothing
+                End If
+            End If
+        Next
+    End Sub
+
+    ' 新しいデータベースと設定、顧客1・担当1・商品（1:外税1000 2:内税1100 3:非課税500 4:税抜10%引 5:税込10%引 6:100P=100円）
+    Private Shared Sub NewDb()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        Msgs.Clear()
+        YesToAll = False
+        Dialogs.Clear()
+        If Closer Is Nothing Then
+            Closer = New Timer With {.Interval = 50}
+            Closer.Start()
+        End If
+        Sql("INSERT INTO [Tks]([Index],[Code],[Name],[Kana],[Point]) VALUES ('00000001','1','山田','ﾔﾏﾀﾞ','0')")
+        Sql("INSERT INTO [Staff]([Index],[Code],[Name],[SectionCode]) VALUES ('00000001','1','佐藤','1')")
+        Dim Items()() As String = {
+            New String() {"1", "カット", "1", "1", "1", "1000", "", "", "", ""},
+            New String() {"2", "シャンプー", "1", "2", "1", "1100", "", "", "", ""},
+            New String() {"3", "券", "1", "3", "2", "500", "", "", "", ""},
+            New String() {"4", "割引別", "2", "", "", "", "1", "10", "", ""},
+            New String() {"5", "割引込", "2", "", "", "", "2", "10", "", ""},
+            New String() {"6", "P利用", "3", "", "", "", "", "", "100", "100"}}
+        For Each I As String() In Items
+            Sql("INSERT INTO [Item]([Index],[Code],[Name],[ShortName],[Flag],[TaxMode],[PointMode],[Tanka1],[NebikiMode],[Nebiki1],[Nebiki2],[Nebiki3],[Unit],[WEnabled]) " &
+                "VALUES (?,?,?,?,?,?,?,?,?,?,?,?,'回','1')", I(0).PadLeft(8, "0"c), I(0), I(1), I(1), I(2), I(3), I(4), I(5), I(6), I(7), I(8), I(9))
+        Next
+        SystemValuePut("初期値_税率", "10")
+        SystemValuePut("初期値_税計算", "1")
+        SystemValuePut("初期値_P", "1")
+        SystemValuePut("初期値_P1", "100")
+        SystemValuePut("初期値_P2", "1")
+        SystemValuePut("売価連動モード", "3")
+    End Sub
+
+    Private Shared Function Sql(ByVal Q As String, ParamArray P() As String) As Object
+        Dim Cmd = Db.CreateCommand()
+        Cmd.CommandText = Q
+        For Each V As String In P
+            Cmd.Parameters.AddWithValue("?", V)
+        Next
+        If Q.StartsWith("SELECT") Then Return Cmd.ExecuteScalar()
+        Return Cmd.ExecuteNonQuery()
+    End Function
+
+    Private Shared Function OpenUri(ByVal Mode As Integer, ByVal Index As String) As Wnd_Uri
+        Dim W As New Wnd_Uri
+        W.Show(Mode, Index, "")
+        Application.DoEvents()
+        Return W
+    End Function
+
+    ' F2 の売上伝票：顧客と２品で登録 → 精算（預り・釣銭）→ 検索で見つけて開く → 修正 → 削除。ポイントと顧客の集計が追随する
+    <Fact>
+    Public Sub SlipSavedCheckedOutFoundEditedDeleted()
+        NewDb()
+        Dim W As Wnd_Uri = OpenUri(0, "")
+        Box(W, "TextBox3").Text = "1"
+        Box(W, "TextBox4").Text = "1"
+        Box(W, "TextBox12").Text = "1"
+        Box(W, "TextBox17").Text = "3"
+        Assert.Equal("1,600", Box(W, "TotalLbl").Text)
+        ' 精算画面で 2000 円預かる
+        Dialogs.Enqueue(Function(F)
+                            Box(F, "TextBox1").Text = "2000"
+                            Run(F, "FunctionMenu", 1)
+                            Run(F, "FunctionMenu", 2)
+                            Return True
+                        End Function)
+        Run(W, "FunctionMenu", 7)
+        Assert.Empty(Msgs)
+        Dim ID As String = Sql("SELECT [Index] FROM [Uri_Main] WHERE [Code]='1'")
+        Assert.Equal("1,600", Sql("SELECT [Total] FROM [Uri_Main] WHERE [Index]=?", ID))
+        Assert.Equal("400", Sql("SELECT [Tsurisen] FROM [Uri_Main] WHERE [Index]=?", ID))
+        Assert.Equal(2, Sql("SELECT COUNT(*) FROM [Uri_Sub] WHERE [RefIndex]=?", ID))
+        Assert.Equal("11", Sql("SELECT [Point] FROM [Tks] WHERE [Code]='1'"))
+        Assert.Equal(Date.Today.ToString("yyyy/MM/dd"), Sql("SELECT [LastDate] FROM [Tks] WHERE [Code]='1'"))
+        W.Close()
+
+        ' 伝票検索：条件画面で今月・顧客1 → 一覧に伝票が出て、その Index で開く
+        Dim S As New Wnd_UriSearch
+        S.Show()
+        Box(S, "TextBox7").Text = "1"
+        Run(S, "FunctionMenu", 1)
+        Assert.Equal(Date.Today.ToString("yyyy/MM/dd"), Cfg.UriSearchStr(2))
+        Assert.Equal("1", Cfg.UriSearchStr(7))
+        Dim L As New Wnd_UriSearch_Select
+        L.Show()
+        Dim T As Date = Now.AddSeconds(20)
+        Do While L.ActiveControl IsNot Box(L, "ListView1") And Now < T
+            Application.DoEvents()
+        Loop
+        Dim LV As ListView = Box(L, "ListView1")
+        Assert.Equal(2, LV.Items.Count)
+        Assert.Equal(ID & "00000000", LV.Items(0).SubItems(11).Text)
+        L.Close()
+        Dim W2 As Wnd_Uri = OpenUri(1, ID)
+        Assert.Equal("1", Box(W2, "TextBox1").Text)
+        Assert.Equal("カット", Box(W2, "TextBox13").Text)
+
+        ' 数量を2にして登録（精算は閉じるだけ）→ 合計とポイントが変わる
+        Box(W2, "TextBox14").Text = "2"
+        Dialogs.Enqueue(Function(F) Run(F, "FunctionMenu", 2) Is Nothing)
+        Run(W2, "FunctionMenu", 7)
+        Assert.Equal("2,700", Sql("SELECT [Total] FROM [Uri_Main] WHERE [Index]=?", ID))
+        Assert.Equal("22", Sql("SELECT [Point] FROM [Tks] WHERE [Code]='1'"))
+
+        ' 削除 → 伝票・明細が消え、ポイントは0に戻る
+        YesToAll = True
+        Run(W2, "FunctionMenu", 3)
+        Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Uri_Main]"))
+        Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Uri_Sub]"))
+        Assert.Equal("0", Sql("SELECT [Point] FROM [Tks] WHERE [Code]='1'"))
+        W2.Close()
+    End Sub
+
+    ' 税区分・割引・ポイント利用・端数処理の計算（Wnd_Uri の明細入力から）
+    <Fact>
+    Public Sub TotalsFollowTaxModesDiscountsAndPoints()
+        NewDb()
+        Dim W As Wnd_Uri = OpenUri(0, "")
+        Box(W, "TextBox3").Text = "1"
+        ' 外税1000＋内税1100＋非課税500：外税100、合計2700
+        Box(W, "TextBox12").Text = "1"
+        Box(W, "TextBox17").Text = "2"
+        Box(W, "TextBox22").Text = "3"
+        Assert.Equal("2,600", Box(W, "MinTotalLbl").Text)
+        Assert.Equal("100", Box(W, "TaxLbl").Text)
+        Assert.Equal("2,700", Box(W, "TotalLbl").Text)
+        ' 税抜10%引：割引対象2600の10%=260 を外税対象から先に引く → 外税74、合計2414
+        Box(W, "TextBox27").Text = "4"
+        Assert.Equal("260", Box(W, "Nebiki1Lbl").Text)
+        Assert.Equal("74", Box(W, "TaxLbl").Text)
+        Assert.Equal("2,414", Box(W, "TotalLbl").Text)
+        ' 税込10%引（値引２）と 100P 利用（値引２に100円）
+        Box(W, "TextBox32").Text = "5"
+        Box(W, "TextBox37").Text = "6"
+        Assert.Equal("360", Box(W, "Nebiki2Lbl").Text)
+        Assert.Equal("2,054", Box(W, "TotalLbl").Text)
+        Assert.Equal("100", Box(W, "Label53").Text)
+        ' 付与Pは P対象行（1,2）の税込額 1000+100+1100=2200 を100円で1P → 22、保有0なので -78 で警告
+        Assert.Equal("22", Box(W, "PfLbl").Text)
+        Assert.True(Box(W, "PCautinLbl").Visible)
+        ' 行削除で内税だけの伝票にすると（ ）書き：1100 の内税 100
+        For Each C As Integer In {37, 32, 27, 22, 12}
+            W.GetType().GetField("St", NP).SetValue(W, C)
+            Run(W, "LineEditDelete")
+        Next
+        Assert.Equal("(100)", Box(W, "TaxLbl").Text)
+        Assert.Equal("1,100", Box(W, "TotalLbl").Text)
+        ' 端数処理（0:切捨て 1:四捨五入 2:切上げ）：外税行 995 → 99.5、994 → 99.4
+        Box(W, "TextBox17").Text = "1"
+        For Each T As String() In {New String() {"995", "99", "100", "100"}, New String() {"994", "99", "99", "100"}}
+            Box(W, "TextBox21").Text = T(0)
+            For M As Integer = 0 To 2
+                W.GetType().GetField("TaxFrec", NP).SetValue(W, M)
+                Run(W, "TotalCalc")
+                Assert.Equal(T(M + 1), Box(W, "TaxLbl").Text)
+            Next
+        Next
+    End Sub
+
+    ' 入力の誤り（顧客・担当・明細なし）は登録しない
+    <Fact>
+    Public Sub SlipWithErrorsIsNotSaved()
+        NewDb()
+        Dim W As Wnd_Uri = OpenUri(0, "")
+        Box(W, "TextBox3").Text = "9"
+        Assert.Equal(-1, Run(W, "Data_SaveChk", -1))
+        Assert.Contains(Msgs, Function(M) M.Contains("顧客コードが無効です") And M.Contains("主担当コードが無効です") And M.Contains("明細がありません"))
+        Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Uri_Main]"))
+    End Sub
+
+    ' POS：バーコード（2＋商品コード8桁）で明細を入れて登録 → [Uri_Main] Pos=2。精算を中止すると預り金は数えない
+    <Fact>
+    Public Sub PosSaleWithScannedItem()
+        NewDb()
+        Cfg.BarScan = 1
+        Cfg.BarScan_Pos = 1
+        Cfg.ClientAllFunctionEnabled = 0
+        Cfg.PosChange = 0
+        Cfg.ResheetPrn = 0          'レシートなし（精算画面は下で直接開く）
+        Cfg.CashDrawer = 0
+        Dim W As New Wnd_POS_Regi
+        W.Show(0, 0, 600, 800, 1, Color.Black)
+        Application.DoEvents()
+        For Each C As Char In "2000000010000"
+            Run(W, "Wnd_POS_Regi_KeyPress", W, New KeyPressEventArgs(C))
+        Next
+        Assert.Equal("1", Box(W, "TextBox9").Text)
+        Assert.Equal("1,100", Box(W, "TotalLbl").Text)
+        Box(W, "TextBox1").Text = "1"
+        Box(W, "TextBox2").Text = "1"
+        Run(W, "FunctionMenu", 1)
+        Assert.Empty(Msgs)
+        Assert.Equal("2", Sql("SELECT [Pos] FROM [Uri_Main]"))
+        Assert.Equal("1,100", Sql("SELECT [Total] FROM [Uri_Main]"))
+        Assert.Equal("カット", Sql("SELECT [ItemName] FROM [Uri_Sub]"))
+        ' 精算画面を中止（F9）で閉じる
+        Dialogs.Enqueue(Function(F) Run(F, "FunctionMenu", 99) Is Nothing)
+        Dim ID As String = Sql("SELECT [Index] FROM [Uri_Main]")
+        Run(W, "ResheetRegi", ID)
+        Assert.Equal(0L, Cfg.PosChange)
+        W.Close()
+    End Sub
+
+    ' F6 の予約：編集画面で追加 → 予約表に登録 → 時間を移して訂正 → 一覧 → 削除
+    <Fact>
+    Public Sub ReservationAddedMovedListedDeleted()
+        NewDb()
+        Dim R As New Wnd_Reserve
+        R.Show()
+        Application.DoEvents()
+        Dim D As String = Date.Today.ToString("yyyy/MM/dd")
+        Dim E As New Wnd_Reserve_Edit
+        E.Show(R, 0, "", D, "10:00", "11:00", "1", "", "1", "", "メモ")
+        R.GetType().GetField("EditWndOpen", NP).SetValue(R, 1)
+        ' 終了が開始より前なら登録しない
+        Box(E, "TextBox3").Text = "09:00"
+        Run(E, "FunctionMenu", 1)
+        Assert.Contains(Msgs, Function(M) M.Contains("終了時間が無効です"))
+        Box(E, "TextBox3").Text = "1130"
+        Run(E, "FunctionMenu", 1)
+        Assert.Equal("0", Cfg.ReserveWndStr(10))
+        Assert.Equal("11:30", Cfg.ReserveWndStr(3))
+        Assert.Equal("山田", Cfg.ReserveWndStr(5))
+        Run(R, "Wnd_Reserve_Activated", R, EventArgs.Empty)
+        Dim ID As String = Sql("SELECT [Index] FROM [Reserve]")
+        Assert.Equal("10:00", Sql("SELECT [Time] FROM [Reserve] WHERE [Index]=?", ID))
+
+        ' 移動（訂正）
+        E = New Wnd_Reserve_Edit
+        E.Show(R, 1, ID, D, "10:00", "11:30", "1", "山田", "1", "1", "メモ")
+        R.GetType().GetField("EditWndOpen", NP).SetValue(R, 1)
+        Box(E, "TextBox2").Text = "14:00"
+        Box(E, "TextBox3").Text = "15:00"
+        Run(E, "FunctionMenu", 1)
+        Run(R, "Wnd_Reserve_Activated", R, EventArgs.Empty)
+        Assert.Equal("14:00", Sql("SELECT [Time] FROM [Reserve] WHERE [Index]=?", ID))
+
+        ' 一覧
+        Dim L As New Wnd_ReserveList
+        L.Show()
+        Application.DoEvents()
+        Dim LV As ListView = Box(L, "ListView1")
+        Assert.Equal(1, LV.Items.Count)
+        Assert.Equal("14:00～15:00", LV.Items(0).SubItems(1).Text)
+        Assert.Equal("メモ", LV.Items(0).SubItems(4).Text)
+        L.Close()
+
+        ' 削除
+        YesToAll = True
+        E = New Wnd_Reserve_Edit
+        E.Show(R, 1, ID, D, "14:00", "15:00", "1", "山田", "1", "1", "メモ")
+        R.GetType().GetField("EditWndOpen", NP).SetValue(R, 1)
+        Run(E, "FunctionMenu", 3)
+        Run(R, "Wnd_Reserve_Activated", R, EventArgs.Empty)
+        Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Reserve]"))
+        R.Close()
+    End Sub
+
+    ' 予約表の表示設定：グリッド0分は登録しない、登録すると [System] と Cfg に入る
+    <Fact>
+    Public Sub ReserveDisplaySettingsSaved()
+        NewDb()
+        Dim S As New Wnd_OutputPrnSetting_Rev
+        S.Show()
+        Application.DoEvents()
+        Box(S, "TextBox3").Text = "0"
+        Run(S, "FunctionMenu", 1)
+        Assert.Contains(Msgs, Function(M) M.Contains("グリッド"))
+        Box(S, "TextBox3").Text = "15"
+        Box(S, "TextBox5").Text = "20"
+        Run(S, "FunctionMenu", 1)
+        Assert.Equal("15", SystemValueGet("予約表示グリッド"))
+        Assert.Equal(20.0F, Cfg.PrnReserveTopM)
+    End Sub
+
+End Class
