@@ -55,13 +55,29 @@ Module Bas_500Print
 
         If Str Is Nothing Then Exit Sub
 
-        ' 文字の位置はピクセルで渡す（ミリ単位のままでは Mono の GDI+ が位置をピクセルとして扱う）
+        ' 文字の位置と大きさは出力先の単位で渡す（Mono の GDI+ は文字にページ単位を掛けない）
         Dim U As GraphicsUnit = g.PageUnit
-        g.PageUnit = GraphicsUnit.Pixel
-        g.DrawString(Str, F, B, (PrnOrgX(e) + X * PrnGridW(F)) * g.DpiX / 25.4F, (PrnOrgY(e) + Y * PrnGridH(F)) * g.DpiY / 25.4F)
+        Dim D As Single = PrnTextUnit(g)
+        Using PF As New Font(F.FontFamily, F.SizeInPoints * D / 72.0F, F.Style, GraphicsUnit.Pixel)
+            g.DrawString(Str, PF, B, (PrnOrgX(e) + X * PrnGridW(F)) * D / 25.4F, (PrnOrgY(e) + Y * PrnGridH(F)) * D / 25.4F)
+        End Using
         g.PageUnit = U
 
     End Sub
+
+    ''' <summary>
+    ''' 文字を書くページ単位（出力先の単位）にして、その１インチあたりの数を返す。ふつうはピクセル（DpiX）。
+    ''' Mono の印刷のグラフィックス（PostScript、見える範囲を持たない）は文字の位置と大きさをポイントで扱うのでポイント（72）。
+    ''' 文字のフォントはこの単位の大きさ（GraphicsUnit.Pixel）で作る。
+    ''' </summary>
+    Private Function PrnTextUnit(ByVal g As Graphics) As Single
+        If g.VisibleClipBounds.IsEmpty Then
+            g.PageUnit = GraphicsUnit.Point
+            Return 72.0F
+        End If
+        g.PageUnit = GraphicsUnit.Pixel
+        Return g.DpiX
+    End Function
 
     ''' <summary>
     ''' 升目の線 (X1, Y1)-(X2, Y2) を引く。縦線・横線とも升目の境目を通る。
@@ -323,15 +339,20 @@ Module Bas_500Print
 
         Dim RightX As Single = 0
         Dim State As Drawing2D.GraphicsState = g.Save()
-        Dim KX As Single = g.DpiX / 25.4F        '1mm のピクセル数
-        Dim KY As Single = g.DpiY / 25.4F
 
-        ' ピクセル単位で描く（ミリ単位の文字位置は Mono の GDI+ でずれるため）
-        g.PageUnit = GraphicsUnit.Pixel
-        g.TranslateTransform(OffX * g.DpiX / 100, OffY * g.DpiY / 100)
+        ' 見える範囲を持たないグラフィックス（Mono の印刷）は用紙の左上が原点。見える範囲から求めた OffX/OffY は使わない
+        If g.VisibleClipBounds.IsEmpty Then
+            OffX = 0
+            OffY = 0
+        End If
+        ' 出力先の単位で描く（ミリ単位の文字位置は Mono の GDI+ でずれるため）
+        Dim D As Single = PrnTextUnit(g)
+        Dim KX As Single = D / 25.4F             '1mm の数
+        Dim KY As Single = D / 25.4F
+        g.TranslateTransform(OffX * D / 100, OffY * D / 100)
         '用紙の向きがテンプレートと違うときは回す
         If (Port = 1 And PW > PH) Or (Port = 2 And PW < PH) Then
-            g.TranslateTransform(PW * g.DpiX / 100, 0)
+            g.TranslateTransform(PW * D / 100, 0)
             g.RotateTransform(90)
         End If
 
@@ -355,14 +376,14 @@ Module Bas_500Print
             Dim W As Single = Math.Abs(T.x2 - T.x1) * KX
             Dim H As Single = Math.Abs(T.y2 - T.y1) * KY
 
-            Using F As New Font(FName, FSize)
+            Using F As New Font(FName, FSize * D / 72.0F, GraphicsUnit.Pixel)
                 If T.K = ZipK And W > 0 Then
                     Dim Zip As String = Str.Replace("-", "").Replace("－", "")
                     Dim SF As New StringFormat
                     SF.Alignment = StringAlignment.Center
                     For j As Integer = 0 To Zip.Length - 1
                         g.DrawString(Zip.Substring(j, 1), F, Brushes.Black,
-                                     New RectangleF(X1 + j * W / Zip.Length, Y1, W / Zip.Length, Math.Max(H, F.GetHeight(g))), SF)
+                                     New RectangleF(X1 + j * W / Zip.Length, Y1, W / Zip.Length, Math.Max(H, F.Size * 1.5F)), SF)
                     Next
                 ElseIf MojiPort = 1 Then
                     DrawMapTate(g, Str, F, X1, Y1, W, H)
@@ -382,13 +403,13 @@ Module Bas_500Print
     End Function
 
     ''' <summary>
-    ''' 縦書き（ピクセル単位）。１行目を枠の右端に置き、行ごとに左へ１文字分ずらす。文字は上から下へ並べ、
+    ''' 縦書き（出力先の単位、F はその単位の大きさ）。１行目を枠の右端に置き、行ごとに左へ１文字分ずらす。文字は上から下へ並べ、
     ''' 枠の高さを超えたら左の列へ送る。
     ''' </summary>
     Private Sub DrawMapTate(ByVal g As Graphics, ByVal Str As String, ByVal F As Font,
                             ByVal X1 As Single, ByVal Y1 As Single, ByVal W As Single, ByVal H As Single)
 
-        Dim Em As Single = F.SizeInPoints * g.DpiY / 72.0F
+        Dim Em As Single = F.Size
         Dim X As Single = X1 + Math.Max(W, Em) - Em
         Dim Y As Single
 
@@ -662,7 +683,8 @@ Module Bas_500Print
     Private Function RSP_Output(ByVal Doc As Object, ByVal Sp As Object, ByVal g As Graphics, ByVal W As Single,
                                 ByVal L As List(Of RSPLINETYPE)) As Integer
 
-        If W > 0 Then
+        ' 見える範囲を持たない印刷のグラフィックス（Mono）は W が 0 で来るが、PrintPage からなので描く
+        If W > 0 Or (g IsNot Nothing AndAlso g.VisibleClipBounds.IsEmpty) Then
             Call RSP_Draw(Doc, g, W, L)
             Return 0
         End If
@@ -765,19 +787,27 @@ Module Bas_500Print
 
     ''' <summary>
     ''' PrintPage のグラフィックス（ピクセル単位、幅 W）に描く。１行は MaxH 桁（半角の幅で割り付ける）で、
-    ''' 余白は Doc の DefaultPageSettings.Margins（1/100 インチ）。
+    ''' 余白は Doc の DefaultPageSettings.Margins（1/100 インチ）。W が 0 のとき（Mono の印刷）は用紙の幅。
     ''' </summary>
     Private Sub RSP_Draw(ByVal Doc As Object, ByVal g As Graphics, ByVal W As Single, ByVal L As List(Of RSPLINETYPE))
 
         Dim X0 As Single = 0
         Dim Y As Single = 0
         Dim M As Integer = Math.Max(Cfg.ResheetPrn_MaxH, 1)
+        Dim PU As GraphicsUnit = g.PageUnit
+        Dim DpiX As Single = g.DpiX
 
+        ' 出力先の単位で描く（文字の位置と大きさ）
+        Dim D As Single = PrnTextUnit(g)
+        W = W * D / DpiX
         If TypeOf Doc Is PrintDocument Then
             Try
-                With CType(Doc, PrintDocument).DefaultPageSettings.Margins
-                    X0 = .Left * g.DpiX / 100
-                    Y = .Top * g.DpiY / 100
+                With CType(Doc, PrintDocument).DefaultPageSettings
+                    If W <= 0 Then
+                        W = IIf(.Landscape, .PaperSize.Height, .PaperSize.Width) * D / 100
+                    End If
+                    X0 = .Margins.Left * D / 100
+                    Y = .Margins.Top * D / 100
                 End With
             Catch ex As Exception
             End Try
@@ -800,9 +830,10 @@ Module Bas_500Print
                     If X < X0 Then X = X0
                 End If
                 g.DrawString(S, F, Brushes.Black, X, Y)
-                Y += F.GetHeight(g)
+                Y += F.GetHeight()
             Next
         End Using
+        g.PageUnit = PU
 
     End Sub
 

@@ -1245,8 +1245,8 @@ Module Bas_900VB6ConvenienceModule
 
         R = System.Windows.Forms.Screen.PrimaryScreen.Bounds
         If Mode = 1 Then
-            If T.Height <= 0 Or T.Height >= R.Height Then T.Height = R.Height * 0.8
-            If T.Width <= 0 Or T.Width >= R.Width Then T.Width = R.Width * 0.8
+            If T.Height <= 0 Or T.Height < T.MinimumSize.Height Or T.Height >= R.Height Then T.Height = R.Height * 0.8
+            If T.Width <= 0 Or T.Width < T.MinimumSize.Width Or T.Width >= R.Width Then T.Width = R.Width * 0.8
         End If
         If T.Top <= 0 Or (T.Top + T.Height) >= R.Height Then T.Top = CInt(R.Height / 2 - T.Height / 2)
         If T.Left <= 0 Or (T.Left + T.Width) >= R.Width Then T.Left = CInt(R.Width / 2 - T.Width / 2)

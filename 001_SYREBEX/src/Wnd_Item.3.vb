@@ -323,7 +323,6 @@ Partial Public Class Wnd_Item
         PEN1.Dispose()
         FONT1.Dispose()
         FONT2.Dispose()
-        G.Dispose()
         '////////////////////////////////////////////////////////////////////////////////
         If PrnLine >= PrnMax Then
             PrnLine = 0

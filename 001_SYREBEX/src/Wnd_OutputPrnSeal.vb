@@ -192,47 +192,46 @@ Public Class Wnd_OutputPrnSeal
     ''' <summary>
     ''' １頁に 横の枚数×縦の枚数 のシール。シールの大きさは用紙から左右・上下の余白を除いて割ったもの。
     ''' 横書き（文字の向き 2）は上から郵便番号・住所１・住所２・氏名、縦書き（1）は郵便番号を上に、
-    ''' 住所を右から、氏名を中央に縦に並べる。位置は用紙の左上からの mm（印字の調整を足す）をピクセルにして描く。
+    ''' 住所を右から、氏名を中央に縦に並べる。位置は用紙の左上からの mm（印字の調整を足す）をポイントにして描く
+    ''' （Mono の印刷は文字の位置を単位によらずポイントとして扱う）。
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim g As Graphics = e.Graphics
+        Dim PT As Single = 72.0F / 25.4F                    '1mm のポイント数
         Dim Cols As Integer = CInt(Math.Max(Cfg.PrnSealWidth, 1))
         Dim Rows As Integer = CInt(Math.Max(Cfg.PrnSealHeight, 1))
         Dim LW As Single = (Cfg.PrnSealPaperSizeW - Cfg.PrnSealPaperSizeYM * 2) / Cols
         Dim LH As Single = (Cfg.PrnSealPaperSizeH - Cfg.PrnSealPaperSizeTM * 2) / Rows
-        Dim KX As Single
-        Dim KY As Single
         Dim X As Single
         Dim Y As Single
+        Dim CW As Single
+        Dim CH As Single
         Dim N As Integer
-        Dim SF As New StringFormat
 
-        g.PageUnit = GraphicsUnit.Pixel
-        KX = g.DpiX / 25.4F
-        KY = g.DpiY / 25.4F
+        g.PageUnit = GraphicsUnit.Point
 
         Using F1 As New Font(Cfg.PrnMincyoFontName, 9), F2 As New Font(Cfg.PrnMincyoFontName, 12)
-            Dim H1 As Single = F1.GetHeight(g)
-            Dim H2 As Single = F2.GetHeight(g)
+            Dim H1 As Single = F1.SizeInPoints * 1.25F         '行の高さ（ポイント）
+            Dim H2 As Single = F2.SizeInPoints * 1.25F
             For N = 0 To Cols * Rows - 1
                 If PrnPos >= PrnName.Count Then Exit For
                 ' シールの内側 3mm を空ける
-                X = (Cfg.PrnSealPaperSizeYM + Cfg.PrnSealLeftM + (N Mod Cols) * LW + 3) * KX
-                Y = (Cfg.PrnSealPaperSizeTM + Cfg.PrnSealTopM + (N \ Cols) * LH + 3) * KY
-                Dim CW As Single = (LW - 6) * KX
-                Dim CH As Single = (LH - 6) * KY
+                X = (Cfg.PrnSealPaperSizeYM + Cfg.PrnSealLeftM + (N Mod Cols) * LW + 3) * PT
+                Y = (Cfg.PrnSealPaperSizeTM + Cfg.PrnSealTopM + (N \ Cols) * LH + 3) * PT
+                CW = (LW - 6) * PT
+                CH = (LH - 6) * PT
                 If PrnZip(PrnPos).Length > 0 Then
-                    g.DrawString("〒" & PrnZip(PrnPos), F1, Brushes.Black, New RectangleF(X, Y, CW, H1), SF)
+                    g.DrawString("〒" & PrnZip(PrnPos), F1, Brushes.Black, X, Y)
                 End If
                 If Cfg.PrnSealMojiPort = 1 Then
                     ' 住所２は住所１の最後の列の左に１文字下げて置く
-                    Dim AX As Single = DrawTate(g, PrnAddr1(PrnPos), F1, X + CW - H1, Y + H1, Y + CH)
-                    Call DrawTate(g, PrnAddr2(PrnPos), F1, AX - H1, Y + H1 * 2, Y + CH)
-                    Call DrawTate(g, PrnName(PrnPos), F2, X + (CW - H2) / 2, Y + H1, Y + CH)
+                    Dim AX As Single = DrawTate(g, PrnAddr1(PrnPos), F1, H1, X + CW - H1, Y + H1, Y + CH)
+                    Call DrawTate(g, PrnAddr2(PrnPos), F1, H1, AX - H1, Y + H1 * 2, Y + CH)
+                    Call DrawTate(g, PrnName(PrnPos), F2, H2, X + (CW - H2) / 2, Y + H1, Y + CH)
                 Else
-                    g.DrawString(PrnAddr1(PrnPos), F1, Brushes.Black, New RectangleF(X, Y + H1, CW, H1), SF)
-                    g.DrawString(PrnAddr2(PrnPos), F1, Brushes.Black, New RectangleF(X, Y + H1 * 2, CW, H1), SF)
-                    g.DrawString(PrnName(PrnPos), F2, Brushes.Black, New RectangleF(X, Y + H1 * 3 + H2 / 2, CW, H2), SF)
+                    g.DrawString(PrnAddr1(PrnPos), F1, Brushes.Black, X, Y + H1)
+                    g.DrawString(PrnAddr2(PrnPos), F1, Brushes.Black, X, Y + H1 * 2)
+                    g.DrawString(PrnName(PrnPos), F2, Brushes.Black, X, Y + H1 * 3 + H2 / 2)
                 End If
                 PrnPos += 1
             Next
@@ -242,11 +241,11 @@ Public Class Wnd_OutputPrnSeal
     End Sub
 
     ''' <summary>
-    ''' 縦書き。X の列に Y から下へ１文字ずつ並べ、Bottom を超えたら左の列へ送る（ピクセル単位）。
+    ''' 縦書き。X の列に Y から下へ１文字（高さ H）ずつ並べ、Bottom を超えたら左の列へ送る。
     ''' 戻り値は最後の列の X。
     ''' </summary>
-    Private Function DrawTate(ByVal g As Graphics, ByVal Str As String, ByVal F As Font, ByVal X As Single, ByVal Y As Single, ByVal Bottom As Single) As Single
-        Dim H As Single = F.GetHeight(g)
+    Private Function DrawTate(ByVal g As Graphics, ByVal Str As String, ByVal F As Font, ByVal H As Single,
+                              ByVal X As Single, ByVal Y As Single, ByVal Bottom As Single) As Single
         Dim Y1 As Single = Y
 
         For Each C As Char In Str

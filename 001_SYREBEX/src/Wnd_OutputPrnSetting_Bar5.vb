@@ -187,33 +187,29 @@ Public Class Wnd_OutputPrnSetting_Bar5
 
     ''' <summary>
     ''' １頁に 4列×11段のラベル。各ラベルは上に名前（名前の印字 1 のとき）、中にバーコード、下に数字。
-    ''' 位置は用紙の左上からの mm に「印字の調整」（mm）を足したもの。ピクセル単位で描く。
+    ''' 位置は用紙の左上からの mm に「印字の調整」（mm）を足したもの。バーはピクセル単位で、文字はポイント単位で描く
+    ''' （Mono の印刷は文字の位置を単位によらずポイントとして扱う）。
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim g As Graphics = e.Graphics
-        Dim KX As Single
-        Dim KY As Single
+        Dim PT As Single = 72.0F / 25.4F                    '1mm のポイント数
         Dim X As Single
         Dim Y As Single
         Dim N As Integer
-        Dim SF As New StringFormat
-
-        g.PageUnit = GraphicsUnit.Pixel
-        KX = g.DpiX / 25.4F
-        KY = g.DpiY / 25.4F
-        SF.Alignment = StringAlignment.Center
-        SF.FormatFlags = StringFormatFlags.NoWrap
 
         Using F As New Font(Cfg.PrnGothicFontName, 8)
             For N = 0 To LBLCOLS * LBLROWS - 1
                 If PrnPos >= PrnCode.Count Then Exit For
-                X = (LBLLEFT + Cfg.PrnBarLeftM + (N Mod LBLCOLS) * LBLWIDTH) * KX
-                Y = (LBLTOP + Cfg.PrnBarTopM + (N \ LBLCOLS) * LBLHEIGHT) * KY
+                X = LBLLEFT + Cfg.PrnBarLeftM + (N Mod LBLCOLS) * LBLWIDTH
+                Y = LBLTOP + Cfg.PrnBarTopM + (N \ LBLCOLS) * LBLHEIGHT
+                g.PageUnit = GraphicsUnit.Pixel
+                Call JAN_Prn(sender, g, PrnCode(PrnPos), CInt((X + 4) * g.DpiX / 25.4F), CInt((Y + 7) * g.DpiY / 25.4F),
+                             CInt(40 * g.DpiX / 25.4F), CInt(11 * g.DpiY / 25.4F))
+                g.PageUnit = GraphicsUnit.Point
                 If Cfg.PrnBarNamePrnMode = 1 Then
-                    g.DrawString(PrnName(PrnPos), F, Brushes.Black, New RectangleF(X, Y + 2 * KY, LBLWIDTH * KX, 4 * KY), SF)
+                    g.DrawString(PrnName(PrnPos), F, Brushes.Black, (X + 4) * PT, (Y + 2) * PT)
                 End If
-                Call JAN_Prn(sender, g, PrnCode(PrnPos), CInt(X + 4 * KX), CInt(Y + 7 * KY), CInt(40 * KX), CInt(11 * KY))
-                g.DrawString(PrnCode(PrnPos), F, Brushes.Black, New RectangleF(X, Y + 19 * KY, LBLWIDTH * KX, 4 * KY), SF)
+                g.DrawString(PrnCode(PrnPos), F, Brushes.Black, (X + 4) * PT, (Y + 19) * PT)
                 PrnPos += 1
             Next
         End Using

@@ -68,6 +68,7 @@ Partial Public Class Wnd_Tks
                 Me.Height = Cfg.TksWndHeight
                 Me.Width = Cfg.TksWndWidth
             End If
+            WindowChkCenter(Me, 1)
             For i = 0 To ListView1.Columns.Count - 2
                 If Cfg.TksWndLV1CLMSize(i) > 0 Then ListView1.Columns(i).Width = Cfg.TksWndLV1CLMSize(i)
             Next

@@ -1393,7 +1393,7 @@ Partial Class Wnd_Tks
         'Wnd_Tks
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(1184, 662)
         Me.Controls.Add(Me.Panel2)
         Me.Controls.Add(Me.Panel1)

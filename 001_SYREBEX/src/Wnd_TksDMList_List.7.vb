@@ -204,8 +204,6 @@ Partial Public Class Wnd_TksDMList_List
         f.Dispose()
         fmin.Dispose()
 
-        g.Dispose()
-
         ' PrnLine and PrnPageCount are fields, so they carry over between page calls. They are
         ' cleared after the last page so the next print starts at record 0 and page 1.
         If e.HasMorePages = False Then
@@ -367,8 +365,6 @@ Partial Public Class Wnd_TksDMList_List
         pn.Dispose()
         f.Dispose()
         fmin.Dispose()
-
-        g.Dispose()
 
         ' PrnLine and PrnPageCount are fields, so they carry over between page calls. They are
         ' cleared after the last page so the next print starts at record 0 and page 1.

@@ -617,7 +617,6 @@ Public Class Wnd_TksKarteAkiban_Select
         Myp.Dispose()
         F.Dispose()
         F2.Dispose()
-        g.Dispose()
 
         ' The counters are cleared only after the last page, so the next print starts from the
         ' first number.

@@ -58,11 +58,14 @@ Public Class DataModuleTests
         Assert.Equal("5", Staff_Search(Nothing, "5"))
         Dim Tm As New Timer With {.Interval = 100}
         AddHandler Tm.Tick, Sub()
+                                ' 一覧を読み終えるまでは決定しても閉じないので、閉じるまで押す
                                 Dim F As Form = Application.OpenForms.OfType(Of Wnd_StaffSearch)().FirstOrDefault()
-                                If F IsNot Nothing AndAlso F.Visible Then Tm.Stop() : CType(F.Controls.Find("Button1", True)(0), Button).PerformClick()
+                                If F IsNot Nothing AndAlso F.Visible Then CType(F.Controls.Find("Button1", True)(0), Button).PerformClick()
                             End Sub
         Tm.Start()
-        Assert.Equal("5", Staff_Search(Nothing, "ｻﾄ"))
+        Dim Picked As String = Staff_Search(Nothing, "ｻﾄ")
+        Tm.Stop()
+        Assert.Equal("5", Picked)
 
         ' 修復（Wnd_BackUp5）：閉じて詰め直し、開き直してもデータは残る
         MDB_Close()

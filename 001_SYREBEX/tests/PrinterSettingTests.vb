@@ -1,6 +1,7 @@
 ' プリンタと装置の設定（Wnd_OutputPrnSetting_*）、タックシール（Wnd_OutputPrnSeal）、バーコードラベル、起動時の装置テスト
-' 設定画面は本物を開いて非公開の FunctionMenu を呼び、登録した値で印刷側の PrintPage を 100dpi のビットマップ
-' （1/100 インチ＝1 ピクセル、1mm ≒ 3.94 ピクセル）に描かせて位置を見る。メッセージボックスは文言を記録して閉じる。
+' 設定画面は本物を開いて非公開の FunctionMenu を呼び、登録した値で印刷側の PrintPage を A4・72dpi のビットマップ
+' （1 ポイント＝1 ピクセル、1mm ≒ 2.83 ピクセル。Mono は文字の位置を単位によらず機器の単位で扱うので、印刷と同じく
+' ポイントに揃える）に描かせて位置を見る。メッセージボックスは文言を記録して閉じる。
 Imports System.Drawing.Printing
 Imports System.Net
 Imports System.Net.Sockets
@@ -74,13 +75,13 @@ Public Class PrinterSettingTests
         Cmd.ExecuteNonQuery()
     End Sub
 
-    ' 紙 W x H（1/100 インチ）のビットマップに Obj の PrintPage を描かせる
-    Private Shared Function PrintPage(ByVal Obj As Object, ByVal W As Integer, ByVal H As Integer, Optional ByRef More As Boolean = False) As Bitmap
-        Dim Bmp As New Bitmap(W, H)
-        Bmp.SetResolution(100, 100)
+    ' A4・72dpi のビットマップに Obj の PrintPage を描かせる
+    Private Shared Function PrintPage(ByVal Obj As Object, Optional ByRef More As Boolean = False) As Bitmap
+        Dim Bmp As New Bitmap(595, 842)
+        Bmp.SetResolution(72, 72)
         Dim G As Graphics = Graphics.FromImage(Bmp)
         G.Clear(Color.White)
-        Dim E As New PrintPageEventArgs(G, New Rectangle(0, 0, W, H), New Rectangle(0, 0, W, H), New PageSettings)
+        Dim E As New PrintPageEventArgs(G, New Rectangle(0, 0, 827, 1169), New Rectangle(0, 0, 827, 1169), New PageSettings)
         Run(Obj, "PrintDocument1_PrintPage", GetField(Obj, "_PrintDocument1"), E)
         More = E.HasMorePages
         Return Bmp
@@ -117,7 +118,7 @@ Public Class PrinterSettingTests
         SetField(L, "PrnLine", 0)
         SetField(L, "PrnMax", 5)
         Dim More As Boolean
-        PrintPage(L, 827, 1169, More)
+        PrintPage(L, More)
         Assert.True(More)                                       '標準（60行）なら５件は１頁に入る
     End Sub
 
@@ -164,13 +165,13 @@ Public Class PrinterSettingTests
         SetField(S, "SealCode", "0000000100000002")
         Run(S, "Data_Get")
         Dim More As Boolean
-        Dim B As Bitmap = PrintPage(S, 827, 1169, More)
+        Dim B As Bitmap = PrintPage(S, More)
 
-        ' シールは 63.3mm × 39.6mm、中身は内側 3mm から
-        Assert.True(Ink(B, 51, 51, 290, 190))                   '１列目１段（Yamada）
-        Assert.True(Ink(B, 550, 51, 790, 190))                  '３列目１段（Suzuki、１枚目）
-        Assert.True(Ink(B, 51, 207, 290, 340))                  '１列目２段（Suzuki、２枚目）
-        Assert.False(Ink(B, 300, 200, 826, 1168))               '５枚目からは空き
+        ' シールは 63.3mm × 39.6mm、中身は内側 3mm から（13mm・13mm、139.7mm・13mm、13mm・52.6mm）
+        Assert.True(Ink(B, 37, 37, 170, 100))                   '１列目１段（Yamada）
+        Assert.True(Ink(B, 396, 37, 540, 100))                  '３列目１段（Suzuki、１枚目）
+        Assert.True(Ink(B, 37, 149, 170, 200))                  '１列目２段（Suzuki、２枚目）
+        Assert.False(Ink(B, 210, 145, 594, 841))                '５枚目からは空き
         Assert.False(More)
     End Sub
 
@@ -188,27 +189,49 @@ Public Class PrinterSettingTests
         Assert.Equal({"1000000050004", "1000000060003"}, CType(GetField(W, "PrnCode"), List(Of String)).ToArray)
 
         SetField(W, "PrnPos", 0)
-        Dim B As Bitmap = PrintPage(W, 827, 1169)
-        ' ラベルは 48.3mm × 25.4mm、左上 8.4mm・8.8mm から。バーは 4mm 右・7mm 下から 11mm
-        Assert.True(Ink(B, 34, 40, 200, 58))                    '名前
-        Assert.False(Ink(B, 34, 64, 48, 100))                   'バーの左は空き
-        Assert.True(Ink(B, 49, 64, 52, 100))                    '左のガードバー
-        Assert.True(Ink(B, 224, 64, 380, 100))                  '２枚目のバー
-        Assert.False(Ink(B, 400, 0, 826, 1168))                 '３枚目からは空き
+        Dim B As Bitmap = PrintPage(W)
+        ' ラベルは 48.3mm × 25.4mm、左上 8.4mm・8.8mm から。名前は 4mm 右・2mm 下、バーは 4mm 右・7mm 下から 11mm
+        Assert.True(Ink(B, 35, 30, 120, 42))                    '名前
+        Assert.False(Ink(B, 20, 48, 33, 72))                    'バーの左は空き
+        Assert.True(Ink(B, 35, 48, 37, 72))                     '左のガードバー
+        Assert.True(Ink(B, 172, 48, 280, 72))                   '２枚目のバー
+        Assert.False(Ink(B, 295, 0, 594, 841))                  '３枚目からは空き
+        Assert.False(Ink(B, 0, 95, 594, 841))                   '２段目も空き
     End Sub
 
-    ' 起動時の装置テスト：レシートプリンタの設定（接続 4：IP）で試し印刷がこの機械の受け口に届く。
+    ' 起動時の装置テスト：キャッシュドロアの設定（COM2）でドロアを開くコマンドがシリアルの代役（stubs/hosts/start.sh の
+    ' COM2、送られたものは $STUBS_RUN/COM2.log）に届き、レシートプリンタの設定（接続 4：IP）で試し印刷がこの機械の受け口に届く。
     <Fact>
-    Public Sub DeviceTestPrintsTestReceipt()
+    Public Sub DeviceTestOpensDrawerAndPrintsReceipt()
         NewDb()
+        Dim Stubs As String = If(Environment.GetEnvironmentVariable("STUBS_RUN"), "/tmp/syrebex-stubs")
+        Dim Log As String = Path.Combine(Stubs, "COM2.log")
+        Dim Before As Long = If(File.Exists(Log), New FileInfo(Log).Length, 0)
+        Dim W As Form = Open(New Wnd_OutputPrnSetting_Cash, "TextBox1", "1", "PortLbl", "COM2")
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal(2, Cfg.CashDrawer_Com)
+
         Dim L As New TcpListener(IPAddress.Loopback, 0)
         L.Start()
         Dim Port As String = CType(L.LocalEndpoint, IPEndPoint).Port.ToString
-        Dim W As Form = Open(New Wnd_OutputPrnSetting_Res1, "TextBox1", "1", "TextBox3", "4", "TextBox10", "127.0.0.1", "TextBox11", Port, "TextBox22", "Thank you")
+        W = Open(New Wnd_OutputPrnSetting_Res1, "TextBox1", "1", "TextBox3", "4", "TextBox10", "127.0.0.1", "TextBox11", Port, "TextBox22", "Thank you")
         Run(W, "FunctionMenu", 1)
         Assert.Equal(4, Cfg.ResheetPrn_Connect)
 
         Dim T As New Wnd_Main_PrnTest
+        Dim Cwd As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Stubs                    'COM2 は代役の作業フォルダにある
+        Try
+            Run(T, "Button1_Click", T, EventArgs.Empty)
+        Finally
+            Environment.CurrentDirectory = Cwd
+        End Try
+        Dim Until As Date = Now.AddSeconds(5)
+        Do While (Not File.Exists(Log) OrElse New FileInfo(Log).Length = Before) And Now < Until
+            Threading.Thread.Sleep(50)
+        Loop
+        Assert.Equal({CByte(7)}, File.ReadAllBytes(Log).Skip(CInt(Before)).ToArray)
+
         Run(T, "Button5_Click", T, EventArgs.Empty)
         Dim Got As New MemoryStream
         Using C As TcpClient = L.AcceptTcpClient()

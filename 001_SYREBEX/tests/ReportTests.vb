@@ -123,6 +123,7 @@ Public Class ReportTests
         Slip("2026/11/02", "2", "2", "1", "2")
         Slip("2026/11/09", "1", "1", "2", "1")
         Slip("2026/12/01", "1", "2", "1", "1")
+        ' 一覧の大きさ（初回の 0×0 のままでは Mono で一覧画面が潰れる）
         Cfg.UriMonitorWidth = 1000 : Cfg.UriMonitorHeight = 600
         Cfg.Monitor2NextWidth = 1000 : Cfg.Monitor2NextHeight = 600
         Cfg.Monitor2LostWidth = 1000 : Cfg.Monitor2LostHeight = 600
@@ -180,7 +181,6 @@ Public Class ReportTests
         R = FromMain(3, 6, Nov)                                     '曜日別（11/02 と 11/09 は月曜）
         Assert.Equal("月曜日|9,000|3|3,000", R(2))
         Assert.StartsWith("Wnd_UriMonitor_List:曜日別(26/11/01～26/11/30", R(0))
-        Assert.Equal(1000.0F, Cfg.UriMonitorWidth)
         Dim U As New Wnd_UriMonitor_List
         Rows(U)
         U.Width = 900

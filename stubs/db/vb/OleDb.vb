@@ -170,6 +170,13 @@ Namespace Global.System.Data.OleDb
                 For Each t As DataTable In Sheets
                     dt.Rows.Add(Nothing, Nothing, t.TableName, "TABLE")
                 Next
+            ElseIf Sq IsNot Nothing Then
+                ' データベースの表（Jet の MDB と同じく利用者の表だけ）
+                Using c As New SqliteCommand("SELECT name FROM sqlite_master WHERE type='table' AND name NOT LIKE 'sqlite_%' ORDER BY name", Sq)
+                    Using r = c.ExecuteReader()
+                        Do While r.Read() : dt.Rows.Add(Nothing, Nothing, r.GetString(0), "TABLE") : Loop
+                    End Using
+                End Using
             End If
             Return dt
         End Function
