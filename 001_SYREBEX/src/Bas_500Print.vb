@@ -303,7 +303,7 @@ Module Bas_500Print
                 Items.Add(T)
             Next
         End If
-        Return DrawMapItems(g, OffX, OffY, PW, PH, Port, SelNo, MojiPort, Items, 1, Cfg.PrnHagakifont)
+        Return DrawMapItems(sender, g, OffX, OffY, PW, PH, Port, SelNo, MojiPort, Items, 1, Cfg.PrnHagakifont)
 
     End Function
 
@@ -322,7 +322,7 @@ Module Bas_500Print
                 Items.Add(Map(i))
             Next
         End If
-        Return DrawMapItems(g, OffX, OffY, PW, PH, Port, SelNo, MojiPort, Items, 5, Cfg.PrnMincyoFontName)
+        Return DrawMapItems(sender, g, OffX, OffY, PW, PH, Port, SelNo, MojiPort, Items, 5, Cfg.PrnMincyoFontName)
 
     End Function
 
@@ -333,17 +333,23 @@ Module Bas_500Print
     ''' MojiPort 1 は縦書き（１行目を右に置き左へ）、それ以外は横書き。Del=1 の項目は描かない。
     ''' フォント名が空の項目は DefFont で書く。郵便番号（K = ZipK）はいつも横書きで、数字を枠の幅に等しく割り付ける（郵便番号枠）。
     ''' </summary>
-    Private Function DrawMapItems(ByVal g As Graphics, ByVal OffX As Integer, ByVal OffY As Integer,
+    Private Function DrawMapItems(ByVal sender As Object, ByVal g As Graphics, ByVal OffX As Integer, ByVal OffY As Integer,
                                   ByVal PW As Integer, ByVal PH As Integer, ByVal Port As Integer, ByVal SelNo As Integer,
                                   ByVal MojiPort As Integer, ByVal Items As List(Of KARTETMPLATETYPE), ByVal ZipK As Integer, ByVal DefFont As String) As Single
 
         Dim RightX As Single = 0
         Dim State As Drawing2D.GraphicsState = g.Save()
 
-        ' 見える範囲を持たないグラフィックス（Mono の印刷）は用紙の左上が原点。見える範囲から求めた OffX/OffY は使わない
+        ' 見える範囲を持たないグラフィックス（Mono の印刷）は用紙の左上が原点で、横向きの用紙は横長。
+        ' 見える範囲から求めた OffX/OffY と、横向きでも縦長のままの PageBounds（PW, PH）は使わない
         If g.VisibleClipBounds.IsEmpty Then
             OffX = 0
             OffY = 0
+            If TypeOf sender Is PrintDocument AndAlso CType(sender, PrintDocument).DefaultPageSettings.Landscape = (PW < PH) Then
+                Dim WkPW As Integer = PW
+                PW = PH
+                PH = WkPW
+            End If
         End If
         ' 出力先の単位で描く（ミリ単位の文字位置は Mono の GDI+ でずれるため）
         Dim D As Single = PrnTextUnit(g)

@@ -31,32 +31,33 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox2 = New System.Windows.Forms.TextBox()
         Me.MachineLbl = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.PortLbl = New System.Windows.Forms.Label()
+        Me.PortTxt = New System.Windows.Forms.TextBox()
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.TextBox3 = New System.Windows.Forms.TextBox()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.TextBox4 = New System.Windows.Forms.TextBox()
+        Me.TextBox3 = New System.Windows.Forms.TextBox()
         Me.Label8 = New System.Windows.Forms.Label()
+        Me.TextBox4 = New System.Windows.Forms.TextBox()
         Me.Label9 = New System.Windows.Forms.Label()
-        Me.TextBox5 = New System.Windows.Forms.TextBox()
         Me.Label10 = New System.Windows.Forms.Label()
-        Me.TextBox6 = New System.Windows.Forms.TextBox()
+        Me.TextBox5 = New System.Windows.Forms.TextBox()
         Me.Label11 = New System.Windows.Forms.Label()
+        Me.TextBox6 = New System.Windows.Forms.TextBox()
         Me.Label12 = New System.Windows.Forms.Label()
-        Me.TextBox7 = New System.Windows.Forms.TextBox()
         Me.Label13 = New System.Windows.Forms.Label()
-        Me.TextBox8 = New System.Windows.Forms.TextBox()
+        Me.TextBox7 = New System.Windows.Forms.TextBox()
         Me.Label14 = New System.Windows.Forms.Label()
+        Me.TextBox8 = New System.Windows.Forms.TextBox()
         Me.Label15 = New System.Windows.Forms.Label()
-        Me.TextBox9 = New System.Windows.Forms.TextBox()
         Me.Label16 = New System.Windows.Forms.Label()
+        Me.TextBox9 = New System.Windows.Forms.TextBox()
         Me.Label17 = New System.Windows.Forms.Label()
-        Me.TextBox10 = New System.Windows.Forms.TextBox()
         Me.Label18 = New System.Windows.Forms.Label()
+        Me.TextBox10 = New System.Windows.Forms.TextBox()
         Me.Label19 = New System.Windows.Forms.Label()
-        Me.TextBox11 = New System.Windows.Forms.TextBox()
         Me.Label20 = New System.Windows.Forms.Label()
+        Me.TextBox11 = New System.Windows.Forms.TextBox()
+        Me.Label21 = New System.Windows.Forms.Label()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -143,22 +144,20 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.Label5.Text = "COMﾎﾟｰﾄ"
         Me.Label5.Name = "Label5"
         '
-        'PortLbl
+        'PortTxt
         '
-        Me.PortLbl.BackColor = System.Drawing.Color.White
-        Me.PortLbl.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PortLbl.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.PortLbl.Location = New System.Drawing.Point(170, 118)
-        Me.PortLbl.Size = New System.Drawing.Size(120, 23)
-        Me.PortLbl.TabIndex = 205
-        Me.PortLbl.Text = ""
-        Me.PortLbl.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.PortLbl.Name = "PortLbl"
+        Me.PortTxt.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PortTxt.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.PortTxt.MaxLength = 3
+        Me.PortTxt.Location = New System.Drawing.Point(170, 118)
+        Me.PortTxt.Size = New System.Drawing.Size(60, 23)
+        Me.PortTxt.TabIndex = 2
+        Me.PortTxt.Name = "PortTxt"
         '
         'Button3
         '
         Me.Button3.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button3.Location = New System.Drawing.Point(292, 118)
+        Me.Button3.Location = New System.Drawing.Point(232, 118)
         Me.Button3.Size = New System.Drawing.Size(30, 23)
         Me.Button3.TabIndex = 305
         Me.Button3.TabStop = False
@@ -168,13 +167,23 @@ Partial Class Wnd_OutputPrnSetting_Cash
         '
         'Label6
         '
+        Me.Label6.AutoSize = True
         Me.Label6.BackColor = System.Drawing.Color.Transparent
         Me.Label6.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label6.Location = New System.Drawing.Point(16, 149)
-        Me.Label6.Size = New System.Drawing.Size(150, 20)
-        Me.Label6.TabIndex = 106
-        Me.Label6.Text = "ボーレート"
+        Me.Label6.Location = New System.Drawing.Point(266, 121)
+        Me.Label6.TabIndex = 406
+        Me.Label6.Text = "番号"
         Me.Label6.Name = "Label6"
+        '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label7.Location = New System.Drawing.Point(16, 149)
+        Me.Label7.Size = New System.Drawing.Size(150, 20)
+        Me.Label7.TabIndex = 107
+        Me.Label7.Text = "ボーレート"
+        Me.Label7.Name = "Label7"
         '
         'TextBox3
         '
@@ -186,15 +195,15 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox3.TabIndex = 3
         Me.TextBox3.Name = "TextBox3"
         '
-        'Label7
+        'Label8
         '
-        Me.Label7.BackColor = System.Drawing.Color.Transparent
-        Me.Label7.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label7.Location = New System.Drawing.Point(16, 177)
-        Me.Label7.Size = New System.Drawing.Size(150, 20)
-        Me.Label7.TabIndex = 107
-        Me.Label7.Text = "パリティ"
-        Me.Label7.Name = "Label7"
+        Me.Label8.BackColor = System.Drawing.Color.Transparent
+        Me.Label8.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label8.Location = New System.Drawing.Point(16, 177)
+        Me.Label8.Size = New System.Drawing.Size(150, 20)
+        Me.Label8.TabIndex = 108
+        Me.Label8.Text = "パリティ"
+        Me.Label8.Name = "Label8"
         '
         'TextBox4
         '
@@ -206,25 +215,25 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox4.TabIndex = 4
         Me.TextBox4.Name = "TextBox4"
         '
-        'Label8
-        '
-        Me.Label8.AutoSize = True
-        Me.Label8.BackColor = System.Drawing.Color.Transparent
-        Me.Label8.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label8.Location = New System.Drawing.Point(274, 177)
-        Me.Label8.TabIndex = 408
-        Me.Label8.Text = "なし/偶数/奇数/マーク/スペース"
-        Me.Label8.Name = "Label8"
-        '
         'Label9
         '
+        Me.Label9.AutoSize = True
         Me.Label9.BackColor = System.Drawing.Color.Transparent
         Me.Label9.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label9.Location = New System.Drawing.Point(16, 205)
-        Me.Label9.Size = New System.Drawing.Size(150, 20)
-        Me.Label9.TabIndex = 109
-        Me.Label9.Text = "データビット"
+        Me.Label9.Location = New System.Drawing.Point(274, 177)
+        Me.Label9.TabIndex = 409
+        Me.Label9.Text = "なし/偶数/奇数/マーク/スペース"
         Me.Label9.Name = "Label9"
+        '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.Transparent
+        Me.Label10.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label10.Location = New System.Drawing.Point(16, 205)
+        Me.Label10.Size = New System.Drawing.Size(150, 20)
+        Me.Label10.TabIndex = 110
+        Me.Label10.Text = "データビット"
+        Me.Label10.Name = "Label10"
         '
         'TextBox5
         '
@@ -236,15 +245,15 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox5.TabIndex = 5
         Me.TextBox5.Name = "TextBox5"
         '
-        'Label10
+        'Label11
         '
-        Me.Label10.BackColor = System.Drawing.Color.Transparent
-        Me.Label10.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label10.Location = New System.Drawing.Point(16, 233)
-        Me.Label10.Size = New System.Drawing.Size(150, 20)
-        Me.Label10.TabIndex = 110
-        Me.Label10.Text = "ストップビット"
-        Me.Label10.Name = "Label10"
+        Me.Label11.BackColor = System.Drawing.Color.Transparent
+        Me.Label11.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label11.Location = New System.Drawing.Point(16, 233)
+        Me.Label11.Size = New System.Drawing.Size(150, 20)
+        Me.Label11.TabIndex = 111
+        Me.Label11.Text = "ストップビット"
+        Me.Label11.Name = "Label11"
         '
         'TextBox6
         '
@@ -256,25 +265,25 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox6.TabIndex = 6
         Me.TextBox6.Name = "TextBox6"
         '
-        'Label11
-        '
-        Me.Label11.AutoSize = True
-        Me.Label11.BackColor = System.Drawing.Color.Transparent
-        Me.Label11.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label11.Location = New System.Drawing.Point(214, 233)
-        Me.Label11.TabIndex = 411
-        Me.Label11.Text = "1/1.5/2"
-        Me.Label11.Name = "Label11"
-        '
         'Label12
         '
+        Me.Label12.AutoSize = True
         Me.Label12.BackColor = System.Drawing.Color.Transparent
         Me.Label12.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label12.Location = New System.Drawing.Point(16, 261)
-        Me.Label12.Size = New System.Drawing.Size(150, 20)
-        Me.Label12.TabIndex = 112
-        Me.Label12.Text = "フロー制御"
+        Me.Label12.Location = New System.Drawing.Point(214, 233)
+        Me.Label12.TabIndex = 412
+        Me.Label12.Text = "1/1.5/2"
         Me.Label12.Name = "Label12"
+        '
+        'Label13
+        '
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label13.Location = New System.Drawing.Point(16, 261)
+        Me.Label13.Size = New System.Drawing.Size(150, 20)
+        Me.Label13.TabIndex = 113
+        Me.Label13.Text = "フロー制御"
+        Me.Label13.Name = "Label13"
         '
         'TextBox7
         '
@@ -286,15 +295,15 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox7.TabIndex = 7
         Me.TextBox7.Name = "TextBox7"
         '
-        'Label13
+        'Label14
         '
-        Me.Label13.BackColor = System.Drawing.Color.Transparent
-        Me.Label13.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label13.Location = New System.Drawing.Point(16, 289)
-        Me.Label13.Size = New System.Drawing.Size(150, 20)
-        Me.Label13.TabIndex = 113
-        Me.Label13.Text = "開くコマンド"
-        Me.Label13.Name = "Label13"
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label14.Location = New System.Drawing.Point(16, 289)
+        Me.Label14.Size = New System.Drawing.Size(150, 20)
+        Me.Label14.TabIndex = 114
+        Me.Label14.Text = "開くコマンド"
+        Me.Label14.Name = "Label14"
         '
         'TextBox8
         '
@@ -306,25 +315,25 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox8.TabIndex = 8
         Me.TextBox8.Name = "TextBox8"
         '
-        'Label14
-        '
-        Me.Label14.AutoSize = True
-        Me.Label14.BackColor = System.Drawing.Color.Transparent
-        Me.Label14.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label14.Location = New System.Drawing.Point(354, 289)
-        Me.Label14.TabIndex = 414
-        Me.Label14.Text = "16進 ｶﾝﾏ区切り"
-        Me.Label14.Name = "Label14"
-        '
         'Label15
         '
+        Me.Label15.AutoSize = True
         Me.Label15.BackColor = System.Drawing.Color.Transparent
         Me.Label15.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label15.Location = New System.Drawing.Point(16, 317)
-        Me.Label15.Size = New System.Drawing.Size(150, 20)
-        Me.Label15.TabIndex = 115
-        Me.Label15.Text = "売上伝票"
+        Me.Label15.Location = New System.Drawing.Point(354, 289)
+        Me.Label15.TabIndex = 415
+        Me.Label15.Text = "16進 ｶﾝﾏ区切り"
         Me.Label15.Name = "Label15"
+        '
+        'Label16
+        '
+        Me.Label16.BackColor = System.Drawing.Color.Transparent
+        Me.Label16.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label16.Location = New System.Drawing.Point(16, 317)
+        Me.Label16.Size = New System.Drawing.Size(150, 20)
+        Me.Label16.TabIndex = 116
+        Me.Label16.Text = "売上伝票"
+        Me.Label16.Name = "Label16"
         '
         'TextBox9
         '
@@ -336,25 +345,25 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox9.TabIndex = 9
         Me.TextBox9.Name = "TextBox9"
         '
-        'Label16
-        '
-        Me.Label16.AutoSize = True
-        Me.Label16.BackColor = System.Drawing.Color.Transparent
-        Me.Label16.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label16.Location = New System.Drawing.Point(194, 317)
-        Me.Label16.TabIndex = 416
-        Me.Label16.Text = "1:開く 2:開かない"
-        Me.Label16.Name = "Label16"
-        '
         'Label17
         '
+        Me.Label17.AutoSize = True
         Me.Label17.BackColor = System.Drawing.Color.Transparent
         Me.Label17.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label17.Location = New System.Drawing.Point(16, 345)
-        Me.Label17.Size = New System.Drawing.Size(150, 20)
-        Me.Label17.TabIndex = 117
-        Me.Label17.Text = "miniPOS"
+        Me.Label17.Location = New System.Drawing.Point(194, 317)
+        Me.Label17.TabIndex = 417
+        Me.Label17.Text = "1:開く 2:開かない"
         Me.Label17.Name = "Label17"
+        '
+        'Label18
+        '
+        Me.Label18.BackColor = System.Drawing.Color.Transparent
+        Me.Label18.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label18.Location = New System.Drawing.Point(16, 345)
+        Me.Label18.Size = New System.Drawing.Size(150, 20)
+        Me.Label18.TabIndex = 118
+        Me.Label18.Text = "miniPOS"
+        Me.Label18.Name = "Label18"
         '
         'TextBox10
         '
@@ -366,25 +375,25 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox10.TabIndex = 10
         Me.TextBox10.Name = "TextBox10"
         '
-        'Label18
-        '
-        Me.Label18.AutoSize = True
-        Me.Label18.BackColor = System.Drawing.Color.Transparent
-        Me.Label18.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label18.Location = New System.Drawing.Point(194, 345)
-        Me.Label18.TabIndex = 418
-        Me.Label18.Text = "1:開く 2:開かない"
-        Me.Label18.Name = "Label18"
-        '
         'Label19
         '
+        Me.Label19.AutoSize = True
         Me.Label19.BackColor = System.Drawing.Color.Transparent
         Me.Label19.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label19.Location = New System.Drawing.Point(16, 373)
-        Me.Label19.Size = New System.Drawing.Size(150, 20)
-        Me.Label19.TabIndex = 119
-        Me.Label19.Text = "起動時"
+        Me.Label19.Location = New System.Drawing.Point(194, 345)
+        Me.Label19.TabIndex = 419
+        Me.Label19.Text = "1:開く 2:開かない"
         Me.Label19.Name = "Label19"
+        '
+        'Label20
+        '
+        Me.Label20.BackColor = System.Drawing.Color.Transparent
+        Me.Label20.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label20.Location = New System.Drawing.Point(16, 373)
+        Me.Label20.Size = New System.Drawing.Size(150, 20)
+        Me.Label20.TabIndex = 120
+        Me.Label20.Text = "起動時"
+        Me.Label20.Name = "Label20"
         '
         'TextBox11
         '
@@ -396,15 +405,15 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox11.TabIndex = 11
         Me.TextBox11.Name = "TextBox11"
         '
-        'Label20
+        'Label21
         '
-        Me.Label20.AutoSize = True
-        Me.Label20.BackColor = System.Drawing.Color.Transparent
-        Me.Label20.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label20.Location = New System.Drawing.Point(194, 373)
-        Me.Label20.TabIndex = 420
-        Me.Label20.Text = "1:ﾃｽﾄ画面を開く 2:開かない"
-        Me.Label20.Name = "Label20"
+        Me.Label21.AutoSize = True
+        Me.Label21.BackColor = System.Drawing.Color.Transparent
+        Me.Label21.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label21.Location = New System.Drawing.Point(194, 373)
+        Me.Label21.TabIndex = 421
+        Me.Label21.Text = "1:ﾃｽﾄ画面を開く 2:開かない"
+        Me.Label21.Name = "Label21"
         '
         'Button1
         '
@@ -435,32 +444,33 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.ClientSize = New System.Drawing.Size(726, 448)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.Label20)
+        Me.Controls.Add(Me.Label21)
         Me.Controls.Add(Me.TextBox11)
+        Me.Controls.Add(Me.Label20)
         Me.Controls.Add(Me.Label19)
-        Me.Controls.Add(Me.Label18)
         Me.Controls.Add(Me.TextBox10)
+        Me.Controls.Add(Me.Label18)
         Me.Controls.Add(Me.Label17)
-        Me.Controls.Add(Me.Label16)
         Me.Controls.Add(Me.TextBox9)
+        Me.Controls.Add(Me.Label16)
         Me.Controls.Add(Me.Label15)
-        Me.Controls.Add(Me.Label14)
         Me.Controls.Add(Me.TextBox8)
-        Me.Controls.Add(Me.Label13)
+        Me.Controls.Add(Me.Label14)
         Me.Controls.Add(Me.TextBox7)
+        Me.Controls.Add(Me.Label13)
         Me.Controls.Add(Me.Label12)
-        Me.Controls.Add(Me.Label11)
         Me.Controls.Add(Me.TextBox6)
-        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.Label11)
         Me.Controls.Add(Me.TextBox5)
+        Me.Controls.Add(Me.Label10)
         Me.Controls.Add(Me.Label9)
-        Me.Controls.Add(Me.Label8)
         Me.Controls.Add(Me.TextBox4)
-        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label8)
         Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.Label7)
         Me.Controls.Add(Me.Label6)
         Me.Controls.Add(Me.Button3)
-        Me.Controls.Add(Me.PortLbl)
+        Me.Controls.Add(Me.PortTxt)
         Me.Controls.Add(Me.Label5)
         Me.Controls.Add(Me.MachineLbl)
         Me.Controls.Add(Me.TextBox2)
@@ -488,32 +498,33 @@ Partial Class Wnd_OutputPrnSetting_Cash
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
     Friend WithEvents MachineLbl As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents PortLbl As System.Windows.Forms.Label
+    Friend WithEvents PortTxt As System.Windows.Forms.TextBox
     Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
     Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
     Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
-    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
     Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
     Friend WithEvents Label17 As System.Windows.Forms.Label
-    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
     Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
     Friend WithEvents Label19 As System.Windows.Forms.Label
-    Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
     Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
 

@@ -60,8 +60,8 @@ Public Class Wnd_OutputPrnSetting_Cash
     Private Sub Data_Init()
         TextBox1.Text = Cfg.CashDrawer.ToString
         TextBox2.Text = MachineNo(Cfg.CashDrawer_Machine).ToString
-        PortLbl.Text = ""
-        If Cfg.CashDrawer_Com > 0 Then PortLbl.Text = "COM" & Cfg.CashDrawer_Com.ToString
+        PortTxt.Text = ""
+        If Cfg.CashDrawer_Com > 0 Then PortTxt.Text = Cfg.CashDrawer_Com.ToString
         TextBox3.Text = Cfg.CashDrawer_Baudrate
         TextBox4.Text = Cfg.CashDrawer_ParityBit
         TextBox5.Text = Cfg.CashDrawer_DataBit
@@ -133,8 +133,9 @@ Public Class Wnd_OutputPrnSetting_Cash
                     TextBox2.Focus()
                     Exit Sub
                 End If
-                If Val(TextBox1.Text) = 1 And PortNo(PortLbl.Text) < 1 Then
-                    Call SX_Msgbox("COMﾎﾟｰﾄを選択してください。", 8, MSGBOXAPPNAME)
+                If Val(TextBox1.Text) = 1 And Val(PortTxt.Text) < 1 Then
+                    Call SX_Msgbox("COMﾎﾟｰﾄ番号を設定してください。", 8, MSGBOXAPPNAME)
+                    PortTxt.Focus()
                     Exit Sub
                 End If
                 If Val(TextBox9.Text) < 1 Or Val(TextBox9.Text) > 2 Or Val(TextBox10.Text) < 1 Or Val(TextBox10.Text) > 2 Then
@@ -151,7 +152,7 @@ Public Class Wnd_OutputPrnSetting_Cash
                 Cfg.CashDrawer_Machine = CashDrawerList(No - 1)
                 Cfg.CashDrawer_Machine_No = CashDrawerGetNo(Cfg.CashDrawer_Machine)
                 Cfg.CashDrawer_Connect = CashDrawerInitSettingGet(Cfg.CashDrawer_Machine).Connect
-                Cfg.CashDrawer_Com = PortNo(PortLbl.Text)
+                Cfg.CashDrawer_Com = CInt(Val(PortTxt.Text))
                 Cfg.CashDrawer_Baudrate = TextBox3.Text
                 Cfg.CashDrawer_ParityBit = TextBox4.Text
                 Cfg.CashDrawer_DataBit = TextBox5.Text
@@ -168,8 +169,8 @@ Public Class Wnd_OutputPrnSetting_Cash
                 Me.Close()
             Case 3
                 Dim Wnd As New Wnd_OutputPortSelect
-                If Wnd.ShowDialog(Me, PortLbl.Text) = Windows.Forms.DialogResult.OK Then
-                    PortLbl.Text = "COM" & PortNo(Cfg.WinStr(2)).ToString
+                If Wnd.ShowDialog(Me, "COM" & PortTxt.Text) = Windows.Forms.DialogResult.OK Then
+                    PortTxt.Text = PortNo(Cfg.WinStr(2)).ToString
                 End If
         End Select
     End Sub

@@ -60,8 +60,8 @@ Public Class Wnd_OutputPrnSetting_Res1
             TextBox2.Text = MachineNo(.ResheetPrn_Machine).ToString
             TextBox3.Text = .ResheetPrn_Connect.ToString
             TextBox4.Text = .ResheetPrn_Printer
-            PortLbl.Text = ""
-            If .ResheetPrn_Com > 0 Then PortLbl.Text = "COM" & .ResheetPrn_Com.ToString
+            PortTxt.Text = ""
+            If .ResheetPrn_Com > 0 Then PortTxt.Text = .ResheetPrn_Com.ToString
             TextBox5.Text = .ResheetPrn_Baudrate
             TextBox6.Text = .ResheetPrn_ParityBit
             TextBox7.Text = .ResheetPrn_DataBit
@@ -191,8 +191,9 @@ Public Class Wnd_OutputPrnSetting_Res1
                                 Exit Sub
                             End If
                         Case 3
-                            If PortNo(PortLbl.Text) < 1 Then
-                                Call SX_Msgbox("COMﾎﾟｰﾄを選択してください。", 8, MSGBOXAPPNAME)
+                            If Val(PortTxt.Text) < 1 Then
+                                Call SX_Msgbox("COMﾎﾟｰﾄ番号を設定してください。", 8, MSGBOXAPPNAME)
+                                PortTxt.Focus()
                                 Exit Sub
                             End If
                         Case 4
@@ -213,7 +214,7 @@ Public Class Wnd_OutputPrnSetting_Res1
                     .ResheetPrn_Machine_No = RSP_GetNo(.ResheetPrn_Machine)
                     .ResheetPrn_Connect = CInt(Val(TextBox3.Text))
                     .ResheetPrn_Printer = TextBox4.Text
-                    .ResheetPrn_Com = PortNo(PortLbl.Text)
+                    .ResheetPrn_Com = CInt(Val(PortTxt.Text))
                     .ResheetPrn_Baudrate = TextBox5.Text
                     .ResheetPrn_ParityBit = TextBox6.Text
                     .ResheetPrn_DataBit = TextBox7.Text
@@ -272,8 +273,8 @@ Public Class Wnd_OutputPrnSetting_Res1
                 End If
             Case 4
                 Dim Wnd As New Wnd_OutputPortSelect
-                If Wnd.ShowDialog(Me, PortLbl.Text) = Windows.Forms.DialogResult.OK Then
-                    PortLbl.Text = "COM" & PortNo(Cfg.WinStr(2)).ToString
+                If Wnd.ShowDialog(Me, "COM" & PortTxt.Text) = Windows.Forms.DialogResult.OK Then
+                    PortTxt.Text = PortNo(Cfg.WinStr(2)).ToString
                 End If
             Case 5
                 Dim Wnd As New Wnd_OutputFontSelect

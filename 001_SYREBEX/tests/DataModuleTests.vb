@@ -58,14 +58,12 @@ Public Class DataModuleTests
         Assert.Equal("5", Staff_Search(Nothing, "5"))
         Dim Tm As New Timer With {.Interval = 100}
         AddHandler Tm.Tick, Sub()
-                                ' 一覧を読み終えるまでは決定しても閉じないので、閉じるまで押す
+                                ' 一覧の読込中（Panel1 表示中）は待つ
                                 Dim F As Form = Application.OpenForms.OfType(Of Wnd_StaffSearch)().FirstOrDefault()
-                                If F IsNot Nothing AndAlso F.Visible Then CType(F.Controls.Find("Button1", True)(0), Button).PerformClick()
+                                If F IsNot Nothing AndAlso F.Visible AndAlso Not F.Controls.Find("Panel1", True)(0).Visible Then Tm.Stop() : CType(F.Controls.Find("Button1", True)(0), Button).PerformClick()
                             End Sub
         Tm.Start()
-        Dim Picked As String = Staff_Search(Nothing, "ｻﾄ")
-        Tm.Stop()
-        Assert.Equal("5", Picked)
+        Assert.Equal("5", Staff_Search(Nothing, "ｻﾄ"))
 
         ' 修復（Wnd_BackUp5）：閉じて詰め直し、開き直してもデータは残る
         MDB_Close()

@@ -207,7 +207,7 @@ Public Class PrinterSettingTests
         Dim Stubs As String = If(Environment.GetEnvironmentVariable("STUBS_RUN"), "/tmp/syrebex-stubs")
         Dim Log As String = Path.Combine(Stubs, "COM2.log")
         Dim Before As Long = If(File.Exists(Log), New FileInfo(Log).Length, 0)
-        Dim W As Form = Open(New Wnd_OutputPrnSetting_Cash, "TextBox1", "1", "PortLbl", "COM2")
+        Dim W As Form = Open(New Wnd_OutputPrnSetting_Cash, "TextBox1", "1", "PortTxt", "2")
         Run(W, "FunctionMenu", 1)
         Assert.Equal(2, Cfg.CashDrawer_Com)
 

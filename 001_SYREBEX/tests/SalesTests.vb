@@ -3,6 +3,7 @@
 Imports System.Reflection
 
 Public Class SalesTests
+    Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
     Private Shared Msgs As New List(Of String)
@@ -33,6 +34,14 @@ Public Class SalesTests
                 End If
             End If
         Next
+    End Sub
+
+    ' 後のテストの画面を閉じないよう、テストごとに止める
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Closer IsNot Nothing Then Closer.Stop()
+        Closer = Nothing
+        Dialogs.Clear()
+        YesToAll = False
     End Sub
 
     ' 新しいデータベースと設定、顧客1・担当1・商品（1:外税1000 2:内税1100 3:非課税500 4:税抜10%引 5:税込10%引 6:100P=100円）

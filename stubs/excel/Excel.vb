@@ -16,7 +16,7 @@ Namespace Global.ExcelStub
     ''' <summary>
     ''' Excel.Application：Workbooks、Application、Visible、DisplayAlerts、Quit
     ''' </summary>
-    <ComVisible(True), ProgId("Excel.Application")>
+    <ProgId("Excel.Application")>
     Public Class Application
 
         Public Property Visible As Boolean = False

@@ -90,8 +90,7 @@ if [ $# -eq 0 ]; then
        "run the program with LD_PRELOAD=$STUBS_RUN/libserialstub.so"
   exit 0
 fi
+trap 'kill "${pids[@]}" 2>/dev/null || true; rm -f "${links[@]}"' EXIT
 rc=0
 LD_PRELOAD="$STUBS_RUN/libserialstub.so${LD_PRELOAD:+:$LD_PRELOAD}" "$@" || rc=$?
-kill "${pids[@]}" 2>/dev/null || true
-rm -f "${links[@]}"
 exit $rc

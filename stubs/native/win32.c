@@ -16,6 +16,7 @@
 #include <stdlib.h>
 #include <string.h>
 #include <strings.h>
+#include <unistd.h>
 #include <X11/Xlib.h>
 #include <X11/Xatom.h>
 
@@ -235,7 +236,10 @@ void *PostMessage(void *hwnd, void *msg, void *wparam, void *lparam)
     ev.xclient.data.l[1] = (long)msg;
     ev.xclient.data.l[2] = (long)wparam;
     ev.xclient.data.l[3] = (long)lparam;
-    return done(XSendEvent(d, (Window)hwnd, False, NoEventMask, &ev) ? (void *)1 : NULL);
+    if (!XSendEvent(d, (Window)hwnd, False, NoEventMask, &ev)) return done(NULL);
+    done(NULL);
+    usleep(2000);   /* Mono's queue may reorder messages that arrive in one burst: keep them apart */
+    return (void *)1;
 }
 
 void *SetForegroundWindow(void *hwnd)
