@@ -914,10 +914,13 @@ Public Class Wnd_POS_Regi2
 
     End Sub
     Private drawFlag As Boolean = False
+    Private DrawnSize As Size
     Private Sub Wnd_POS_Regi2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Moving and resizing controls inside DrawControlsForm can raise Paint again; the flag
-        ' makes those nested calls return at once.
+        ' makes those nested calls return at once, and the layout is redone only for a new size.
         If drawFlag = True Then Exit Sub
+        If Me.Size = DrawnSize Then Exit Sub
+        DrawnSize = Me.Size
         drawFlag = True
 
         Try

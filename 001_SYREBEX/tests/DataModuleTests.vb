@@ -2,9 +2,10 @@
 <Collection("Database")>
 Public Class DataModuleTests
 
-    ' 空のフォルダに MDB_Create で作り、MDB_Open で開く（起動時と同じ）
+    ' 設定は初期値、空のフォルダに MDB_Create で作り、MDB_Open で開く（起動時と同じ）
     Private Sub NewDatabase()
         MDB_Close()
+        CfgRead(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".ini"))
         Cfg.DataPath = Path.Combine(Path.GetTempPath(), "syrebex_" & Guid.NewGuid().ToString("N")) & "/"
         Directory.CreateDirectory(Cfg.DataPath)
         MDB_Create()

@@ -106,15 +106,43 @@ Public Class SalesTests
         Box(W, "TextBox12").Text = "1"
         Box(W, "TextBox17").Text = "3"
         Assert.Equal("1,600", Box(W, "TotalLbl").Text)
+        ' 精算でドロアを開き（シリアルの代役 COM2、送られたものは $STUBS_RUN/COM2.log）、レシートはこの機械の受け口へ（接続 4）
+        Dim Stubs As String = If(Environment.GetEnvironmentVariable("STUBS_RUN"), "/tmp/syrebex-stubs")
+        Dim Log As String = Path.Combine(Stubs, "COM2.log")
+        Dim Before As Long = If(File.Exists(Log), New FileInfo(Log).Length, 0)
+        Cfg.CashDrawer = 1 : Cfg.CashDrawer_Uri = 1 : Cfg.CashDrawer_Connect = 1 : Cfg.CashDrawer_Com = 2
+        Dim LS As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        LS.Start()
+        Cfg.ResheetPrn = 1 : Cfg.ResheetPrn_Uri = 1 : Cfg.ResheetPrn_Connect = 4
+        Cfg.ResheetPrn_IPAddr = "127.0.0.1" : Cfg.ResheetPrn_IPPort = CType(LS.LocalEndpoint, Net.IPEndPoint).Port
         ' 精算画面で 2000 円預かる
         Dialogs.Enqueue(Function(F)
                             Box(F, "TextBox1").Text = "2000"
-                            Run(F, "FunctionMenu", 1)
+                            Dim Cwd As String = Environment.CurrentDirectory
+                            Environment.CurrentDirectory = Stubs                    'COM2 は代役の作業フォルダにある
+                            Try
+                                Run(F, "FunctionMenu", 1)
+                            Finally
+                                Environment.CurrentDirectory = Cwd
+                            End Try
                             Run(F, "FunctionMenu", 2)
                             Return True
                         End Function)
         Run(W, "FunctionMenu", 7)
         Assert.Empty(Msgs)
+        Dim Until As Date = Now.AddSeconds(5)
+        Do While (Not File.Exists(Log) OrElse New FileInfo(Log).Length = Before) And Now < Until
+            Threading.Thread.Sleep(50)
+        Loop
+        Assert.Equal({CByte(7)}, File.ReadAllBytes(Log).Skip(CInt(Before)).ToArray)
+        Dim Got As New MemoryStream
+        Using C As Net.Sockets.TcpClient = LS.AcceptTcpClient()
+            C.GetStream().CopyTo(Got)
+        End Using
+        LS.Stop()
+        Assert.Contains("1,600", Text.Encoding.GetEncoding("Shift_JIS").GetString(Got.ToArray))
+        Cfg.CashDrawer = 2
+        Cfg.ResheetPrn = 2
         Dim ID As String = Sql("SELECT [Index] FROM [Uri_Main] WHERE [Code]='1'")
         Assert.Equal("1,600", Sql("SELECT [Total] FROM [Uri_Main] WHERE [Index]=?", ID))
         Assert.Equal("400", Sql("SELECT [Tsurisen] FROM [Uri_Main] WHERE [Index]=?", ID))
