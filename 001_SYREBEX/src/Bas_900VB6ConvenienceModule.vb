@@ -1144,7 +1144,7 @@ Module Bas_900VB6ConvenienceModule
     ''' </summary>
     Public Function LenDir(ByVal Str As String) As Boolean
         On Error Resume Next
-        LenDir = System.IO.File.Exists(Str)
+        LenDir = System.IO.File.Exists(System.IO.Path.GetFullPath(Str))
     End Function
 
     ''' <summary>

@@ -3,6 +3,7 @@
 Imports System.Reflection
 
 Public Class CustomerTests
+    Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
     Private Shared Msgs As New List(Of String)
@@ -31,6 +32,13 @@ Public Class CustomerTests
                 F.BeginInvoke(A, F)
             End If
         Next
+    End Sub
+
+    ' 後のテストのメッセージボックスを取らないよう、テストごとにタイマーを止めて画面を閉じる
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Closer IsNot Nothing Then Closer.Dispose()
+        Closer = Nothing
+        EndTest()
     End Sub
 
     ' 新しいデータベースと設定

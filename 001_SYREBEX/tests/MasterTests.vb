@@ -4,6 +4,7 @@ Imports System.Reflection
 
 <Collection("Database")>
 Public Class MasterTests
+    Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
     Private Shared Msgs As New List(Of String)
@@ -32,6 +33,13 @@ Public Class MasterTests
                 F.BeginInvoke(Sub() A(F))
             End If
         Next
+    End Sub
+
+    ' 後のテストのメッセージボックスを取らないよう、テストごとにタイマーを止めて画面を閉じる
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Closer IsNot Nothing Then Closer.Dispose()
+        Closer = Nothing
+        EndTest()
     End Sub
 
     Private Shared Sub NewDb()

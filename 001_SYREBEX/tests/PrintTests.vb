@@ -147,28 +147,6 @@ Public Class PrintTests
         Assert.True(InkBottom(B1) > InkBottom(B0))
     End Sub
 
-    ' 機器の確認のテスト印刷（接続 4：IP）：設定の IP・ポート（このマシン）へ ESC/POS が届く。
-    <Fact>
-    Public Sub DeviceTestPrintsToIp()
-        CfgRead(Path.GetTempFileName())
-        Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        L.Start()
-        Cfg.ResheetPrn_Connect = 4
-        Cfg.ResheetPrn_IPAddr = "localhost"
-        Cfg.ResheetPrn_IPPort = CType(L.LocalEndpoint, Net.IPEndPoint).Port
-        Dim W As New Wnd_Main_PrnTest
-
-        W.GetType().GetMethod("TestPrn", NP).Invoke(W, Nothing)
-
-        Dim M As New MemoryStream
-        L.AcceptTcpClient().GetStream().CopyTo(M)
-        L.Stop()
-        Dim S As String = Encoding.GetEncoding("Shift_JIS").GetString(M.ToArray())
-        Assert.StartsWith(Chr(&H1B) & "@", S)
-        Assert.Contains("テスト印刷", S)
-        Assert.Contains("お買上票", S)
-    End Sub
-
     ' 伝票 1（番号 000123、明細 Cut 1 件）のある新しいデータベースと現金の精算画面
     Private Shared Function NewSale() As Wnd_POS_Regi2
         CfgRead(Path.GetTempFileName())

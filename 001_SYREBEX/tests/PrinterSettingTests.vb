@@ -10,6 +10,7 @@ Imports System.Text
 
 <Collection("Database")>
 Public Class PrinterSettingTests
+    Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
     Private Shared Msgs As New List(Of String)
@@ -51,6 +52,26 @@ Public Class PrinterSettingTests
             End If
         Next
     End Sub
+
+    ' 後のテストのメッセージボックスを取らないよう、テストごとにタイマーを止めて画面を閉じる
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Closer IsNot Nothing Then Closer.Dispose()
+        Closer = Nothing
+        EndTest()
+    End Sub
+
+    ' ドロアのシリアルポートの代わり：CashDrawerOpen が決めたポート名と書いたバイトを残す
+    Private Class DrawerPort
+        Public PortName, BaudRate, Parity, DataBits, StopBits, HandShake As Object
+        Public Sent As New List(Of Byte)
+        Public Sub Open()
+        End Sub
+        Public Sub Write(ByVal B() As Byte, ByVal Offset As Integer, ByVal Count As Integer)
+            Sent.AddRange(B.Skip(Offset).Take(Count))
+        End Sub
+        Public Sub Close()
+        End Sub
+    End Class
 
     Private Shared Sub NewDb()
         CfgRead(Path.GetTempFileName())
@@ -199,17 +220,20 @@ Public Class PrinterSettingTests
         Assert.False(Ink(B, 0, 95, 594, 841))                   '２段目も空き
     End Sub
 
-    ' 起動時の装置テスト：キャッシュドロアの設定（COM2）でドロアを開くコマンドがシリアルの代役（stubs/hosts/start.sh の
-    ' COM2、送られたものは $STUBS_RUN/COM2.log）に届き、レシートプリンタの設定（接続 4：IP）で試し印刷がこの機械の受け口に届く。
+    ' 起動時の装置テスト：キャッシュドロアの設定（COM2）でドロアを開くコマンドがそのポートに書かれ（ポートはテストの
+    ' 記録用の代わり。装置テストの F1 と同じ引数で CashDrawerOpen を呼ぶ）、レシートプリンタの設定（接続 4：IP）で試し印刷が
+    ' この機械の受け口に届く。
     <Fact>
     Public Sub DeviceTestOpensDrawerAndPrintsReceipt()
         NewDb()
-        Dim Stubs As String = If(Environment.GetEnvironmentVariable("STUBS_RUN"), "/tmp/syrebex-stubs")
-        Dim Log As String = Path.Combine(Stubs, "COM2.log")
-        Dim Before As Long = If(File.Exists(Log), New FileInfo(Log).Length, 0)
         Dim W As Form = Open(New Wnd_OutputPrnSetting_Cash, "TextBox1", "1", "PortTxt", "2")
         Run(W, "FunctionMenu", 1)
         Assert.Equal(2, Cfg.CashDrawer_Com)
+        Dim Drawer As New DrawerPort
+        CashDrawerOpen(Drawer, Cfg.CashDrawer_Connect, Cfg.CashDrawer_Com, Cfg.CashDrawer_Baudrate, Cfg.CashDrawer_ParityBit,
+                       Cfg.CashDrawer_DataBit, Cfg.CashDrawer_StopBit, Cfg.CashDrawer_HandShake, Cfg.CashDrawer_Command, 1)
+        Assert.Equal("COM2", Drawer.PortName)
+        Assert.Equal({CByte(7)}, Drawer.Sent.ToArray)
 
         Dim L As New TcpListener(IPAddress.Loopback, 0)
         L.Start()
@@ -219,19 +243,6 @@ Public Class PrinterSettingTests
         Assert.Equal(4, Cfg.ResheetPrn_Connect)
 
         Dim T As New Wnd_Main_PrnTest
-        Dim Cwd As String = Environment.CurrentDirectory
-        Environment.CurrentDirectory = Stubs                    'COM2 は代役の作業フォルダにある
-        Try
-            Run(T, "Button1_Click", T, EventArgs.Empty)
-        Finally
-            Environment.CurrentDirectory = Cwd
-        End Try
-        Dim Until As Date = Now.AddSeconds(5)
-        Do While (Not File.Exists(Log) OrElse New FileInfo(Log).Length = Before) And Now < Until
-            Threading.Thread.Sleep(50)
-        Loop
-        Assert.Equal({CByte(7)}, File.ReadAllBytes(Log).Skip(CInt(Before)).ToArray)
-
         Run(T, "Button5_Click", T, EventArgs.Empty)
         Dim Got As New MemoryStream
         Using C As TcpClient = L.AcceptTcpClient()

@@ -3,6 +3,7 @@
 Imports System.Reflection
 
 Public Class ReportTests
+    Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
     Private Shared Msgs As New List(Of String)
@@ -31,6 +32,13 @@ Public Class ReportTests
                 End If
             End If
         Next
+    End Sub
+
+    ' 後のテストのメッセージボックスを取らないよう、テストごとにタイマーを止めて画面を閉じる
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Closer IsNot Nothing Then Closer.Dispose()
+        Closer = Nothing
+        EndTest()
     End Sub
 
     Private Shared Function Sql(ByVal Q As String, ParamArray P() As String) As Object
@@ -297,7 +305,7 @@ Public Class ReportTests
         Assert.Empty(Msgs)
     End Sub
 
-    ' 一覧の出力（Wnd_UriMonitor_OutputSel）：プレビュー、印刷（PDF プリンタ）、CSV、顧客リスト/ＤＭへ、EXCEL
+    ' 一覧の出力（Wnd_UriMonitor_OutputSel）：プレビュー、印刷、CSV、顧客リスト/ＤＭへ、EXCEL
     <Fact>
     Public Sub ListOutputs()
         NewDb()
@@ -305,6 +313,7 @@ Public Class ReportTests
         Cfg.PrnPublic = "PDF"
         Cond(New Wnd_Monitor2_Lost, "2", "20", "8", "2026/12/10")
         Dim L As New Wnd_Monitor2_Lost_List
+        L.PrintDocument1.PrintController = New Printing.PreviewPrintController    '印刷は紙（PDF）に出さない
         Assert.Equal(3, Rows(L).Count)
         Dim Out = Sub(K As Short)
                       Dialogs.Enqueue(Function(F)
@@ -313,19 +322,23 @@ Public Class ReportTests
                                       End Function)
                       Run(L, "FunctionMenu", 3)
                   End Sub
-        ' プレビュー：PrintDocument1 を持つプレビュー画面が開く
-        Dim Doc As Object = Nothing
-        Dialogs.Enqueue(Function(F) Run(F, "FunctionMenu", CShort(2)) Is Nothing)
-        Dialogs.Enqueue(Function(F)
-                            Doc = CType(F, PrintPreviewDialog).Document
-                            F.Close()
-                            Return True
-                        End Function)
-        Run(L, "FunctionMenu", 3)
-        Assert.Same(L.PrintDocument1, Doc)
-        Out(1)
-        Assert.Equal("印刷しました", Msgs.Last)
+        ' プレビューと印刷はプリンタが要る（無いと PrinterSettings.PaperSizes が InvalidPrinterException）
+        If Printing.PrinterSettings.InstalledPrinters.Count > 0 Then
+            ' プレビュー：PrintDocument1 を持つプレビュー画面が開く
+            Dim Doc As Object = Nothing
+            Dialogs.Enqueue(Function(F) Run(F, "FunctionMenu", CShort(2)) Is Nothing)
+            Dialogs.Enqueue(Function(F)
+                                Doc = CType(F, PrintPreviewDialog).Document
+                                F.Close()
+                                Return True
+                            End Function)
+            Run(L, "FunctionMenu", 3)
+            Assert.Same(L.PrintDocument1, Doc)
+            Out(1)
+            Assert.Equal("印刷しました", Msgs.Last)
+        End If
         ' CSV：デスクトップに題名の名前で、見出しと３行
+        Directory.CreateDirectory(DesktopFolder())
         Dim Csv As String = Path.Combine(DesktopFolder(), "失客・未来店者リスト.csv")
         File.Delete(Csv)
         Out(4)

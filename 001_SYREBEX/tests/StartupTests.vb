@@ -3,6 +3,7 @@ Imports System.Text
 ' 起動・終了、バックアップと復元、郵便番号簿、新しいデータベース、お店情報、メールテンプレート、着信
 ' 各画面を開き、利用者と同じようにボタンを押して（メッセージボックスは最初のボタン）結果を見る。
 Public Class StartupTests
+    Implements IDisposable
 
     ''' <summary>
     ''' 一番手前の画面が次の種類になったら、その画面に決めた操作をする（100ms ごと）。
@@ -11,6 +12,10 @@ Public Class StartupTests
         Private Steps As New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
         Private Last As Form
         Private WithEvents Tm As New Timer With {.Interval = 100}
+
+        Public Sub New()
+            Timers.Add(Tm)
+        End Sub
 
         Public Sub Add(ByVal T As Type, ByVal A As Action(Of Form))
             Steps.Enqueue(New KeyValuePair(Of Type, Action(Of Form))(T, A))
@@ -38,6 +43,15 @@ Public Class StartupTests
             Top.BeginInvoke(Steps.Dequeue().Value, Top)
         End Sub
     End Class
+
+    Private Shared Timers As New List(Of Timer)
+
+    ' 失敗で残った操作が後のテストの画面を押さないよう、テストごとにタイマーを止めて画面を閉じる
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Timers.ForEach(Sub(T) T.Dispose())
+        Timers.Clear()
+        EndTest()
+    End Sub
 
     ' 空のデータフォルダ（設定は初期値）
     Private Shared Function NewDataPath(ByVal Name As String) As String
