@@ -36,12 +36,13 @@ Public Class SalesTests
         Next
     End Sub
 
-    ' 後のテストの画面を閉じないよう、テストごとに止める
+    ' 後のテストの画面を閉じないよう、テストごとに止めて画面を閉じる
     Public Sub Dispose() Implements IDisposable.Dispose
         If Closer IsNot Nothing Then Closer.Stop()
         Closer = Nothing
         Dialogs.Clear()
         YesToAll = False
+        EndTest()
     End Sub
 
     ' 新しいデータベースと設定、顧客1・担当1・商品（1:外税1000 2:内税1100 3:非課税500 4:税抜10%引 5:税込10%引 6:100P=100円）
@@ -106,11 +107,7 @@ Public Class SalesTests
         Box(W, "TextBox12").Text = "1"
         Box(W, "TextBox17").Text = "3"
         Assert.Equal("1,600", Box(W, "TotalLbl").Text)
-        ' 精算でドロアを開き（シリアルの代役 COM2、送られたものは $STUBS_RUN/COM2.log）、レシートはこの機械の受け口へ（接続 4）
-        Dim Stubs As String = If(Environment.GetEnvironmentVariable("STUBS_RUN"), "/tmp/syrebex-stubs")
-        Dim Log As String = Path.Combine(Stubs, "COM2.log")
-        Dim Before As Long = If(File.Exists(Log), New FileInfo(Log).Length, 0)
-        Cfg.CashDrawer = 1 : Cfg.CashDrawer_Uri = 1 : Cfg.CashDrawer_Connect = 1 : Cfg.CashDrawer_Com = 2
+        ' 精算のレシートはこの機械の受け口へ（接続 4）。ドロアのコマンドは PrinterSettingTests で見る（シリアル装置によらない）
         Dim LS As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         LS.Start()
         Cfg.ResheetPrn = 1 : Cfg.ResheetPrn_Uri = 1 : Cfg.ResheetPrn_Connect = 4
@@ -118,30 +115,18 @@ Public Class SalesTests
         ' 精算画面で 2000 円預かる
         Dialogs.Enqueue(Function(F)
                             Box(F, "TextBox1").Text = "2000"
-                            Dim Cwd As String = Environment.CurrentDirectory
-                            Environment.CurrentDirectory = Stubs                    'COM2 は代役の作業フォルダにある
-                            Try
-                                Run(F, "FunctionMenu", 1)
-                            Finally
-                                Environment.CurrentDirectory = Cwd
-                            End Try
+                            Run(F, "FunctionMenu", 1)
                             Run(F, "FunctionMenu", 2)
                             Return True
                         End Function)
         Run(W, "FunctionMenu", 7)
         Assert.Empty(Msgs)
-        Dim Until As Date = Now.AddSeconds(5)
-        Do While (Not File.Exists(Log) OrElse New FileInfo(Log).Length = Before) And Now < Until
-            Threading.Thread.Sleep(50)
-        Loop
-        Assert.Equal({CByte(7)}, File.ReadAllBytes(Log).Skip(CInt(Before)).ToArray)
         Dim Got As New MemoryStream
         Using C As Net.Sockets.TcpClient = LS.AcceptTcpClient()
             C.GetStream().CopyTo(Got)
         End Using
         LS.Stop()
         Assert.Contains("1,600", Text.Encoding.GetEncoding("Shift_JIS").GetString(Got.ToArray))
-        Cfg.CashDrawer = 2
         Cfg.ResheetPrn = 2
         Dim ID As String = Sql("SELECT [Index] FROM [Uri_Main] WHERE [Code]='1'")
         Assert.Equal("1,600", Sql("SELECT [Total] FROM [Uri_Main] WHERE [Index]=?", ID))
