@@ -73,30 +73,6 @@ Public Class DataModuleTests
         Assert.Equal("山田7", Tks_GetName("7"))
     End Sub
 
-    ' 予約：新規保存（メモはファイル）、上書き、削除
-    <Fact>
-    Public Sub ReservationSavedOverwrittenAndDeleted()
-        NewDatabase()
-        Data_Save_Reserve(0, "", "2024/05/01", "10:00", "11:00", "7", "山田", "5", "2", "カラー希望")
-        Dim cm = Db.CreateCommand()
-        cm.CommandText = "SELECT * FROM [Reserve] WHERE [Date]='2024/05/01'"
-        Dim rd = cm.ExecuteReader()
-        Assert.True(rd.Read())
-        Dim ID As String = SRtrim(rd("Index"))
-        rd.Close()
-        Assert.Equal("カラー希望", File.ReadAllText(Cfg.DataPath & "Reserve\" & ID & ".txt"))
-
-        Data_Save_Reserve(1, ID, "2024/05/02", "13:00", "14:30", "7", "山田", "5", "2", "")
-        rd = cm.ExecuteReader()
-        Assert.False(rd.Read())
-        rd.Close()
-
-        Data_Delete_Reaserve(ID)
-        cm.CommandText = "SELECT COUNT(*) FROM [Reserve]"
-        Assert.Equal(0, CInt(cm.ExecuteScalar()))
-        Assert.False(File.Exists(Cfg.DataPath & "Reserve\" & ID & ".txt"))
-    End Sub
-
     <Fact>
     Public Sub SavedSlipsRecomputeCustomerTotalsAndRanks()
         NewDatabase()

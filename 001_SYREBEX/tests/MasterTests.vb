@@ -145,6 +145,8 @@ Public Class MasterTests
         Box(W, "TextBox1").Text = "1" : Box(W, "TextBox2").Text = "佐藤" : Box(W, "TextBox6").Text = "1"
         Run(W, "FunctionMenu", 7)
         Box(W, "TextBox1").Text = "1" : Box(W, "TextBox2").Text = "鈴木"
+        Box(W, "TextBox2").Focus()          'コード欄を先に離れる（画面にフォーカスがあれば「登録済み」の確認がここで出る）
+        Application.DoEvents()
         Run(W, "FunctionMenu", 7)
         Assert.Contains(Msgs, Function(M) M.Contains("このコードは既に使われています"))
         Box(W, "TextBox1").Text = "2" : Box(W, "TextBox6").Text = "1" : Box(W, "TextBox5").Text = "2"

@@ -307,7 +307,8 @@ Public Class SalesTests
         Assert.Equal("メモ", LV.Items(0).SubItems(4).Text)
         L.Close()
 
-        ' 削除
+        ' 削除（メモのファイルも消える）
+        Assert.True(File.Exists(Cfg.DataPath & "Reserve\" & ID & ".txt"))
         YesToAll = True
         E = New Wnd_Reserve_Edit
         E.Show(R, 1, ID, D, "14:00", "15:00", "1", "山田", "1", "1", "メモ")
@@ -315,6 +316,7 @@ Public Class SalesTests
         Run(E, "FunctionMenu", 3)
         Run(R, "Wnd_Reserve_Activated", R, EventArgs.Empty)
         Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Reserve]"))
+        Assert.False(File.Exists(Cfg.DataPath & "Reserve\" & ID & ".txt"))
         R.Close()
     End Sub
 
