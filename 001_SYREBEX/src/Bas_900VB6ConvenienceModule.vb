@@ -871,10 +871,9 @@ Module Bas_900VB6ConvenienceModule
                         LenG = Bas_900VB6ConvenienceModule.LenB(Ret)
                     Next
                 End If
-                ' The pad length counts characters, not bytes. "あ" with P=4 gets 3 spaces, 5 bytes
-                ' in all. The pad source holds 80 spaces; a larger gap throws, and the catch
-                ' returns Ret unpadded.
-                If Ret.Length < P Then Ret = Ret & "                                                                                ".Substring(0, P - Ret.Length)
+                ' 足りない桁（全角2バイト、半角1バイト）を空白で埋める。空白は80桁まで。
+                LenG = Bas_900VB6ConvenienceModule.LenB(Ret)
+                If LenG < P Then Ret = Ret & "                                                                                ".Substring(0, CInt(P - LenG))
             Catch ex As Exception
 
             End Try

@@ -91,7 +91,7 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox1.MaxLength = 1
         Me.TextBox1.Location = New System.Drawing.Point(170, 62)
         Me.TextBox1.Size = New System.Drawing.Size(20, 23)
-        Me.TextBox1.TabIndex = 1
+        Me.TextBox1.TabIndex = 0
         Me.TextBox1.Name = "TextBox1"
         '
         'Label3
@@ -121,7 +121,7 @@ Partial Class Wnd_OutputPrnSetting_Cash
         Me.TextBox2.MaxLength = 1
         Me.TextBox2.Location = New System.Drawing.Point(170, 90)
         Me.TextBox2.Size = New System.Drawing.Size(20, 23)
-        Me.TextBox2.TabIndex = 2
+        Me.TextBox2.TabIndex = 1
         Me.TextBox2.Name = "TextBox2"
         '
         'MachineLbl

@@ -321,8 +321,8 @@ Public Class Wnd_POS
             ' ウィンドウの初期位置を決定する。
             Me.Location = New Point(Cfg.PosWndLeft, Cfg.PosWndTop)
 
-            ' ウィンドウのサイズを復元する。
-            Me.Size = New Size(Cfg.PosWndWidth, Cfg.PosWndHeight)
+            ' ウィンドウのサイズを復元する（初回はサイズが無いのでデザイン時のまま。Mono は 0 のサイズを最小サイズに丸めない）
+            If Cfg.PosWndWidth > 0 And Cfg.PosWndHeight > 0 Then Me.Size = New Size(Cfg.PosWndWidth, Cfg.PosWndHeight)
 
             ' ウィンドウの状態復元
             Select Case Cfg.PoSWndState
@@ -584,6 +584,8 @@ Public Class Wnd_POS
         WndButtonPOSInitialize(Me, 1)
     End Sub
 
+    Private DrawnSize As Size                           '前回配置したときの画面の大きさ
+
     ''' <summary>
     ''' コントロールのリサイズ
     ''' </summary>
@@ -596,7 +598,13 @@ Public Class Wnd_POS
         If drawFlag = False Then
             drawFlag = True
             Try
-                Call DrawControlsForm()
+                ' 大きさが前回と同じならグラデーションだけ描く（配置し直すと再描画が続き、描画が止まらない）
+                If Me.Size = DrawnSize Then
+                    Call DrawMapForm()
+                Else
+                    DrawnSize = Me.Size
+                    Call DrawControlsForm()
+                End If
             Catch ex As Exception
 
             End Try

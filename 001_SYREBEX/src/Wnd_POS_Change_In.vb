@@ -583,10 +583,15 @@ Public Class Wnd_POS_Change_In
 
     '画面再描画時の処理
     Private Sub Wnd_POS_Change_In_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        ' Layout is reapplied on every paint. Because of the ResizeRedraw style set in Load, this
-        ' also runs on each resize.
+        ' 大きさが前回と同じなら配置し直さない（配置し直すと再描画が続き、描画が止まらない）
+        If Me.Size = DrawnSize Then Exit Sub
+        DrawnSize = Me.Size
+        ' Because of the ResizeRedraw style set in Load, each resize paints and the layout follows
+        ' the new size.
         DrawControlsForm()
     End Sub
+
+    Private DrawnSize As Size                           '前回配置したときの画面の大きさ
 
     Private Sub DrawControlsForm()
 

@@ -582,9 +582,14 @@ Public Class Wnd_POS_Change_Out
     '******************************************************************************
 
     Private Sub Wnd_POS_Change_Out_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        ' 大きさが前回と同じなら配置し直さない（配置し直すと再描画が続き、描画が止まらない）
+        If Me.Size = DrawnSize Then Exit Sub
+        DrawnSize = Me.Size
         ' フォームリサイズ時にコントロールの属性を再生成
         DrawControlsForm()
     End Sub
+
+    Private DrawnSize As Size                           '前回配置したときの画面の大きさ
 
     Private Sub DrawControlsForm()
         Dim Wai As Single                ' 基となるフォームの縦伸縮率

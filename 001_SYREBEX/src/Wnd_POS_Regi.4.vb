@@ -359,6 +359,10 @@ Partial Public Class Wnd_POS_Regi
             ControlsInitView = 0
         End If
 
+        ' 小計は値引１の左に置く（デザインの位置では税・値引２と重なり、税額が隠れる）
+        minTotalTitleLbl.Left = NebikiTitleLbl1.Left - THaba4
+        MinTotalLbl.Left = minTotalTitleLbl.Left + THaba3
+
     End Sub
 
     Private Sub Wnd_POS_Regi_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -695,6 +699,8 @@ Partial Public Class Wnd_POS_Regi
         Catch ex As Exception
         End Try
         DataSet = 0
+        ' 表示した明細で合計を出し直す（F3 の1行削除は DataView のあとに合計を呼ばない）
+        TotalCalc()
     End Sub
 
     Private Sub SetText(ByVal Index As Integer, ByVal S As String)
@@ -832,7 +838,8 @@ Partial Public Class Wnd_POS_Regi
                     PointGet = PItem
                 End If
             End If
-            PointNow = TksPoint + PointGet - PointUse
+            ' 保有ポイント（この伝票の分は含まない：精算画面の保有P、レシートの前回ポイント）
+            PointNow = TksPoint
             ' 訂正中の伝票は前回付与分を差し引いて表示
             If SetNew <> -1 And BeforeTksCode = TextBox(1).Text Then PointNow -= Val(BeforePoint)
             PointLbl.Text = PointNow.ToString & "P"

@@ -602,8 +602,13 @@ Public Class Wnd_POS_SettingDate
     '*　戻値：なし
     '********************************************************************************
     Private Sub Wnd_POS_SettingDate_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        ' 大きさが前回と同じなら配置し直さない（配置し直すと再描画が続き、描画が止まらない）
+        If Me.Size = DrawnSize Then Exit Sub
+        DrawnSize = Me.Size
         DrawControlsForm()
     End Sub
+
+    Private DrawnSize As Size                           '前回配置したときの画面の大きさ
     '********************************************************************************
     '*　機能：再描画処理
     '*　引数：なし

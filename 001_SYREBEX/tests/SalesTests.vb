@@ -230,7 +230,8 @@ Public Class SalesTests
         Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Uri_Main]"))
     End Sub
 
-    ' POS：バーコード（2＋商品コード8桁）で明細を入れて登録 → [Uri_Main] Pos=2。精算を中止すると預り金は数えない
+    ' POS：バーコード（2＋商品コード8桁）で明細を入れて F7 → [Uri_Main] Pos=2 → 精算：2000 円預かって釣銭 900、ドロアを開くコマンドは
+    ' COM2（シリアルの代わり、stubs/hosts/start.sh）へ、レシートは接続 2（ファイル）へ。精算を中止すると預り金は数えない
     <Fact>
     Public Sub PosSaleWithScannedItem()
         NewDb()
@@ -238,8 +239,11 @@ Public Class SalesTests
         Cfg.BarScan_Pos = 1
         Cfg.ClientAllFunctionEnabled = 0
         Cfg.PosChange = 0
-        Cfg.ResheetPrn = 0          'レシートなし（精算画面は下で直接開く）
-        Cfg.CashDrawer = 0
+        Cfg.CashDrawer = 1 : Cfg.CashDrawer_Com = 2
+        Cfg.ResheetPrn = 1 : Cfg.ResheetPrn_Connect = 2 : Cfg.ResheetPrn_Printer = Cfg.DataPath & "receipt.bin"
+        Dim StubDir As String = If(Environment.GetEnvironmentVariable("STUBS_RUN"), "/tmp/syrebex-stubs")
+        Dim ComLog As String = Path.Combine(StubDir, "COM2.log")
+        Dim ComLen As Long = If(File.Exists(ComLog), New FileInfo(ComLog).Length, 0)
         Dim W As New Wnd_POS_Regi
         W.Show(0, 0, 600, 800, 1, Color.Black)
         Application.DoEvents()
@@ -250,16 +254,52 @@ Public Class SalesTests
         Assert.Equal("1,100", Box(W, "TotalLbl").Text)
         Box(W, "TextBox1").Text = "1"
         Box(W, "TextBox2").Text = "1"
-        Run(W, "FunctionMenu", 1)
+        ' 精算画面：預りを入れて F7、終わったら F9 で閉じる
+        Dim Started As Boolean = False
+        Dim Change As String = ""
+        Dialogs.Enqueue(Function(F)
+                            If Not Started Then
+                                Box(F, "TextBox3").Text = "2000"
+                                Run(F, "FunctionMenu", 90)
+                                Started = True
+                            End If
+                            If Box(F, "Button1").Text <> "F7:再精算" Then Return False
+                            Change = Box(F, "RefTxt2").Text & " " & Box(F, "SLabel9").Text & "/" & Box(F, "SLabel11").Text & "/" & Box(F, "SLabel12").Text
+                            Run(F, "FunctionMenu", 99)
+                            Return True
+                        End Function)
+        Dim OldDir As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = StubDir                  'ポート名 "COM2" はカレントの下（疑似端末へのリンク）
+        Try
+            Run(W, "FunctionMenu", 1)
+        Finally
+            Environment.CurrentDirectory = OldDir
+        End Try
         Assert.Empty(Msgs)
         Assert.Equal("2", Sql("SELECT [Pos] FROM [Uri_Main]"))
         Assert.Equal("1,100", Sql("SELECT [Total] FROM [Uri_Main]"))
         Assert.Equal("カット", Sql("SELECT [ItemName] FROM [Uri_Sub]"))
-        ' 精算画面を中止（F9）で閉じる
+        Assert.Equal("900 0/11/11", Change)            '釣銭と、保有・今回・現在のポイント
+        Assert.Equal("2000", Sql("SELECT [Azukari] FROM [Uri_Main]"))
+        Assert.Equal("900", Sql("SELECT [Tsurisen] FROM [Uri_Main]"))
+        Assert.Equal(1100L, Cfg.PosChange)
+        Dim Receipt As String = Text.Encoding.GetEncoding("Shift_JIS").GetString(File.ReadAllBytes(Cfg.ResheetPrn_Printer))
+        Assert.Contains("カット", Receipt)
+        Assert.Contains("2,000円", Receipt)
+        Assert.Contains("900円", Receipt)
+        Dim T As Date = Now.AddSeconds(5)
+        Do While New FileInfo(ComLog).Length = ComLen And Now < T
+            Threading.Thread.Sleep(50)
+        Loop
+        Using S As New FileStream(ComLog, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+            S.Position = ComLen
+            Assert.Equal(7, S.ReadByte())
+        End Using
+
+        ' 精算画面を中止（F9）で閉じる → つり銭の残高は変わらない
         Dialogs.Enqueue(Function(F) Run(F, "FunctionMenu", 99) Is Nothing)
-        Dim ID As String = Sql("SELECT [Index] FROM [Uri_Main]")
-        Run(W, "ResheetRegi", ID)
-        Assert.Equal(0L, Cfg.PosChange)
+        Run(W, "ResheetRegi", Sql("SELECT [Index] FROM [Uri_Main]"))
+        Assert.Equal(1100L, Cfg.PosChange)
         W.Close()
     End Sub
 
