@@ -838,7 +838,6 @@ Partial Public Class Wnd_Item
                     Dim f1 As New Wnd_ItemClass1Search
                     If f1.ShowDialog(Me, 0, "") = DialogResult.OK Then
                         TextBox(2).Text = Cfg.WinStr(2)
-                        Call ItemClassDataSet()
                     End If
                 Case 3
                     Dim f2 As New Wnd_ItemClass2Search
@@ -1130,6 +1129,7 @@ Partial Public Class Wnd_Item
                     If f.ShowDialog(Me, Me.Top, Me.Left, WNDNAME) = DialogResult.OK Then
                         Call OutputExecute(Val(Cfg.WinStr(4)))
                     End If
+                    TextBox(St).Focus()
                 End If
             Case 3
                 If SetNew = 0 Then

@@ -213,6 +213,17 @@ Public Class MasterTests
             More.Add(Pg.HasMorePages)
         Next
         Assert.Equal({True, False}, More.ToArray())
+
+        ' 技術分類を検索画面で選んでも種別は消えない
+        Sql("INSERT INTO [ItemClass1]([Index],[Code],[Name],[CODEINDEX]) VALUES ('00000001','1','カット','00000001')")
+        Box(W, "TextBox4").Text = "2"
+        Dialogs.Enqueue(Sub(S As Form)
+                            Run(S, "Timer1_Tick", Nothing, EventArgs.Empty)     '一覧を読んでから決定（F7）
+                            Run(S, "FunctionMenu", 1)
+                        End Sub)
+        Run(W, "RefarenceInput", 2)
+        Assert.Equal("1", Box(W, "TextBox2").Text)
+        Assert.Equal("2", Box(W, "TextBox4").Text)
         W.Close()
     End Sub
 End Class
