@@ -112,7 +112,7 @@ Public Class Wnd_SystemMail
             ' The saved bounds are applied before WindowChkCenter, so that call works on them.
             Me.Top = Cfg.MailWndTop
             Me.Left = Cfg.MailWndLeft
-            Me.Height = Cfg.MailWndHeight
+            If Cfg.MailWndHeight > 0 Then Me.Height = Cfg.MailWndHeight     '初回は保存した高さが 0（Mono では負の高さになる）
 
             '大きさ設定
             WindowChkCenter(Me, 0)

@@ -464,8 +464,8 @@ Partial Public Class Wnd_TksDMList_List
         Dim i As Integer
 
         Try
-            ' The list is hidden while it fills so it does not repaint for every row.
-            ListView1.Visible = False
+            ' The list is not repainted while it fills (hiding it instead loses the header under Mono).
+            ListView1.BeginUpdate()
             ListView1.Items.Clear()
             For i = 0 To DSize - 1
                 With D(i)
@@ -508,7 +508,7 @@ Partial Public Class Wnd_TksDMList_List
                     ListView1.Items(i).SubItems.Add(.Bikou)
                 End With
             Next i
-            ListView1.Visible = True
+            ListView1.EndUpdate()
 
             Label4.Text = DSize.ToString + "件"
         Catch ex As Exception

@@ -249,7 +249,7 @@ Partial Class Wnd_TksPointList_List
         'Wnd_TksPointList_List
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(1067, 600)
         Me.Controls.Add(Me.Panel2)
         Me.Controls.Add(Me.Panel1)

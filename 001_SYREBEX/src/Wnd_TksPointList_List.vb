@@ -663,8 +663,8 @@ Public Class Wnd_TksPointList_List
         Dim a As Integer
 
         Try
-            ' The list is hidden while it is filled, which avoids a repaint for every added item.
-            ListView1.Visible = False
+            ' The list is not repainted while it is filled (hiding it instead loses the header under Mono).
+            ListView1.BeginUpdate()
             ListView1.Items.Clear()
 
             For a = 0 To DSize - 1
@@ -682,7 +682,7 @@ Public Class Wnd_TksPointList_List
 
             Next
 
-            ListView1.Visible = True
+            ListView1.EndUpdate()
 
             Label4.Text = DSize.ToString() + "件"
 

@@ -370,7 +370,7 @@ Partial Class Wnd_TksSendMail
         'Wnd_TksSendMail
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(650, 488)
         Me.Controls.Add(Me.RefTxt4)
         Me.Controls.Add(Me.Button16)

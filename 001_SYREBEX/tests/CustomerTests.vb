@@ -1,4 +1,4 @@
-' 顧客マスタ（Wnd_Tks）と顧客リスト（Wnd_TksDMList_List）：登録・修正・移動・削除・履歴・一覧・一括変更
+' 顧客マスタ（Wnd_Tks）と顧客リスト（Wnd_TksDMList_List）：登録・修正・移動・削除・履歴・一覧・一括変更・ファイル出力・一括メール
 ' 画面は本物を開き、非公開の FunctionMenu などを呼ぶ。出たメッセージボックスは文言を記録して閉じる。
 Imports System.Reflection
 
@@ -220,6 +220,78 @@ Public Class CustomerTests
         Assert.Equal("2", Sql("SELECT [DMResign] FROM [Tks] WHERE [Code]=?", Code))
         Assert.Equal("1", Sql("SELECT [Sex] FROM [Tks] WHERE [Code]<>?", Code))
         L.Close()
+    End Sub
+
+    ' 顧客リストの出力：F1 → F7:CSV と F6:EXCEL でデスクトップにファイルができ、顧客の名前・住所が入る
+    <Fact>
+    Public Sub ListOutputsCsvAndExcelToDesktop()
+        NewDb()
+        Sql("INSERT INTO [Tks] ([Index],[Code],[Name],[Addr1],[Resign],[DMResign],[CODEINDEX]) VALUES (?,?,?,?,?,?,?)",
+            "00000001", "1", "山田 花子", "東京都千代田区1-1", "1", "1", "00000001")
+        For I As Integer = 0 To 100
+            Cfg.TksDMListStr(I) = ""
+        Next
+        Dim L As New Wnd_TksDMList_List
+        L.Show(0)
+        Dim T As Date = Now.AddSeconds(20)
+        Do While CType(Box(L, "ListView1"), ListView).Items.Count < 1 And Now < T
+            Application.DoEvents()
+        Loop
+
+        ' 出力の選択 → ファイル名の画面
+        Directory.CreateDirectory(DesktopFolder())
+        Dim Name As String = "list" & Guid.NewGuid().ToString("N")
+        For Each Kind As Integer In {7, 6}
+            OnDialog = Sub(F As Form)
+                           OnDialog = Sub(G As Form)
+                                          Box(G, "TextBox1").Text = Name
+                                          Run(G, "FunctionMenu", 1)
+                                      End Sub
+                           Run(F, "FunctionMenu", CShort(Kind))
+                       End Sub
+            Run(L, "FunctionMenu", 3)
+        Next
+        L.Close()
+
+        Dim Csv As String = Path.Combine(DesktopFolder(), Name & ".csv")
+        Dim Xls As String = Path.Combine(DesktopFolder(), Name & ".xls")
+        Dim Lines() As String = File.ReadAllLines(Csv, Text.Encoding.Default)
+        Assert.Equal(2, Lines.Length)
+        Assert.StartsWith("""1"","""",""山田 花子"",", Lines(1))
+        Assert.Contains("""東京都千代田区1-1""", Lines(1))
+        Using S As Stream = File.OpenRead(Xls), B As New ClosedXML.Excel.XLWorkbook(S)
+            Assert.Equal("山田 花子", B.Worksheet(1).Cell(2, 3).GetString())
+            Assert.Equal("東京都千代田区1-1", B.Worksheet(1).Cell(2, 8).GetString())
+        End Using
+        File.Delete(Csv)
+        File.Delete(Xls)
+    End Sub
+
+    ' 一括メール：渡した顧客のうち PC メールを送る人だけが [SendMail] に積まれ、本文は SendMail フォルダに書かれる
+    <Fact>
+    Public Sub BulkMailQueued()
+        NewDb()
+        Sql("INSERT INTO [Tks] ([Index],[Code],[Name],[Mail1],[Mail1Resign],[CODEINDEX]) VALUES (?,?,?,?,?,?)", "00000001", "1", "山田", "a@example.jp", "1", "00000001")
+        Sql("INSERT INTO [Tks] ([Index],[Code],[Name],[Mail1],[Mail1Resign],[CODEINDEX]) VALUES (?,?,?,?,?,?)", "00000002", "2", "佐藤", "b@example.jp", "2", "00000002")
+        Dim Old As String = Environment.CurrentDirectory
+        Try
+            Environment.CurrentDirectory = Cfg.DataPath            '本文は作業フォルダの "SendMail\" の下
+            Directory.CreateDirectory(SENDMAILFOLDER)
+            Dim W As New Wnd_TksSendMail
+            W.Show(0, 0, 0, {"1", "2"}, 2, "", 0)
+            Application.DoEvents()
+            Box(W, "TextBox3").Text = "<%name%>様へ"
+            Box(W, "Bikou1").Text = "本文です"
+            YesToAll = True
+            Run(W, "FunctionMenu", 1)
+            Assert.Contains("1件のPCﾒｰﾙ送信しました", Msgs)
+            Assert.Equal(1, Sql("SELECT COUNT(*) FROM [SendMail]"))
+            Assert.Equal("a@example.jp", Sql("SELECT [Addr] FROM [SendMail] WHERE [Status]='1' AND [Flag]='1' AND [Subject]=?", "<%name%>様へ"))
+            Assert.Equal("本文です", File.ReadAllText(Path.Combine(SENDMAILFOLDER, Sql("SELECT [BodyFileName] FROM [SendMail]"))))
+        Finally
+            Cfg.SendMailNow = 0
+            Environment.CurrentDirectory = Old
+        End Try
     End Sub
 
     ' 施術イメージに描いて保存すると同じ jpg に残る
