@@ -648,7 +648,7 @@ ERR_:
         Dim sHead As Double
         Dim sTanka As Double
         Try
-            ListView1.Visible = False
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
             K = 0
             sTotal = 0
@@ -680,7 +680,7 @@ ERR_:
             Else
                 Label4.Text = "0件"
             End If
-            ListView1.Visible = True
+            ListView1.EndUpdate()
         Catch ex As Exception
         End Try
     End Sub

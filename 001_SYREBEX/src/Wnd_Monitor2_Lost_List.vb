@@ -811,7 +811,7 @@ ERR_TRAP:
         SA = 0
 
         On Error GoTo ERR_TRAP
-        ListView1.Visible = False
+        ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
         ListView1.Items.Clear()
         iRow = 0
 
@@ -898,7 +898,7 @@ ERR_TRAP:
             Label4.Text = "0件"
 
         End If
-        ListView1.Visible = True
+        ListView1.EndUpdate()
 
         Exit Sub
 ERR_TRAP:

@@ -739,7 +739,7 @@ Public Class Wnd_Monitor2_New_List
         Dim SINCOUNT As Integer = 0
         Dim SINSum As Double = 0
         Try
-            ListView1.Visible = False
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
             c = 0
             If DSize > 0 Then
@@ -796,7 +796,7 @@ Public Class Wnd_Monitor2_New_List
             Else
                 Label4.Text = "0件"
             End If
-            ListView1.Visible = True
+            ListView1.EndUpdate()
             Exit Sub
         Catch ex As Exception
         End Try

@@ -766,7 +766,7 @@ Public Class Wnd_Monitor2_RepeatStaff_List
         Try
             Dim i As Short
             Dim j As Short
-            ListView1.Visible = False
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
             j = 0
             If (DSize > 0) Then
@@ -797,7 +797,7 @@ Public Class Wnd_Monitor2_RepeatStaff_List
             Else
                 Label4.Text = "0件"
             End If
-            ListView1.Visible = True
+            ListView1.EndUpdate()
         Catch ex As Exception
         End Try
     End Sub

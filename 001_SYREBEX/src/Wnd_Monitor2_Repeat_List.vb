@@ -575,7 +575,7 @@ ERR_TRAP:
         Dim Ruikei() As Integer
 
         On Error GoTo ERR_TRAP
-        ListView1.Visible = False
+        ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
         ListView1.Items.Clear()
         iRow = 0
 
@@ -622,11 +622,11 @@ ERR_TRAP:
             Label4.Text = "0件"
 
         End If
-        ListView1.Visible = True
+        ListView1.EndUpdate()
 
         Exit Sub
 ERR_TRAP:
-        ListView1.Visible = True
+        ListView1.EndUpdate()
     End Sub
     Private Sub ExcelOutput()
         Dim iGyo As Integer

@@ -743,7 +743,7 @@ Public Class Wnd_Monitor3_ItemClass_List
             End Select
         Next i
         Try
-            ListView1.Visible = False
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
             cursel = 0
             If DSize > 0 Then
@@ -781,7 +781,7 @@ Public Class Wnd_Monitor3_ItemClass_List
             Else
                 Label4.Text = "0件"
             End If
-            ListView1.Visible = True
+            ListView1.EndUpdate()
         Catch ex As Exception
         End Try
     End Sub

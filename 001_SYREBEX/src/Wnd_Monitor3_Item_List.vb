@@ -819,7 +819,7 @@ Public Class Wnd_Monitor3_Item_List
         Next i
 
         Try
-            ListView1.Visible = False
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
 
             Dim cnt As Short = 0
@@ -860,7 +860,7 @@ Public Class Wnd_Monitor3_Item_List
                 Label4.Text = "0件"
             End If
 
-            ListView1.Visible = True
+            ListView1.EndUpdate()
 
         Catch ex As Exception
             Exit Sub

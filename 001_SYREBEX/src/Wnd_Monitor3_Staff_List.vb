@@ -870,7 +870,7 @@ Public Class Wnd_Monitor3_Staff_List
         Next i
 
         Try
-            ListView1.Visible = False
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
 
             P = 0
@@ -926,7 +926,7 @@ Public Class Wnd_Monitor3_Staff_List
                 Label4.Text = "0件"
             End If
 
-            ListView1.Visible = True
+            ListView1.EndUpdate()
         Catch ex As Exception
 
         End Try

@@ -821,7 +821,7 @@ Public Class Wnd_Monitor3_Tks_List
         TKaisu = 0
 
         Try
-            ListView1.Visible = False
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
 
             LIndex = 0
@@ -885,7 +885,7 @@ Public Class Wnd_Monitor3_Tks_List
                 Me.Label4.Text = "0件"
             End If
 
-            ListView1.Visible = True
+            ListView1.EndUpdate()
 
         Catch ex As Exception
         End Try

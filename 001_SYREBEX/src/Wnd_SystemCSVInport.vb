@@ -458,7 +458,7 @@ Public Class Wnd_SystemCSVInport
 
             Dim ii As Short = 0
 
-            Me.ListView1.Visible = False
+            Me.ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             Me.Refresh()
             Application.DoEvents()
 
@@ -503,7 +503,7 @@ Public Class Wnd_SystemCSVInport
                 End If
             Next
 
-            Me.ListView1.Visible = True
+            Me.ListView1.EndUpdate()
         End If
 
     End Sub

@@ -65,12 +65,12 @@ Partial Public Class Wnd_UriMonitor_List
         Week(6) = "土曜日"
         Week(7) = "*合計*"
 
-        ' Any exception inside this Try lands in the empty Catch and skips the Visible = True line
-        ' at the end. ListView1 then stays hidden and Label4 keeps its previous text.
+        ' Any exception inside this Try lands in the empty Catch and skips the EndUpdate line
+        ' at the end. ListView1 then is not repainted and Label4 keeps its previous text.
         Try
-            ' Kept hidden while rows are added; it is shown again only when the normal path
+            ' Not repainted while rows are added; it is drawn again only when the normal path
             ' reaches the end.
-            Me.ListView1.Visible = False       'Listviewの更新を止める
+            Me.ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             Me.ListView1.Items.Clear()          'Listviewのクリア
             ' Items.Add(text, imageIndex) always appends at the end, and GS is passed only as the
             ' image index. Items(GS) reaches the new row only because GS is kept equal to the row
@@ -1027,7 +1027,7 @@ Partial Public Class Wnd_UriMonitor_List
 DataView_Renamed_Err:
             Label4.Text = "0件"
 DataView_Renamed_End:
-            Me.ListView1.Visible = True 'Listviewの更新開始
+            Me.ListView1.EndUpdate() 'Listviewの更新開始
         Catch ex As Exception
 
         End Try
