@@ -321,6 +321,8 @@ Partial Public Class Wnd_Tks
                                     ' opening while one is already shown.
                                     If EditWndOpen = 0 Then
                                         Wnd_Reserve_Edit.Show(Me, 1, Idx, SRtrim(Rd("Date")), SRtrim(Rd("Time")), SRtrim(Rd("WorkTime")), SRtrim(Rd("TksCode")), SRtrim(Rd("TksName")), SRtrim(Rd("StaffCode")), "", L0)
+                                        ' 窓マネージャのない Mono では閉じても Activated が来ないので、閉じたときにも結果を取る
+                                        AddHandler Wnd_Reserve_Edit.FormClosed, AddressOf Wnd_Tks_Activated
                                         EditWndOpen = 1
                                     End If
                                     ' RunWorkerAsync throws while the worker is still busy, so the
@@ -449,7 +451,8 @@ Partial Public Class Wnd_Tks
         If IsNothing(Path) = True Then Exit Sub
         If Path.Length > 0 Then
             If LenDir(Path) = True Then
-                BMP = New Bitmap(Path)
+                ' Mono の GDI+ は \ 区切りのパスを一つのファイル名として扱うので、ファイルはストリームで読む
+                BMP = New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(Path)))
                 ' The scale keeps the aspect ratio and fits the whole image in the box. In a
                 ' 100x100 box, a 400x200 image gets 0.25 and is drawn at 100x50. A 200x400 image
                 ' is drawn at 50x100, always from the top-left corner.

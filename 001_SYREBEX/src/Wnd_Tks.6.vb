@@ -727,6 +727,7 @@ Partial Public Class Wnd_Tks
         St = 25
         TextBox(St).Focus()
         RefarenceInput(St)
+        TextBox(St).Focus()
     End Sub
 
     '来店ランクの選択
@@ -756,6 +757,7 @@ Partial Public Class Wnd_Tks
         St = 2
         TextBox(St).Focus()
         RefarenceInput(St)
+        TextBox(St).Focus()
     End Sub
 
     'ハガキ宛名印刷

@@ -35,8 +35,8 @@ Public Class Wnd_UriImageEdit
             WindowExitDisable(Me)
             WndButtonInitialize(Me, 0)
 
-            ' ファイルを掴んだままにしないよう複製して使う
-            Using B As New Bitmap(_p3)
+            ' ファイルを掴んだままにしないよう複製して使う（Mono の GDI+ は \ 区切りのパスを一つのファイル名として扱うので、読み書きはストリームで）
+            Using B As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(_p3)))
                 BaseImg = New Bitmap(B)
             End Using
             EditImg = New Bitmap(BaseImg)
@@ -158,7 +158,9 @@ Public Class Wnd_UriImageEdit
             Case 7          '保存
                 Try
                     If EditFlag <> 0 Then
-                        EditImg.Save(_p3, ImageFormat.Jpeg)
+                        Using S As IO.Stream = IO.File.Create(_p3)
+                            EditImg.Save(S, ImageFormat.Jpeg)
+                        End Using
                     End If
                     Me.DialogResult = System.Windows.Forms.DialogResult.OK
                     Me.Close()
