@@ -610,7 +610,7 @@ Public Class Wnd_Main
             Me.Timer3.Enabled = True
 
             If CTI_ChkProcess() Then
-                Wnd_CTI.Show()
+                BeginInvoke(New MethodInvoker(AddressOf Wnd_CTI.Show))      'Mono は ShowDialog の前に開いた画面を使えなくするので、表示してから開く
             ElseIf Val(_getini("SOFTWARE\MITEBEX\CTI", "ONOFF")) = 1 Then
                 If LenDir(Application.StartupPath & "\NJCCTI.exe") Then
                     Process.Start(Application.StartupPath & "\NJCCTI.exe")
@@ -666,10 +666,10 @@ Public Class Wnd_Main
                     'お知らせの表示・非表示（PJであったら非表示のまま、それ以外の場合は、表示・非表示によって表示する）
                     If Cfg.ClientProductMode = 4 Then
                         If Cfg.MITEBEXInformation6 = 0 Then
-                            info6wnd.Show(Me)
+                            BeginInvoke(New MethodInvoker(Sub() info6wnd.Show(Me)))
                         End If
                     ElseIf Cfg.ClientProductMode = 3 Then
-                        info3PJwnd.Show(Me)
+                        BeginInvoke(New MethodInvoker(Sub() info3PJwnd.Show(Me)))
                     End If
 
                 Case 1
@@ -735,12 +735,12 @@ Public Class Wnd_Main
                         ' off, info3 is never shown and a non-zero MITEBEXInformation6 shows
                         ' nothing.
                         If Cfg.MITEBEXInformation6 = 0 Then
-                            info6wnd.Show(Me)
+                            BeginInvoke(New MethodInvoker(Sub() info6wnd.Show(Me)))
                         Else
-                            info3wnd.Show(Me)
+                            BeginInvoke(New MethodInvoker(Sub() info3wnd.Show(Me)))
                         End If
                     ElseIf Cfg.ClientProductMode = 3 Then
-                        info3PJwnd.Show(Me)
+                        BeginInvoke(New MethodInvoker(Sub() info3PJwnd.Show(Me)))
                     End If
 
                 Case 1              'ＬＩＧＨＴ
