@@ -73,7 +73,7 @@ Public Class Wnd_Reserve
     Dim EditWndOpen As Integer = 0
     Dim TodayFlag As Integer = 0
 
-    Private Sub Wnd_Reserve_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
+    Friend Sub Wnd_Reserve_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
         Dim Mode As Double
         ' EditWndOpen 1 means the edit window was opened from here. Its result comes back through
         ' Cfg.ReserveWndStr: 0 is the ID, 1 to 8 are the fields in Data_Save order, and 10 is the
@@ -277,6 +277,9 @@ Public Class Wnd_Reserve
             Timer1.Interval = ParTime * 60 * 1000
 
             Panel1.Visible = False
+            ' Mono scales the children after the form, so the layout is set again on the scaled
+            ' form.
+            Wnd_Reserve_Resize(Me, EventArgs.Empty)
         Catch ex As Exception
         End Try
     End Sub
@@ -1409,8 +1412,10 @@ LineFormSetting:
         Dim PrnWidth As Integer
         PrnWidth = e.MarginBounds.Width
         PrnHeight = e.MarginBounds.Height
-        ' Printing reuses the screen drawing on a single page, sized to the margin bounds.
-        DrawMap(sender, e.Graphics, 0, 0, PrnWidth, PrnHeight)
+        ' Printing reuses the screen drawing on a single page, sized to the margin bounds. It draws
+        ' in points (0.72 per 1/100 inch), because Mono's print graphics place text in points.
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        DrawMap(sender, e.Graphics, 0, 0, CInt(PrnWidth * 0.72), CInt(PrnHeight * 0.72))
         e.HasMorePages = False
     End Sub
 

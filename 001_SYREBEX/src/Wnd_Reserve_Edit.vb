@@ -47,6 +47,7 @@ Public Class Wnd_Reserve_Edit
             AddHandler TextBox(i).GotFocus, AddressOf TextBox_GotFocus
             AddHandler TextBox(i).LostFocus, AddressOf TextBox_LostFocus
         Next
+        AddHandler TextBox(4).TextChanged, AddressOf TextBox4_Change
         AddHandler TextBox(6).TextChanged, AddressOf TextBox6_Change
         StaffLbl.Text = Staff_GetName(TextBox(6).Text)
     End Sub
@@ -54,6 +55,11 @@ Public Class Wnd_Reserve_Edit
     Private Sub Wnd_Reserve_Edit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' 登録・削除せずに閉じたときは中止
         If Cfg.ReserveWndStr(10) = "9" Then Cfg.ReserveWndStr(10) = "-1"
+    End Sub
+
+    Private Sub Wnd_Reserve_Edit_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' 窓マネージャのない Mono では閉じても予約表に Activated が来ないので、ここで結果を取らせる
+        If TypeOf Owner Is Wnd_Reserve Then CType(Owner, Wnd_Reserve).Wnd_Reserve_Activated(Owner, EventArgs.Empty)
     End Sub
 
     Private Sub Wnd_Reserve_Edit_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -92,6 +98,10 @@ Public Class Wnd_Reserve_Edit
         Dim wkstr As String = CType(sender, System.Windows.Forms.TextBox).Name
         Dim index As Integer = CInt(wkstr.Substring("TextBox".Length))
         TextBox(index).BackColor = TxtBkColor(index)
+    End Sub
+
+    Private Sub TextBox4_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Tks_ChkEnabled(TextBox(4).Text) Then TextBox(5).Text = Tks_GetName(TextBox(4).Text)
     End Sub
 
     Private Sub TextBox6_Change(ByVal sender As Object, ByVal e As System.EventArgs)

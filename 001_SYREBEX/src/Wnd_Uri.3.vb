@@ -905,16 +905,18 @@ Partial Public Class Wnd_Uri
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim F As New Font(Cfg.PrnGothicFontName, 10)
-        Dim X As Single = e.MarginBounds.Left
-        Dim Y As Single = e.MarginBounds.Top
-        Dim H As Single = F.GetHeight(e.Graphics) * 1.3F
+        ' ポイントで描く（Mono の印刷は文字の位置をポイントで扱う）。余白は 1/100 インチなので 0.72 倍、行の高さは 72dpi で
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        Dim X As Single = e.MarginBounds.Left * 0.72F
+        Dim Y As Single = e.MarginBounds.Top * 0.72F
+        Dim H As Single = F.GetHeight(72) * 1.3F
         e.Graphics.DrawString("売上伝票  No." & DenNum & "  " & TextBox(2).Text, F, Brushes.Black, X, Y) : Y += H
         e.Graphics.DrawString(RefTxt1.Text & "(" & TextBox(3).Text & ")  担当:" & RefTxt4.Text, F, Brushes.Black, X, Y) : Y += H * 1.5F
         For i As Integer = 0 To NDSize - 1
             With ND(i)
                 e.Graphics.DrawString(.ItemName, F, Brushes.Black, X, Y)
-                e.Graphics.DrawString(.Suryo & .Unit, F, Brushes.Black, X + 300, Y)
-                e.Graphics.DrawString(Format(Val(.Kingaku), "#,##0"), F, Brushes.Black, X + 420, Y)
+                e.Graphics.DrawString(.Suryo & .Unit, F, Brushes.Black, X + 216, Y)
+                e.Graphics.DrawString(Format(Val(.Kingaku), "#,##0"), F, Brushes.Black, X + 302, Y)
             End With
             Y += H
         Next

@@ -169,6 +169,9 @@ Public Class Wnd_UriSearch_Select
             Me.KeyPreview = True
 
             Panel2.Visible = False
+            ' Mono scales the children after the form, so the layout is set again on the scaled
+            ' form.
+            Wnd_UriSearch_Select_Resize(Me, EventArgs.Empty)
             Cfg.YesNo = -1
 
             For i = 0 To 30
