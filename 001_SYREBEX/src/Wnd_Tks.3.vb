@@ -42,9 +42,9 @@ Partial Public Class Wnd_Tks
         w_d2 = " "
 
 
-        ' The count restarts on every rebuild. The list is hidden while rows are rebuilt.
+        ' The count restarts on every rebuild. The list is not repainted while rows are rebuilt.
         LV1DataSize = 0
-        ListView1.Visible = False
+        ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
 
         '売上Main ================================================================================================
         If Cfg.TksWndLV1Uri = 0 Then
@@ -656,8 +656,8 @@ Partial Public Class Wnd_Tks
             End Try
         End If
 
-        ' Shown again even when a section failed, so the list is never left hidden.
-        ListView1.Visible = True
+        ' Repainted again even when a section failed, so the list is never left frozen.
+        ListView1.EndUpdate()
 
     End Sub
 

@@ -447,8 +447,8 @@ Public Class Wnd_TksKarteAkiban_Select
 
         Try
 
-            ' Hiding the list avoids a redraw for each added row.
-            ListView1.Visible = False
+            ' Stopping the redraw avoids one for each added row.
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
 
             For y = 0 To DSize - 1
@@ -466,7 +466,7 @@ Public Class Wnd_TksKarteAkiban_Select
             Next
 
 
-            ListView1.Visible = True
+            ListView1.EndUpdate()
         Catch ex As Exception
 
         End Try

@@ -629,8 +629,8 @@ Public Class Wnd_UriSearch_Select
 
         Try
 
-            ' The list is hidden while it is rebuilt so it does not repaint for every added row.
-            ListView1.Visible = False
+            ' The list is not repainted while it is rebuilt, so it does not repaint for every added row.
+            ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             ListView1.Items.Clear()
 
             row = 0
@@ -692,7 +692,7 @@ Public Class Wnd_UriSearch_Select
                     row = row + 1
                 Next
             End If
-            ListView1.Visible = True
+            ListView1.EndUpdate()
         Catch ex As Exception
         End Try
     End Sub
