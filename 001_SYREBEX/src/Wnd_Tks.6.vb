@@ -553,6 +553,12 @@ Partial Public Class Wnd_Tks
                 Cfg.WinStr(4) = ""
                 If Wnd.ShowDialog(Me, Me.Top, Me.Left, Me.Height) = Windows.Forms.DialogResult.OK Then
                     Select Case Val(Cfg.WinStr(4))
+                        Case 2  'メイン画面の F4 と同じ
+                            Dim Cond As New Wnd_TksDMList
+                            If Cond.ShowDialog(Me, 0) = Windows.Forms.DialogResult.OK Then
+                                Dim List As New Wnd_TksDMList_List
+                                List.Show(0)
+                            End If
                         Case 3
                             Dim Seal As New Wnd_OutputPrnSeal
                             Seal.ShowDialog(Me, IndexCode)
@@ -560,6 +566,15 @@ Partial Public Class Wnd_Tks
                             HagakiPrint()
                         Case 5
                             KartePrint()
+                        Case 6  'この顧客のバーコード
+                            Dim Bar As New Wnd_OutputPrnSetting_Bar1
+                            Bar.ShowDialog(Me, TextBox(1).Text)
+                        Case 7  'メイン画面の F3 → 保有ポイント一覧表と同じ
+                            Dim Cond As New Wnd_TksPointList
+                            If Cond.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                                Dim List As New Wnd_TksPointList_List
+                                List.Show()
+                            End If
                     End Select
                 End If
             Case 3  '削除
