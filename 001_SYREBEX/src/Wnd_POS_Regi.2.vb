@@ -376,6 +376,7 @@ Partial Public Class Wnd_POS_Regi
                                         End If
                                 End Select
                         End Select
+                        TxtBeforeStr = TextBox(St).Text     '同じ欄のまま次を読んでも、この値に戻す
                     End If
                     BarScanBuffer = ""
                 End If

@@ -606,7 +606,7 @@ Partial Public Class Wnd_POS_Regi
                                     St = Index
                                     LineEditDelete()
                                 End If
-                            ElseIf N <= NDSize And TextBox(Index).Text <> ND(N).ItemCode Then
+                            ElseIf N <= NDSize And TextBox(Index).Text <> ND(N).ItemCode And Item_ChkEnabled(TextBox(Index).Text) Then
                                 GetSyohin(TextBox(Index).Text, N)
                                 If N = NDSize And ND(N).ItemCode.Length > 0 Then
                                     NDSize += 1

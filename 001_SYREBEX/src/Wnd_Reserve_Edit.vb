@@ -111,10 +111,12 @@ Public Class Wnd_Reserve_Edit
     Private Sub RefarenceInput(ByVal Index As Integer)
         Select Case Index
             Case 4
-                TextBox(4).Text = Tks_Search(Me, TextBox(4).Text)
+                Dim f As New Wnd_TksSearch
+                If f.ShowDialog(Me, 1, "", "") = Windows.Forms.DialogResult.OK Then TextBox(4).Text = Cfg.WinStr(2)
                 If Tks_ChkEnabled(TextBox(4).Text) Then TextBox(5).Text = Tks_GetName(TextBox(4).Text)
             Case 6
-                TextBox(6).Text = Staff_Search(Me, TextBox(6).Text)
+                Dim f As New Wnd_StaffSearch
+                If f.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then TextBox(6).Text = Cfg.WinStr(2)
         End Select
         TextBox(Index).Focus()
     End Sub

@@ -209,6 +209,7 @@ Partial Public Class Wnd_Uri
                         End Select
                         TextBox(St).Text = SDbuf
                         TextBox(St).Focus()
+                        TxtBeforeStr = SDbuf    '同じ欄のまま次を読んでも、この値に戻す
                     End If
                     BarScanBuffer = ""
                 End If
@@ -248,8 +249,10 @@ Partial Public Class Wnd_Uri
             Case 14
                 FunctionMenu(5)
                 Exit Sub
-            Case 15 To 19
+            Case 15 To 18
                 St = No - 13
+            Case 19
+                St = 7
             Case Else
                 ' 偶数はコード、奇数は単位
                 St = DOffset + Fix((No - 20) / 2) * DFields + If(No Mod 2 = 0, 0, 3)
@@ -281,8 +284,8 @@ Partial Public Class Wnd_Uri
                 OpenFileDialog1.Filter = "画像|*.jpg;*.jpeg;*.bmp;*.png;*.gif|すべて|*.*"
                 If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(Path))
-                    Using BMP As New Bitmap(OpenFileDialog1.FileName)
-                        BMP.Save(Path, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Using BMP As New Bitmap(OpenFileDialog1.FileName), S As IO.Stream = IO.File.Create(Path)
+                        BMP.Save(S, System.Drawing.Imaging.ImageFormat.Jpeg)
                     End Using
                 End If
             End If
@@ -304,7 +307,7 @@ Partial Public Class Wnd_Uri
         Try
             Dim Path As String = GetImgPath(IndexCode, Val(Box.Name.Substring("Lb".Length)))
             If LenDir(Path) Then
-                Using BMP As New Bitmap(Path)
+                Using BMP As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(Path)))
                     ZM = Math.Min(CSng(Box.Width / BMP.Width), CSng(Box.Height / BMP.Height))
                     e.Graphics.DrawImage(BMP, 0, 0, ZM * BMP.Width, ZM * BMP.Height)
                 End Using
@@ -515,23 +518,29 @@ Partial Public Class Wnd_Uri
                     Cfg.WinStr(3) = TextBox(2).Text
                     If C.ShowDialog(Me, Me.Left + 80, Me.Top + 60) = Windows.Forms.DialogResult.OK Then TextBox(2).Text = Cfg.WinStr(2)
                 Case 3
-                    TextBox(3).Text = Tks_Search(Me, TextBox(3).Text)
+                    Dim f As New Wnd_TksSearch
+                    If f.ShowDialog(Me, 1, "", "") = Windows.Forms.DialogResult.OK Then TextBox(3).Text = Cfg.WinStr(2)
                 Case 4
-                    TextBox(4).Text = Staff_Search(Me, TextBox(4).Text)
+                    Dim f As New Wnd_StaffSearch
+                    If f.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then TextBox(4).Text = Cfg.WinStr(2)
                 Case 5
                     ' ヘルプはスタッフ名をカンマ区切りで追加
-                    Dim Code As String = Staff_Search(Me, "")
-                    If Staff_ChkEnabled(Code) Then
+                    Dim f As New Wnd_StaffSearch
+                    If f.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
                         If TextBox(5).Text.Length > 0 Then TextBox(5).Text &= ","
-                        TextBox(5).Text &= Staff_GetName(Code)
+                        TextBox(5).Text &= Staff_GetName(Cfg.WinStr(2))
                     End If
                 Case 7
-                    TextBox(7).Text = UriClass_Search(Me, TextBox(7).Text)
+                    Dim f As New Wnd_UriClassSearch
+                    If f.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then TextBox(7).Text = Cfg.WinStr(2)
                 Case DOffset To TxtEnd
                     N = Pt + Fix((Index - DOffset) / DFields)
                     Select Case (Index - DOffset) Mod DFields
                         Case 0
-                            If N <= NDSize Then TextBox(Index).Text = Item_Search(Me, TextBox(Index).Text, 0)
+                            If N <= NDSize Then
+                                Dim f As New Wnd_ItemSearch
+                                If f.ShowDialog(Me, 1, "", 0) = Windows.Forms.DialogResult.OK Then TextBox(Index).Text = Cfg.WinStr(2)
+                            End If
                         Case 3
                             If N < NDSize Then
                                 Dim dialog As New Wnd_ItemUnitSearch
@@ -587,7 +596,7 @@ Partial Public Class Wnd_Uri
                                     St = Index
                                     LineEditDelete()
                                 End If
-                            ElseIf N <= NDSize And TextBox(Index).Text <> ND(N).ItemCode Then
+                            ElseIf N <= NDSize And TextBox(Index).Text <> ND(N).ItemCode And Item_ChkEnabled(TextBox(Index).Text) Then
                                 GetSyohin(TextBox(Index).Text, N)
                                 If N = NDSize And ND(N).ItemCode.Length > 0 Then
                                     NDSize += 1

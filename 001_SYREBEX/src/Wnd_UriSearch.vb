@@ -98,11 +98,14 @@ Public Class Wnd_UriSearch
     Private Sub RefarenceInput(ByVal Index As Integer)
         Select Case Index
             Case 4
-                TextBox(4).Text = Staff_Search(Me, TextBox(4).Text)
+                Dim f As New Wnd_StaffSearch
+                If f.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then TextBox(4).Text = Cfg.WinStr(2)
             Case 6
-                TextBox(6).Text = UriClass_Search(Me, TextBox(6).Text)
+                Dim f As New Wnd_UriClassSearch
+                If f.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then TextBox(6).Text = Cfg.WinStr(2)
             Case 7
-                TextBox(7).Text = Tks_Search(Me, TextBox(7).Text)
+                Dim f As New Wnd_TksSearch
+                If f.ShowDialog(Me, 1, "", "") = Windows.Forms.DialogResult.OK Then TextBox(7).Text = Cfg.WinStr(2)
         End Select
         TextBox(Index).Focus()
     End Sub

@@ -1,5 +1,6 @@
-' 売上伝票（Wnd_Uri）・伝票検索・POS レジ（Wnd_POS_Regi）・予約（Wnd_Reserve_Edit／一覧／表示設定）
+' 売上伝票（Wnd_Uri）・伝票検索・POS レジ（Wnd_POS_Regi）・予約（Wnd_Reserve_Edit／一覧／表示設定）・伝票と予約表の印刷
 ' 画面は本物を開き、非公開の FunctionMenu などを呼ぶ。出たメッセージボックスは文言を記録して閉じる。
+Imports System.Drawing.Printing
 Imports System.Reflection
 
 Public Class SalesTests
@@ -230,6 +231,47 @@ Public Class SalesTests
         Assert.Equal(0, Sql("SELECT COUNT(*) FROM [Uri_Main]"))
     End Sub
 
+    ' 明細のコードは１文字ずつ打っても（途中の "10" は商品でない）最後の "101" の商品になる。伝票・POS とも。消すと行も消える
+    <Fact>
+    Public Sub ItemCodeTypedKeyByKey()
+        NewDb()
+        Sql("INSERT INTO [Item]([Index],[Code],[Name],[ShortName],[Flag],[TaxMode],[PointMode],[Tanka1],[Unit],[WEnabled]) " &
+            "VALUES ('00000101','101','パーマ','パーマ','1','1','1','3000','回','1')")
+        Dim W As Wnd_Uri = OpenUri(0, "")
+        For Each C As Char In "101"
+            Box(W, "TextBox12").Text &= C
+        Next
+        Assert.Equal("パーマ", Box(W, "TextBox13").Text)
+        Box(W, "TextBox12").Text = ""
+        Assert.Equal("", Box(W, "TextBox13").Text)
+        Dim P As New Wnd_POS_Regi
+        P.Show(0, 0, 600, 800, 1, Color.Black)
+        Application.DoEvents()
+        For Each C As Char In "101"
+            Box(P, "TextBox9").Text &= C
+        Next
+        Assert.Equal("3,300", Box(P, "TotalLbl").Text)
+    End Sub
+
+    ' ▼は空の欄でも検索画面を開き、決定（F7）したコードが入る（ヘルプは名前を足す、売上分類）
+    <Fact>
+    Public Sub RefButtonsOpenPickers()
+        NewDb()
+        Sql("INSERT INTO [UriClass]([Index],[Code],[Name]) VALUES ('00000001','1','店販')")
+        Dim W As Wnd_Uri = OpenUri(0, "")
+        Dim Pick As Func(Of Form, Boolean) = Function(F)
+                                                 F.Controls.Find("SelTxt1", True)(0).Text = "1"    '一覧でコード 1 を選んだところ
+                                                 Run(F, "FunctionMenu", 1)                          'F7:決定
+                                                 Return True
+                                             End Function
+        Dialogs.Enqueue(Pick)
+        Run(W, "RefButton_Click", W.Controls.Find("Button18", True)(0), EventArgs.Empty)
+        Assert.Equal("佐藤", Box(W, "TextBox5").Text)
+        Dialogs.Enqueue(Pick)
+        Run(W, "RefButton_Click", W.Controls.Find("Button19", True)(0), EventArgs.Empty)
+        Assert.Equal("1", Box(W, "TextBox7").Text)
+    End Sub
+
     ' POS：バーコード（2＋商品コード8桁）で明細を入れて F7 → [Uri_Main] Pos=2 → 精算：2000 円預かって釣銭 900、ドロアを開くコマンドは
     ' COM2（シリアルの代わり、stubs/hosts/start.sh）へ、レシートは接続 2（ファイル）へ。精算を中止すると預り金は数えない
     <Fact>
@@ -375,6 +417,87 @@ Public Class SalesTests
         Run(S, "FunctionMenu", 1)
         Assert.Equal("15", SystemValueGet("予約表示グリッド"))
         Assert.Equal(20.0F, Cfg.PrnReserveTopM)
+    End Sub
+
+    ' 画面の PrintDocument1 を紙に出さずにページの絵に受ける
+    Private Shared Function Preview(ByVal F As Form) As PreviewPrintController
+        Dim P As New PreviewPrintController
+        CType(F.GetType().GetField("_PrintDocument1", NP).GetValue(F), PrintDocument).PrintController = P
+        Return P
+    End Function
+
+    ' X1 より右で上から数えた文字の行の数（黒っぽい点のある行が続くところを一つと数える）
+    Private Shared Function TextLines(ByVal B As Bitmap, ByVal X1 As Integer) As Integer
+        Dim Count As Integer = 0
+        Dim Before As Boolean = False
+        For Y As Integer = 0 To B.Height - 1
+            Dim Ink As Boolean = False
+            For X As Integer = X1 To B.Width - 1
+                If B.GetPixel(X, Y).R < 128 Then Ink = True : Exit For
+            Next
+            If Ink And Not Before Then Count += 1
+            Before = Ink
+        Next
+        Return Count
+    End Function
+
+    ' F2 の売上伝票：登録前の F1 は出さない。顧客と２品で登録すると F1 で１枚、金額の欄（左余白 72pt＋302pt より右）に明細の２行
+    <Fact>
+    Public Sub SavedSlipPrinted()
+        NewDb()
+        YesToAll = True
+        Dim W As New Wnd_Uri
+        W.Show(0, "", "")
+        Application.DoEvents()
+        W.Controls("TextBox3").Text = "1"
+        W.Controls("TextBox4").Text = "1"
+        W.Controls("TextBox12").Text = "1"
+        W.Controls("TextBox17").Text = "2"
+        Dim P As PreviewPrintController = Preview(W)
+        Run(W, "FunctionMenu", 1)
+        Assert.Empty(P.GetPreviewPageInfo())
+
+        Dialogs.Enqueue(Function(F) Run(F, "FunctionMenu", 2) Is Nothing)     '精算は閉じるだけ
+        Run(W, "FunctionMenu", 7)
+        Assert.Equal("2,200", Sql("SELECT [Total] FROM [Uri_Main]"))
+        Run(W, "FunctionMenu", 1)
+        Assert.Empty(Msgs)
+        Dim Pages() As PreviewPageInfo = P.GetPreviewPageInfo()
+        Assert.Single(Pages)
+        Dim B As Bitmap = CType(Pages(0).Image, Bitmap)
+        Assert.Equal(2, TextLines(B, 360))
+        W.Close()
+    End Sub
+
+    ' F6 の予約：編集画面で登録して閉じると（予約表が Activated を受けなくても）予約表に入り、F1 でその枠が１枚に印刷される
+    <Fact>
+    Public Sub ReservationPrinted()
+        NewDb()
+        YesToAll = True
+        Dim R As New Wnd_Reserve
+        R.Show()
+        Application.DoEvents()
+        Dim E As New Wnd_Reserve_Edit
+        E.Show(R, 0, "", Date.Today.ToString("yyyy/MM/dd"), "10:00", "11:00", "1", "", "1", "", "")
+        R.GetType().GetField("EditWndOpen", NP).SetValue(R, 1)
+        Run(E, "FunctionMenu", 1)
+        Assert.Equal("10:00", Sql("SELECT [Time] FROM [Reserve]"))
+
+        Dim P As PreviewPrintController = Preview(R)
+        Run(R, "FunctionMenu", 3)
+        Assert.Equal({"印刷しました"}, Msgs.ToArray)
+        Dim Pages() As PreviewPageInfo = P.GetPreviewPageInfo()
+        Assert.Single(Pages)
+        Dim B As Bitmap = CType(Pages(0).Image, Bitmap)
+        Dim Framed As Boolean = False                          '予約の枠（担当の１色目の DarkCyan）
+        For X As Integer = 0 To B.Width - 1 Step 2
+            For Y As Integer = 0 To B.Height - 1
+                If B.GetPixel(X, Y).ToArgb = Color.DarkCyan.ToArgb Then Framed = True : Exit For
+            Next
+            If Framed Then Exit For
+        Next
+        Assert.True(Framed)
+        R.Close()
     End Sub
 
 End Class
