@@ -397,6 +397,26 @@ Public Class CustomerTests
         W.Close()
     End Sub
 
+    ' 出力の F6：この顧客のコードを入れた顧客バーコードの印刷画面が開く
+    <Fact>
+    Public Sub RecordOutputOpensBarcodeForThisCustomer()
+        NewDb()
+        Customer7()
+        Cfg.ClientAllFunctionEnabled = 0                        '試用中（出力の選択が全部出る）
+        Dim W As Wnd_Tks = Open(1, "00000001")
+        Dim Code As String = Nothing
+        OnDialog = Sub(F As Form)
+                       OnDialog = Sub(G As Form)
+                                      Code = G.Controls("TextBox1").Text
+                                      G.Close()
+                                  End Sub
+                       Run(F, "FunctionMenu", CShort(6))
+                   End Sub
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal("7", Code)
+        W.Close()
+    End Sub
+
     ' 売上の写真（SCanData\U0000\<伝票>\DefImg1.jpg）をダブルクリック → 描き込んで保存するとファイルが変わる
     <Fact>
     Public Sub RecordPhotoEditedAndSaved()
