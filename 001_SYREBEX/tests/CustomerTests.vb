@@ -1,7 +1,6 @@
 ' 顧客マスタ（Wnd_Tks）と顧客リスト（Wnd_TksDMList_List）：登録・修正・移動・削除・履歴・一覧・一括変更・ファイル出力・一括メール、
 ' 顧客マスタから出る仕事（履歴からの予約訂正、ハガキ・カルテ頭書きの印刷、施術写真の描き込み）
 ' 画面は本物を開き、非公開の FunctionMenu などを呼ぶ。出たメッセージボックスは文言を記録して閉じる。
-Imports System.Drawing.Printing
 Imports System.Reflection
 
 Public Class CustomerTests
@@ -328,27 +327,6 @@ Public Class CustomerTests
             "00000001", "7", "Yamada Taro", "sama", "100-0001", "1-2-3 Chiyoda", "00000007")
     End Sub
 
-    ' 紙 W x H（1/100 インチ）のビットマップに PrintPage を描かせる
-    Private Shared Function PrintPage(ByVal Obj As Object, ByVal Handler As String, ByVal Doc As PrintDocument,
-                                      ByVal W As Integer, ByVal H As Integer) As Bitmap
-        Dim Bmp As New Bitmap(W, H)
-        Bmp.SetResolution(100, 100)
-        Dim G As Graphics = Graphics.FromImage(Bmp)
-        G.Clear(Color.White)
-        Dim E As New PrintPageEventArgs(G, New Rectangle(0, 0, W, H), New Rectangle(0, 0, W, H), New PageSettings)
-        Run(Obj, Handler, Doc, E)
-        Return Bmp
-    End Function
-
-    Private Shared Function Ink(ByVal B As Bitmap, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Boolean
-        For X As Integer = X1 To X2
-            For Y As Integer = Y1 To Y2
-                If B.GetPixel(X, Y).R < 128 Then Return True
-            Next
-        Next
-        Return False
-    End Function
-
     ' 履歴の予約をダブルクリック → 予約の編集画面で終了時間を直して登録 → 閉じたときに [Reserve] へ書かれる
     <Fact>
     Public Sub ReservationEditedFromHistoryIsSaved()
@@ -385,15 +363,15 @@ Public Class CustomerTests
         Next
         Dim W As Wnd_Tks = Open(1, "00000001")
 
-        Dim B As Bitmap = PrintPage(W, "PrintDocument2_PrintPage", W.PrintDocument2, 394, 583)
-        Assert.True(Ink(B, 173, 47, 190, 79))                   '郵便番号の１桁目
-        Assert.True(Ink(B, 276, 110, 346, 512))                 '住所
-        Assert.True(Ink(B, 157, 450, 228, 531))                 '氏名は縦書きで下まで
+        Dim B As Bitmap = PrintTests.PrintPage(W, "PrintDocument2_PrintPage", W.PrintDocument2, 394, 583)
+        Assert.True(PrintTests.Ink(B, 173, 47, 190, 79))                   '郵便番号の１桁目
+        Assert.True(PrintTests.Ink(B, 276, 110, 346, 512))                 '住所
+        Assert.True(PrintTests.Ink(B, 157, 450, 228, 531))                 '氏名は縦書きで下まで
 
-        B = PrintPage(W, "PrintDocument3_PrintPage", W.PrintDocument3, 583, 413)
-        Assert.True(Ink(B, 378, 31, 543, 55))                   'コード
-        Assert.True(Ink(B, 39, 90, 394, 126))                   '氏名
-        Assert.True(Ink(B, 165, 141, 543, 189))                 '住所
+        B = PrintTests.PrintPage(W, "PrintDocument3_PrintPage", W.PrintDocument3, 583, 413)
+        Assert.True(PrintTests.Ink(B, 378, 31, 543, 55))                   'コード
+        Assert.True(PrintTests.Ink(B, 39, 90, 394, 126))                   '氏名
+        Assert.True(PrintTests.Ink(B, 165, 141, 543, 189))                 '住所
         W.Close()
     End Sub
 

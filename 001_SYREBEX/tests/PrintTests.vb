@@ -13,7 +13,7 @@ Public Class PrintTests
     End Sub
 
     ' 紙 W x H（1/100 インチ）のビットマップに Obj の PrintPage を描かせる
-    Private Shared Function PrintPage(ByVal Obj As Object, ByVal Handler As String, ByVal Doc As PrintDocument,
+    Friend Shared Function PrintPage(ByVal Obj As Object, ByVal Handler As String, ByVal Doc As PrintDocument,
                                       ByVal W As Integer, ByVal H As Integer) As Bitmap
         Dim Bmp As New Bitmap(W, H)
         Bmp.SetResolution(100, 100)
@@ -25,7 +25,7 @@ Public Class PrintTests
     End Function
 
     ' 範囲に黒っぽい点があるか
-    Private Shared Function Ink(ByVal B As Bitmap, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Boolean
+    Friend Shared Function Ink(ByVal B As Bitmap, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Boolean
         For X As Integer = X1 To X2
             For Y As Integer = Y1 To Y2
                 If B.GetPixel(X, Y).R < 128 Then Return True

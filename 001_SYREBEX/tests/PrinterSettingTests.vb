@@ -108,16 +108,6 @@ Public Class PrinterSettingTests
         Return Bmp
     End Function
 
-    ' 範囲に黒っぽい点があるか
-    Private Shared Function Ink(ByVal B As Bitmap, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Boolean
-        For X As Integer = X1 To X2
-            For Y As Integer = Y1 To Y2
-                If B.GetPixel(X, Y).R < 128 Then Return True
-            Next
-        Next
-        Return False
-    End Function
-
     ' 一般帳票：登録した１頁の行数（2）で５件の一覧表（保有ポイント一覧）が次の頁に続く。負の行数は受け付けない。
     <Fact>
     Public Sub PublicSettingCutsListPages()
@@ -189,10 +179,10 @@ Public Class PrinterSettingTests
         Dim B As Bitmap = PrintPage(S, More)
 
         ' シールは 63.3mm × 39.6mm、中身は内側 3mm から（13mm・13mm、139.7mm・13mm、13mm・52.6mm）
-        Assert.True(Ink(B, 37, 37, 170, 100))                   '１列目１段（Yamada）
-        Assert.True(Ink(B, 396, 37, 540, 100))                  '３列目１段（Suzuki、１枚目）
-        Assert.True(Ink(B, 37, 149, 170, 200))                  '１列目２段（Suzuki、２枚目）
-        Assert.False(Ink(B, 210, 145, 594, 841))                '５枚目からは空き
+        Assert.True(PrintTests.Ink(B, 37, 37, 170, 100))                   '１列目１段（Yamada）
+        Assert.True(PrintTests.Ink(B, 396, 37, 540, 100))                  '３列目１段（Suzuki、１枚目）
+        Assert.True(PrintTests.Ink(B, 37, 149, 170, 200))                  '１列目２段（Suzuki、２枚目）
+        Assert.False(PrintTests.Ink(B, 210, 145, 594, 841))                '５枚目からは空き
         Assert.False(More)
     End Sub
 
@@ -212,12 +202,12 @@ Public Class PrinterSettingTests
         SetField(W, "PrnPos", 0)
         Dim B As Bitmap = PrintPage(W)
         ' ラベルは 48.3mm × 25.4mm、左上 8.4mm・8.8mm から。名前は 4mm 右・2mm 下、バーは 4mm 右・7mm 下から 11mm
-        Assert.True(Ink(B, 35, 30, 120, 42))                    '名前
-        Assert.False(Ink(B, 20, 48, 33, 72))                    'バーの左は空き
-        Assert.True(Ink(B, 35, 48, 37, 72))                     '左のガードバー
-        Assert.True(Ink(B, 172, 48, 280, 72))                   '２枚目のバー
-        Assert.False(Ink(B, 295, 0, 594, 841))                  '３枚目からは空き
-        Assert.False(Ink(B, 0, 95, 594, 841))                   '２段目も空き
+        Assert.True(PrintTests.Ink(B, 35, 30, 120, 42))                    '名前
+        Assert.False(PrintTests.Ink(B, 20, 48, 33, 72))                    'バーの左は空き
+        Assert.True(PrintTests.Ink(B, 35, 48, 37, 72))                     '左のガードバー
+        Assert.True(PrintTests.Ink(B, 172, 48, 280, 72))                   '２枚目のバー
+        Assert.False(PrintTests.Ink(B, 295, 0, 594, 841))                  '３枚目からは空き
+        Assert.False(PrintTests.Ink(B, 0, 95, 594, 841))                   '２段目も空き
     End Sub
 
     ' 起動時の装置テスト：キャッシュドロアの設定（COM2）でドロアを開くコマンドがそのポートに書かれ（ポートはテストの
