@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Wnd_Monitor3_Tks
+Partial Class Wnd_Monitor3_Cond
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -22,7 +22,7 @@ Partial Class Wnd_Monitor3_Tks
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_Monitor3_Tks))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_Monitor3_Cond))
         Me.Label99 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
@@ -73,7 +73,7 @@ Partial Class Wnd_Monitor3_Tks
         Me.Label99.Name = "Label99"
         Me.Label99.Size = New System.Drawing.Size(540, 46)
         Me.Label99.TabIndex = 101
-        Me.Label99.Text = "顧客別売上順位表"
+        Me.Label99.Text = "技術別売上順位表"
         Me.Label99.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'Label1
@@ -434,7 +434,7 @@ Partial Class Wnd_Monitor3_Tks
         Me.Label60.Name = "Label60"
         Me.Label60.Size = New System.Drawing.Size(352, 23)
         Me.Label60.TabIndex = 134
-        Me.Label60.Text = "(1:金額順 2:来店回数順)"
+        Me.Label60.Text = "(1:金額順 2:数量順)"
         '
         'Label11
         '
@@ -488,7 +488,7 @@ Partial Class Wnd_Monitor3_Tks
         Me.Button2.Text = "F9:中止"
         Me.Button2.UseVisualStyleBackColor = True
         '
-        'Wnd_Monitor3_Tks
+        'Wnd_Monitor3_Cond
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -536,9 +536,9 @@ Partial Class Wnd_Monitor3_Tks
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "Wnd_Monitor3_Tks"
+        Me.Name = "Wnd_Monitor3_Cond"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "顧客別売上順位表"
+        Me.Text = "技術別売上順位表"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
