@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Wnd_Monitor2_New
+Partial Class Wnd_Monitor2_Cond
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -22,7 +22,7 @@ Partial Class Wnd_Monitor2_New
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_Monitor2_New))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_Monitor2_Cond))
         Me.Label99 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
@@ -322,7 +322,7 @@ Partial Class Wnd_Monitor2_New
         Me.Button2.Text = "F9:中止"
         Me.Button2.UseVisualStyleBackColor = True
         '
-        'Wnd_Monitor2_New
+        'Wnd_Monitor2_Cond
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -356,7 +356,7 @@ Partial Class Wnd_Monitor2_New
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "Wnd_Monitor2_New"
+        Me.Name = "Wnd_Monitor2_Cond"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "新規顧客"
         Me.ResumeLayout(False)
