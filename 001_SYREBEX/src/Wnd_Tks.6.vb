@@ -27,6 +27,9 @@ Partial Public Class Wnd_Tks
     Dim SetTel3 As String = ""
     Dim TxtStart As Integer
     Dim TxtEnd As Integer
+    Dim PrnLine As Integer                  '印刷済みの履歴の行（頁変え時に使用）
+    Dim PrnMax As Integer                   '印刷する履歴の行数
+    Dim PrnPageCount As Integer             '頁
 #End Region
 
     Private Function TextBox(ByVal index As Integer) As TextBox
@@ -553,6 +556,8 @@ Partial Public Class Wnd_Tks
                 Cfg.WinStr(4) = ""
                 If Wnd.ShowDialog(Me, Me.Top, Me.Left, Me.Height) = Windows.Forms.DialogResult.OK Then
                     Select Case Val(Cfg.WinStr(4))
+                        Case 1  '顧客台帳（カルテ）
+                            DaicyoPrint()
                         Case 2  'メイン画面の F4 と同じ
                             Dim Cond As New Wnd_TksDMList
                             If Cond.ShowDialog(Me, 0) = Windows.Forms.DialogResult.OK Then
@@ -885,6 +890,147 @@ Partial Public Class Wnd_Tks
         Catch ex As Exception
             SX_Msgbox("印刷できませんでした" & vbCr & ex.Message, 8, MSGBOXAPPNAME)
         End Try
+    End Sub
+
+    '顧客台帳（カルテ）の印刷（公用印刷のプリンタ、A4タテ）
+    Private Sub DaicyoPrint()
+        Try
+            Dim pd As PrintDocument = PrintDocument1
+            pd.PrinterSettings.PrinterName = PrnGetEnabledPrinter(Cfg.PrnPublic)
+            For Each PDSZ As PaperSize In pd.PrinterSettings.PaperSizes
+                If PDSZ.Kind = PaperKind.A4 Then pd.DefaultPageSettings.PaperSize = PDSZ
+            Next
+            pd.DefaultPageSettings.Landscape = False
+            pd.DefaultPageSettings.Margins.Top = Cfg.PrnPublicTopM
+            pd.DefaultPageSettings.Margins.Left = Cfg.PrnPublicLeftM
+            pd.PrinterSettings.Copies = 1
+            PrnLine = 0
+            PrnMax = ListView1.Items.Count
+            PrnPageCount = 0
+            pd.Print()
+        Catch ex As Exception
+            SX_Msgbox("印刷できませんでした" & vbCr & ex.Message, 8, MSGBOXAPPNAME)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 顧客台帳：１頁目に画面の顧客の項目、続けて履歴リスト（画面の表示のまま）を頁に分けて
+    ''' </summary>
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        Dim g As Graphics = e.Graphics
+        Dim pn As New Pen(Color.Black, 0.2)
+        Dim f As New Font(Cfg.PrnGothicFontName, PrnGetValueFontStr(Cfg.PrnPublicFontSize, 12))
+        Dim br As Brush = Brushes.Black
+        Dim LineBrush As Brush = Brushes.Gainsboro
+        Dim Clm() As Integer = {1, 6, 13, 28, 37, 46, 67, 72, 81, 89}  '履歴の縦罫線（列 0～8 の左端と右端）
+        Dim N As Integer
+        Dim X As Integer
+        Dim Str As String
+
+        g.PageUnit = GraphicsUnit.Millimeter
+        PrnPageCount = PrnPageCount + 1
+
+        '見出し
+        Prn2g(2, 0, "顧客台帳  " & TextBox(1).Text & "  " & TextBox(3).Text, e, g, f, br)
+        Prn2g(72, 0, DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss"), e, g, f, br)
+        Prn2g(80, 1, "Page = " & PrnPageCount, e, g, f, br)
+        N = 2
+
+        '顧客の項目（１頁目のみ）
+        If PrnPageCount = 1 Then
+            Prn2g(2, N, "顧客コード", e, g, f, br) : Prn2g(13, N, TextBox(1).Text, e, g, f, br)
+            Prn2g(46, N, "カルテNo", e, g, f, br) : Prn2g(57, N, TextBox(2).Text, e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "名前", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(3).Text & " " & TextBox(4).Text, 32), e, g, f, br)
+            Prn2g(46, N, "フリガナ", e, g, f, br) : Prn2g(57, N, PrnLeftStr(TextBox(5).Text, 32), e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "郵便番号", e, g, f, br) : Prn2g(13, N, TextBox(6).Text, e, g, f, br)
+            Prn2g(46, N, "生年月日", e, g, f, br)
+            If (TextBox(12).Text & TextBox(13).Text & TextBox(14).Text).Length > 0 Then
+                Prn2g(57, N, TextBox(12).Text & "/" & TextBox(13).Text & "/" & TextBox(14).Text & " " & Label35.Text, e, g, f, br)
+            End If
+            N = N + 1
+            Prn2g(2, N, "住所１", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(7).Text, 76), e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "住所２", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(8).Text, 76), e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "電話", e, g, f, br) : Prn2g(13, N, TextBox(9).Text, e, g, f, br)
+            Prn2g(46, N, "FAX", e, g, f, br) : Prn2g(57, N, TextBox(10).Text, e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "携帯電話", e, g, f, br) : Prn2g(13, N, TextBox(11).Text, e, g, f, br)
+            Prn2g(46, N, "主担当", e, g, f, br) : Prn2g(57, N, PrnLeftStr(TextBox(19).Text & " " & RefTxt4.Text, 32), e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "PCﾒｰﾙ", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(20).Text, 76), e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "携帯ﾒｰﾙ", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(21).Text, 76), e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "分類１", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(16).Text & " " & RefTxt1.Text, 32), e, g, f, br)
+            Prn2g(46, N, "来店ランク", e, g, f, br) : Prn2g(57, N, PrnLeftStr(LankTxt1.Text, 32), e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "分類２", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(17).Text & " " & RefTxt2.Text, 32), e, g, f, br)
+            Prn2g(46, N, "金額ランク", e, g, f, br) : Prn2g(57, N, PrnLeftStr(LankTxt2.Text, 32), e, g, f, br)
+            N = N + 1
+            Prn2g(2, N, "分類３", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(18).Text & " " & RefTxt3.Text, 32), e, g, f, br)
+            N = N + 1
+            '備考は１行を幅で折り返す
+            Prn2g(2, N, "備考", e, g, f, br)
+            For Each Str In Bikou1.Lines
+                Do
+                    Prn2g(13, N, PrnLeftStr(Str, 76), e, g, f, br)
+                    N = N + 1
+                    Str = Str.Substring(PrnLeftStr(Str, 76).Length)
+                Loop While Str.Length > 0
+            Next
+            If Bikou1.Lines.Length = 0 Then N = N + 1
+            Prn2g(2, N, "家族・関連", e, g, f, br)
+            For Each Str In Bikou2.Lines
+                Do
+                    Prn2g(13, N, PrnLeftStr(Str, 76), e, g, f, br)
+                    N = N + 1
+                    Str = Str.Substring(PrnLeftStr(Str, 76).Length)
+                Loop While Str.Length > 0
+            Next
+            If Bikou2.Lines.Length = 0 Then N = N + 1
+            N = N + 1
+        End If
+
+        '履歴の見出し
+        PrnL3gBox(1, N, 89, N + 1, e, g, f, LineBrush)
+        For X = 0 To 8
+            Prn2g(Clm(X) + 1, N, ListView1.Columns(X).Text, e, g, f, br)
+        Next
+        For X = 0 To 9
+            PrnL3g(Clm(X), N, Clm(X), N + 1, e, g, f, pn)
+        Next
+        PrnL3g(1, N, 89, N, e, g, f, pn)
+        PrnL3g(1, N + 1, 89, N + 1, e, g, f, pn)
+        N = N + 1
+
+        '履歴（数量・金額は右寄せ）
+        Do While N < PrnGetValueLineMax(Cfg.PrnPublicLineMax, 60) And PrnLine < PrnMax
+            For X = 0 To 8
+                Str = ListView1.Items(PrnLine).SubItems(X).Text
+                If ListView1.Columns(X).TextAlign = HorizontalAlignment.Right Then
+                    Prn2g(Clm(X) + 1, N, PrnRightStr(Str, Clm(X + 1) - Clm(X) - 1), e, g, f, br)
+                Else
+                    Prn2g(Clm(X) + 1, N, PrnLeftStr(Str, Clm(X + 1) - Clm(X) - 1), e, g, f, br)
+                End If
+            Next
+            For X = 0 To 9
+                PrnL3g(Clm(X), N, Clm(X), N + 1, e, g, f, pn)
+            Next
+            PrnL3g(1, N + 1, 89, N + 1, e, g, f, pn)
+            N = N + 1
+            PrnLine = PrnLine + 1
+        Loop
+        pn.Dispose()
+        f.Dispose()
+
+        e.HasMorePages = (PrnLine < PrnMax)
+        If e.HasMorePages = False Then
+            PrnLine = 0
+            PrnPageCount = 0
+        End If
     End Sub
 #End Region
 

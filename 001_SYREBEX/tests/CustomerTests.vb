@@ -395,6 +395,28 @@ Public Class CustomerTests
         W.Close()
     End Sub
 
+    ' 出力の F1：顧客台帳（カルテ）が公用印刷のプリンタへ A4 タテで出る。１頁目に顧客の項目、その下に履歴の２行
+    <Fact>
+    Public Sub RecordOutputPrintsLedgerWithHistory()
+        NewDb()
+        Customer7()
+        Sql("INSERT INTO [Uri_Main] ([Index],[Code],[Date],[TksCode],[Total]) VALUES (?,?,?,?,?)", "00000001", "000001", "2026/12/01", "7", "5000")
+        Sql("INSERT INTO [Uri_Sub] ([Index],[ItemName],[Suryo]) VALUES (?,?,?)", "0000000100000000", "Cut", "1")
+        Sql("INSERT INTO [Uri_Sub] ([Index],[ItemName],[Suryo]) VALUES (?,?,?)", "0000000100000001", "Color", "1")
+        Dim W As Wnd_Tks = Open(1, "00000001")
+        Dim Pc As New Printing.PreviewPrintController
+        W.PrintDocument1.PrintController = Pc
+        OnDialog = Sub(F As Form) Run(F, "FunctionMenu", CShort(1))
+        Run(W, "FunctionMenu", 1)
+        Assert.Empty(Msgs)
+        Dim B As New Bitmap(Pc.GetPreviewPageInfo().Single().Image)
+        Dim Mm As Single = B.Width / 210.0F                                 '1mm のピクセル数（升目は横 2.12mm、縦 4.23mm）
+        Assert.True(PrintTests.Ink(B, CInt(28 * Mm), CInt(22 * Mm), CInt(80 * Mm), CInt(25 * Mm)))   '住所１（5 行、13 桁）
+        Assert.True(PrintTests.Ink(B, CInt(100 * Mm), CInt(77 * Mm), CInt(130 * Mm), CInt(80 * Mm))) '履歴の Cut（18 行、47 桁）
+        Assert.True(PrintTests.Ink(B, CInt(100 * Mm), CInt(81 * Mm), CInt(130 * Mm), CInt(84 * Mm))) '履歴の Color（19 行）
+        W.Close()
+    End Sub
+
     ' 売上の写真（SCanData\U0000\<伝票>\DefImg1.jpg）をダブルクリック → 描き込んで保存するとファイルが変わる
     <Fact>
     Public Sub RecordPhotoEditedAndSaved()
