@@ -7,10 +7,7 @@ Public Class CustomerTests
     Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared Msgs As New List(Of String)
-    Private Shared YesToAll As Boolean          'True=はい（1番目のボタン）で閉じる
     Private Shared OnDialog As Action(Of Form)  'モーダル画面が開いたら一度だけ呼ぶ
-    Private Shared WithEvents Closer As Timer
 
     Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
         Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
@@ -20,25 +17,18 @@ Public Class CustomerTests
         Return F.Controls(Name)
     End Function
 
-    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If TypeOf F Is Wnd_SX_MsgboXWnd Then
-                Msgs.Add(SXMGX.Msg)
-                If YesToAll Then SXMGX.YesNo = 0
-                F.Close()
-            ElseIf F.Modal AndAlso OnDialog IsNot Nothing Then
-                Dim A As Action(Of Form) = OnDialog
-                OnDialog = Nothing
-                ' タイマーの外で動かす（中でメッセージボックスが出ても閉じられるように）
-                F.BeginInvoke(A, F)
-            End If
-        Next
+    ' メッセージボックスでないモーダル画面が開いたら OnDialog を一度だけ呼ぶ
+    Private Shared Sub Dialog(ByVal F As Form)
+        If OnDialog IsNot Nothing Then
+            Dim A As Action(Of Form) = OnDialog
+            OnDialog = Nothing
+            ' タイマーの外で動かす（中でメッセージボックスが出ても閉じられるように）
+            F.BeginInvoke(A, F)
+        End If
     End Sub
 
     ' 後のテストのメッセージボックスを取らないよう、テストごとにタイマーを止めて画面を閉じる
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Closer IsNot Nothing Then Closer.Dispose()
-        Closer = Nothing
         EndTest()
     End Sub
 
@@ -49,13 +39,8 @@ Public Class CustomerTests
         Directory.CreateDirectory(Cfg.DataPath)
         MDB_Create()
         Assert.Equal(0, MDB_Open(Nothing))
-        Msgs.Clear()
-        YesToAll = False
         OnDialog = Nothing
-        ' タイマーは画面を開くスレッドで作る
-        If Closer IsNot Nothing Then Closer.Dispose()
-        Closer = New Timer With {.Interval = 50}
-        Closer.Start()
+        StartCloser(AddressOf Dialog)
     End Sub
 
     Private Shared Function Sql(ByVal Q As String, ParamArray P() As String) As Object

@@ -7,23 +7,12 @@ Public Class ImportTests
     Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared Msgs As New List(Of String)
-    Private Shared WithEvents Closer As Timer
 
     Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
         Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
     End Function
 
-    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
-        For Each F As Form In Application.OpenForms.OfType(Of Wnd_SX_MsgboXWnd).ToList()
-            Msgs.Add(SXMGX.Msg)
-            SXMGX.YesNo = 0
-            F.Close()
-        Next
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Closer IsNot Nothing Then Closer.Dispose() : Closer = Nothing
         EndTest()
     End Sub
 
@@ -40,8 +29,8 @@ Public Class ImportTests
         Directory.CreateDirectory(Cfg.DataPath)
         MDB_Create()
         Assert.Equal(0, MDB_Open(Nothing))
-        Msgs.Clear()
-        Closer = New Timer With {.Interval = 50, .Enabled = True}
+        StartCloser()
+        YesToAll = True
         Dim Csv As String = Cfg.DataPath & "tks.csv", Xls As String = Cfg.DataPath & "tks.xls"
         File.WriteAllText(Csv, "1001,山田花子,03-1234-5678" & vbCrLf & "1002,""佐藤, 太郎"",090-1111-2222" & vbCrLf, Text.Encoding.GetEncoding(932))
         ' 画面が受けるのは .xls だけ。中身は ClosedXML が書く xlsx（ExcelDataReader は形式を中身で見分ける）

@@ -7,10 +7,7 @@ Public Class MasterTests
     Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared Msgs As New List(Of String)
-    Private Shared YesToAll As Boolean          'True=はい（1番目のボタン）で閉じる
     Private Shared Dialogs As New Queue(Of Action(Of Form))  'モーダル画面が開くたびに先頭を一度呼ぶ
-    Private Shared WithEvents Closer As Timer
 
     Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
         Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
@@ -20,25 +17,8 @@ Public Class MasterTests
         Return F.Controls(Name)
     End Function
 
-    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If TypeOf F Is Wnd_SX_MsgboXWnd Then
-                Msgs.Add(SXMGX.Msg)
-                If YesToAll Then SXMGX.YesNo = 0
-                F.Close()
-            ElseIf F.Modal AndAlso F.Visible AndAlso F.Tag Is Nothing AndAlso Dialogs.Count > 0 Then
-                F.Tag = "done"
-                Dim A As Action(Of Form) = Dialogs.Dequeue()
-                ' 入れ子の ShowDialog でタイマーを止めないように後から呼ぶ
-                F.BeginInvoke(Sub() A(F))
-            End If
-        Next
-    End Sub
-
     ' 後のテストのメッセージボックスを取らないよう、テストごとにタイマーを止めて画面を閉じる
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Closer IsNot Nothing Then Closer.Dispose()
-        Closer = Nothing
         EndTest()
     End Sub
 
@@ -48,13 +28,8 @@ Public Class MasterTests
         Directory.CreateDirectory(Cfg.DataPath)
         MDB_Create()
         Assert.Equal(0, MDB_Open(Nothing))
-        Msgs.Clear()
-        YesToAll = False
         Dialogs.Clear()
-        If Closer Is Nothing Then
-            Closer = New Timer With {.Interval = 50}
-            Closer.Start()
-        End If
+        StartCloser(Dialogs)
     End Sub
 
     Private Shared Function Sql(ByVal Q As String, ParamArray P() As String) As Object

@@ -13,9 +13,7 @@ Public Class PrinterSettingTests
     Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared Msgs As New List(Of String)
     Private Shared Dialogs As New Queue(Of Action(Of Form))  'モーダル画面が開くたびに先頭を一度呼ぶ
-    Private Shared WithEvents Closer As Timer
 
     Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
         Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
@@ -39,24 +37,8 @@ Public Class PrinterSettingTests
         Return F
     End Function
 
-    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If TypeOf F Is Wnd_SX_MsgboXWnd Then
-                Msgs.Add(SXMGX.Msg)
-                SXMGX.YesNo = 0                     'はい（1番目のボタン）で閉じる
-                F.Close()
-            ElseIf F.Modal AndAlso F.Visible AndAlso F.Tag Is Nothing AndAlso Dialogs.Count > 0 Then
-                F.Tag = "done"
-                Dim A As Action(Of Form) = Dialogs.Dequeue()
-                F.BeginInvoke(Sub() A(F))
-            End If
-        Next
-    End Sub
-
     ' 後のテストのメッセージボックスを取らないよう、テストごとにタイマーを止めて画面を閉じる
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Closer IsNot Nothing Then Closer.Dispose()
-        Closer = Nothing
         EndTest()
     End Sub
 
@@ -79,12 +61,9 @@ Public Class PrinterSettingTests
         Directory.CreateDirectory(Cfg.DataPath)
         MDB_Create()
         Assert.Equal(0, MDB_Open(Nothing))
-        Msgs.Clear()
         Dialogs.Clear()
-        If Closer Is Nothing Then
-            Closer = New Timer With {.Interval = 50}
-            Closer.Start()
-        End If
+        StartCloser(Dialogs)
+        YesToAll = True                         'メッセージボックスは「はい」で閉じる
     End Sub
 
     Private Shared Sub AddTks(ByVal Index As String, ByVal Code As String, ByVal Name As String)

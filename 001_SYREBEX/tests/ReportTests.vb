@@ -6,9 +6,7 @@ Public Class ReportTests
     Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared Msgs As New List(Of String)
     Private Shared Dialogs As New Queue(Of Func(Of Form, Boolean))  'モーダル画面が開いたら先頭を True を返すまで呼ぶ
-    Private Shared WithEvents Closer As Timer
 
     Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
         Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
@@ -18,26 +16,8 @@ Public Class ReportTests
         Return F.Controls.Find(Name, True)(0)
     End Function
 
-    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If TypeOf F Is Wnd_SX_MsgboXWnd Then
-                Msgs.Add(SXMGX.Msg)
-                F.Close()
-            ElseIf F.Modal AndAlso F.Visible AndAlso F.Tag Is Nothing AndAlso Dialogs.Count > 0 Then
-                F.Tag = "busy"
-                If Dialogs.Peek()(F) Then
-                    Dialogs.Dequeue()
-                Else
-                    F.Tag = Nothing
-                End If
-            End If
-        Next
-    End Sub
-
     ' 後のテストのメッセージボックスを取らないよう、テストごとにタイマーを止めて画面を閉じる
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Closer IsNot Nothing Then Closer.Dispose()
-        Closer = Nothing
         EndTest()
     End Sub
 
@@ -59,12 +39,8 @@ Public Class ReportTests
         Directory.CreateDirectory(Cfg.DataPath)
         MDB_Create()
         Assert.Equal(0, MDB_Open(Nothing))
-        Msgs.Clear()
         Dialogs.Clear()
-        If Closer Is Nothing Then
-            Closer = New Timer With {.Interval = 50}
-            Closer.Start()
-        End If
+        StartCloser(Dialogs)
         For Each T As String() In {New String() {"1", "山田", "2", "1990", "1"}, New String() {"2", "鈴木", "1", "1970", "2"}, New String() {"3", "高橋", "2", "2000", "1"}}
             Sql("INSERT INTO [Tks]([Index],[Code],[KarteCode],[Name],[Kana],[Sex],[BDay_Year],[BDay_Month],[BDay_Day],[StaffCode],[SectionCode],[Point],[CODEINDEX]) " &
                 "VALUES (?,?,?,?,'ｶﾅ',?,?,'1','1',?,?,'0',?)", T(0).PadLeft(8, "0"c), T(0), T(0), T(1), T(2), T(3), T(4), T(4), T(0).PadLeft(10, "0"c))

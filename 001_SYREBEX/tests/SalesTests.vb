@@ -7,10 +7,7 @@ Public Class SalesTests
     Implements IDisposable
 
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Private Shared Msgs As New List(Of String)
-    Private Shared YesToAll As Boolean          'True=はい（1番目のボタン）で閉じる
     Private Shared Dialogs As New Queue(Of Func(Of Form, Boolean))  'モーダル画面が開いたら先頭を True を返すまで呼ぶ
-    Private Shared WithEvents Closer As Timer
 
     Private Shared Function Run(ByVal O As Object, ByVal Name As String, ParamArray Args() As Object) As Object
         Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
@@ -20,29 +17,9 @@ Public Class SalesTests
         Return F.Controls(Name)
     End Function
 
-    Private Shared Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If TypeOf F Is Wnd_SX_MsgboXWnd OrElse TypeOf F Is Wnd_POS_SX_MsgboXWnd Then
-                Msgs.Add(SXMGX.Msg)
-                If YesToAll Then SXMGX.YesNo = 0
-                F.Close()
-            ElseIf F.Modal AndAlso F.Visible AndAlso F.Tag Is Nothing AndAlso Dialogs.Count > 0 Then
-                F.Tag = "busy"
-                If Dialogs.Peek()(F) Then
-                    Dialogs.Dequeue()
-                Else
-                    F.Tag = Nothing
-                End If
-            End If
-        Next
-    End Sub
-
     ' 後のテストの画面を閉じないよう、テストごとに止めて画面を閉じる
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Closer IsNot Nothing Then Closer.Stop()
-        Closer = Nothing
         Dialogs.Clear()
-        YesToAll = False
         EndTest()
     End Sub
 
@@ -53,13 +30,8 @@ Public Class SalesTests
         Directory.CreateDirectory(Cfg.DataPath)
         MDB_Create()
         Assert.Equal(0, MDB_Open(Nothing))
-        Msgs.Clear()
-        YesToAll = False
         Dialogs.Clear()
-        If Closer Is Nothing Then
-            Closer = New Timer With {.Interval = 50}
-            Closer.Start()
-        End If
+        StartCloser(Dialogs)
         Sql("INSERT INTO [Tks]([Index],[Code],[Name],[Kana],[Point]) VALUES ('00000001','1','山田','ﾔﾏﾀﾞ','0')")
         Sql("INSERT INTO [Staff]([Index],[Code],[Name],[SectionCode]) VALUES ('00000001','1','佐藤','1')")
         Dim Items()() As String = {
