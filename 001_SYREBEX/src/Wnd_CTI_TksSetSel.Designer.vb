@@ -32,9 +32,6 @@ Partial Class Wnd_CTI_TksSetSel
         Me.Label4 = New System.Windows.Forms.Label()
         Me.TextBox2 = New System.Windows.Forms.TextBox()
         Me.HLbl2 = New System.Windows.Forms.Label()
-        Me.Label5 = New System.Windows.Forms.Label()
-        Me.TextBox3 = New System.Windows.Forms.TextBox()
-        Me.HLbl3 = New System.Windows.Forms.Label()
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Button4 = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
@@ -119,7 +116,7 @@ Partial Class Wnd_CTI_TksSetSel
         Me.Label4.Location = New System.Drawing.Point(24, 118)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(150, 16)
-        Me.Label4.Text = "名前・会社名"
+        Me.Label4.Text = "区分"
         Me.Label4.TabIndex = 6
         '
         'TextBox2
@@ -127,11 +124,11 @@ Partial Class Wnd_CTI_TksSetSel
         Me.TextBox2.BackColor = System.Drawing.Color.White
         Me.TextBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.TextBox2.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.TextBox2.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.TextBox2.ImeMode = System.Windows.Forms.ImeMode.Off
         Me.TextBox2.Location = New System.Drawing.Point(180, 114)
         Me.TextBox2.Name = "TextBox2"
-        Me.TextBox2.MaxLength = 100
-        Me.TextBox2.Size = New System.Drawing.Size(300, 23)
+        Me.TextBox2.MaxLength = 1
+        Me.TextBox2.Size = New System.Drawing.Size(40, 23)
         Me.TextBox2.TabIndex = 7
         '
         'HLbl2
@@ -139,52 +136,17 @@ Partial Class Wnd_CTI_TksSetSel
         Me.HLbl2.AutoSize = False
         Me.HLbl2.BackColor = System.Drawing.Color.Transparent
         Me.HLbl2.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.HLbl2.Location = New System.Drawing.Point(490, 118)
+        Me.HLbl2.Location = New System.Drawing.Point(230, 118)
         Me.HLbl2.Name = "HLbl2"
-        Me.HLbl2.Size = New System.Drawing.Size(100, 16)
-        Me.HLbl2.Text = "新規のお客様"
+        Me.HLbl2.Size = New System.Drawing.Size(250, 16)
+        Me.HLbl2.Text = "1:電話  2:FAX  3:携帯"
         Me.HLbl2.ForeColor = System.Drawing.Color.Gray
         Me.HLbl2.TabIndex = 8
-        '
-        'Label5
-        '
-        Me.Label5.AutoSize = False
-        Me.Label5.BackColor = System.Drawing.Color.Transparent
-        Me.Label5.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label5.Location = New System.Drawing.Point(24, 152)
-        Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(150, 16)
-        Me.Label5.Text = "区分"
-        Me.Label5.TabIndex = 9
-        '
-        'TextBox3
-        '
-        Me.TextBox3.BackColor = System.Drawing.Color.White
-        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.TextBox3.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.TextBox3.ImeMode = System.Windows.Forms.ImeMode.Off
-        Me.TextBox3.Location = New System.Drawing.Point(180, 148)
-        Me.TextBox3.Name = "TextBox3"
-        Me.TextBox3.MaxLength = 1
-        Me.TextBox3.Size = New System.Drawing.Size(40, 23)
-        Me.TextBox3.TabIndex = 10
-        '
-        'HLbl3
-        '
-        Me.HLbl3.AutoSize = False
-        Me.HLbl3.BackColor = System.Drawing.Color.Transparent
-        Me.HLbl3.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.HLbl3.Location = New System.Drawing.Point(230, 152)
-        Me.HLbl3.Name = "HLbl3"
-        Me.HLbl3.Size = New System.Drawing.Size(200, 16)
-        Me.HLbl3.Text = "1:名前  2:会社名"
-        Me.HLbl3.ForeColor = System.Drawing.Color.Gray
-        Me.HLbl3.TabIndex = 11
         '
         'Button3
         '
         Me.Button3.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button3.Location = New System.Drawing.Point(12, 200)
+        Me.Button3.Location = New System.Drawing.Point(12, 166)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(130, 29)
         Me.Button3.Text = "F1:新規登録"
@@ -194,7 +156,7 @@ Partial Class Wnd_CTI_TksSetSel
         'Button4
         '
         Me.Button4.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button4.Location = New System.Drawing.Point(146, 200)
+        Me.Button4.Location = New System.Drawing.Point(146, 166)
         Me.Button4.Name = "Button4"
         Me.Button4.Size = New System.Drawing.Size(130, 29)
         Me.Button4.Text = "F3:履歴削除"
@@ -204,7 +166,7 @@ Partial Class Wnd_CTI_TksSetSel
         'Button1
         '
         Me.Button1.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button1.Location = New System.Drawing.Point(380, 200)
+        Me.Button1.Location = New System.Drawing.Point(380, 166)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(104, 29)
         Me.Button1.Text = "F7:既存顧客"
@@ -214,7 +176,7 @@ Partial Class Wnd_CTI_TksSetSel
         'Button2
         '
         Me.Button2.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button2.Location = New System.Drawing.Point(488, 200)
+        Me.Button2.Location = New System.Drawing.Point(488, 166)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(104, 29)
         Me.Button2.Text = "F9:中止"
@@ -225,7 +187,7 @@ Partial Class Wnd_CTI_TksSetSel
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(600, 240)
+        Me.ClientSize = New System.Drawing.Size(600, 206)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.TelLbl)
@@ -235,9 +197,6 @@ Partial Class Wnd_CTI_TksSetSel
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.TextBox2)
         Me.Controls.Add(Me.HLbl2)
-        Me.Controls.Add(Me.Label5)
-        Me.Controls.Add(Me.TextBox3)
-        Me.Controls.Add(Me.HLbl3)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.Button4)
         Me.Controls.Add(Me.Button1)
@@ -262,9 +221,6 @@ Partial Class Wnd_CTI_TksSetSel
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
     Friend WithEvents HLbl2 As System.Windows.Forms.Label
-    Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
-    Friend WithEvents HLbl3 As System.Windows.Forms.Label
     Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents Button1 As System.Windows.Forms.Button

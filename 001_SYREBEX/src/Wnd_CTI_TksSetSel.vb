@@ -6,8 +6,8 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' Asks what to do with a call from a number that matches no customer. On OK, Cfg.WinStr(1) holds
 ''' ButtonType.btnIndex (register a new customer), ButtonType.btnNothing (delete the call) or "0"
-''' (the existing customer whose code is in WinStr(2)); WinStr(3) = 1/2/3 says whether WinStr(4) is
-''' a code, a name or a company name for the customer window.
+''' (the existing customer whose code is in WinStr(2)); WinStr(4) is the calling number and WinStr(3)
+''' = 1/2/3 (区分) says whether the customer window takes it as phone, FAX or mobile number.
 ''' </summary>
 Public Class Wnd_CTI_TksSetSel
 
@@ -33,7 +33,7 @@ Public Class Wnd_CTI_TksSetSel
             Me.Cursor = Cursors.WaitCursor
             Me.Icon = ProductMode_SetIcon()
             TxtStart = 1
-            TxtEnd = 3
+            TxtEnd = 2
             Call SetWndTabs(Me)
             Dim Index1 As Integer
             For Index1 = TxtStart To TxtEnd
@@ -42,7 +42,7 @@ Public Class Wnd_CTI_TksSetSel
                 TxtBkColor(Index1) = TextBox(Index1).BackColor
                 TextBox(Index1).Text = ""
             Next Index1
-            TextBox(3).Text = "1"
+            TextBox(2).Text = "1"
             Call WindowExitDisable(Me)
             Call WndButtonInitialize(Me, 1)
             Me.Cursor = Cursors.Default
@@ -115,26 +115,18 @@ Public Class Wnd_CTI_TksSetSel
                 End If
                 Cfg.WinStr(1) = "0"
                 Cfg.WinStr(2) = TextBox(1).Text
-                Cfg.WinStr(3) = "1"
-                Cfg.WinStr(4) = TextBox(1).Text
+                Cfg.WinStr(3) = TextBox(2).Text
+                Cfg.WinStr(4) = TelLbl.Text
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             Case 2      '中止
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 Me.Close()
-            Case 3      '新規登録（名前または会社名を引き継ぐ）
+            Case 3      '新規登録（電話番号を区分の欄へ引き継ぐ）
                 Cfg.WinStr(1) = CInt(ButtonType.btnIndex).ToString
                 Cfg.WinStr(2) = ""
-                If TextBox(2).Text.Length = 0 Then
-                    Cfg.WinStr(3) = "1"
-                    Cfg.WinStr(4) = ""
-                ElseIf Val(TextBox(3).Text) = 2 Then
-                    Cfg.WinStr(3) = "3"
-                    Cfg.WinStr(4) = TextBox(2).Text
-                Else
-                    Cfg.WinStr(3) = "2"
-                    Cfg.WinStr(4) = TextBox(2).Text
-                End If
+                Cfg.WinStr(3) = TextBox(2).Text
+                Cfg.WinStr(4) = TelLbl.Text
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             Case 4      '着信履歴から削除

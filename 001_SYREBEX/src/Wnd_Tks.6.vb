@@ -84,6 +84,10 @@ Partial Public Class Wnd_Tks
             Select Case OpenMode
                 Case 1
                     Data_Set(DataSetIndex)
+                    'CTIからの電話番号（既存顧客）
+                    If SetTel1.Length > 0 Then TextBox(9).Text = SetTel1
+                    If SetTel2.Length > 0 Then TextBox(10).Text = SetTel2
+                    If SetTel3.Length > 0 Then TextBox(11).Text = SetTel3
                 Case Else
                     Data_Init()
                     'CTIからの電話番号
@@ -472,6 +476,8 @@ Partial Public Class Wnd_Tks
 
             Tran.Commit()
             MDBWriteWaitEnd()
+            'この番号の着信履歴をこの顧客へ
+            CTI_TksDataSet(Code, TextBox(9).Text, TextBox(10).Text, TextBox(11).Text)
 
             SetNew = 0
             EditFlag = 0
