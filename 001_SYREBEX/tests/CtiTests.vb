@@ -32,4 +32,49 @@ Public Class CtiTests
         Assert.Equal(1, CInt(Logged))
     End Sub
 
+    ' 不明の番号の着信：着信一覧（Wnd_CTI）から Wnd_CTI_TksSetSel → 区分2で新規登録 → 顧客マスタの FAX 欄に番号 → 登録すると
+    ' その着信がこの顧客のものになる（補助プログラムが動いていて ONOFF=1 のときだけ一覧から開ける）
+    <Fact>
+    Public Sub UnknownCallerRegisteredTakesTheCall()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        Cfg.ClientAllFunctionEnabled = 0      '無料期間内（FREE版の期間外は着信を使えない）
+        Dim Key As String = "HKEY_CURRENT_USER\SOFTWARE\MITEBEX\CTI"
+        Dim OnOff As Object = Microsoft.Win32.Registry.GetValue(Key, "ONOFF", Nothing)
+        Microsoft.Win32.Registry.SetValue(Key, "ONOFF", "1")
+        Dim Helper As Process = Process.Start(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NJCCTI.exe"))
+        Dim Sel As New Timer With {.Interval = 50}
+        AddHandler Sel.Tick, Sub()
+                                 For Each F As Wnd_CTI_TksSetSel In Application.OpenForms.OfType(Of Wnd_CTI_TksSetSel).ToList()
+                                     Sel.Stop()
+                                     F.Controls("TextBox2").Text = "2"
+                                     F.GetType().GetMethod("FunctionMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, {3})
+                                 Next
+                             End Sub
+        Try
+            Threading.Thread.Sleep(500)         '補助プログラムが立ち上がるまで
+            CTI_Read()
+            CTI_WriteStr("TEL10312345678", "20260101120000")
+            Dim List As New Wnd_CTI
+            List.Show()
+            Sel.Start()
+            List.GetType().GetMethod("OpenSet", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(List, {0})
+            Application.DoEvents()
+            Dim W As Wnd_Tks = Application.OpenForms.OfType(Of Wnd_Tks).Single()
+            Assert.Equal("0312345678", W.Controls("TextBox10").Text)
+            W.Controls("TextBox3").Text = "山田 花子"
+            W.GetType().GetMethod("FunctionMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(W, {7})
+            Assert.Equal("山田 花子", Tks_GetName(CTID(0).Tks))
+        Finally
+            Sel.Dispose()
+            Helper.Kill()
+            Microsoft.Win32.Registry.SetValue(Key, "ONOFF", If(OnOff, ""))
+            EndTest()
+            MDB_Close()
+        End Try
+    End Sub
+
 End Class
