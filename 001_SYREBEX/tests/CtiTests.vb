@@ -59,7 +59,6 @@ Public Class CtiTests
             CTI_Read()
             CTI_WriteStr("TEL10312345678", "20260101120000")
             Dim List As New Wnd_CTI
-            List.Show()
             Sel.Start()
             List.GetType().GetMethod("OpenSet", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(List, {0})
             Application.DoEvents()

@@ -223,13 +223,13 @@ Public Class StartupTests
         MDB_Close()
     End Sub
 
-    ' 着信：未登録の番号は「新規登録」で名前を、「履歴削除」で削除の指示を返す
+    ' 着信：未登録の番号は「新規登録」で番号と区分を、「履歴削除」で削除の指示を返す
     <Fact>
     Public Sub UnknownCallerChoiceIsReturned()
         NewDataPath("cti")
         Dim D As New Driver
         D.Add(GetType(Wnd_CTI_TksSetSel), Sub(F)
-                                               SetText(F, "TextBox2", "山田花子")
+                                               SetText(F, "TextBox2", "2")
                                                CType(F.Controls("Button3"), Button).PerformClick()
                                            End Sub)
         Using W As New Wnd_CTI_TksSetSel
@@ -237,7 +237,7 @@ Public Class StartupTests
         End Using
         Assert.Equal(CInt(ButtonType.btnIndex).ToString, Cfg.WinStr(1))
         Assert.Equal("2", Cfg.WinStr(3))
-        Assert.Equal("山田花子", Cfg.WinStr(4))
+        Assert.Equal("0312345678", Cfg.WinStr(4))
 
         D.Press(GetType(Wnd_CTI_TksSetSel), "Button4")
         D.Ok()
