@@ -662,13 +662,16 @@ Module Bas_570_CTI
         If Cfg.ClientProductMode <> 1 Then
 
             For Each prc As System.Diagnostics.Process In prs
-                If prc.ProcessName = "NJCCTI" Then
+                Dim prcName As String = ""
+                ' 一覧を取った後に終わったプロセスは名前が読めない（Mono）
+                Try : prcName = prc.ProcessName : Catch ex As InvalidOperationException : End Try
+                If prcName = "NJCCTI" Then
                     tmpRET = True
                     Exit For
                 End If
                 ' ".vshost" is the process name Visual Studio uses when debugging, so a debug run
                 ' of the helper also counts.
-                If prc.ProcessName = "NJCCTI.vshost" Then
+                If prcName = "NJCCTI.vshost" Then
                     tmpRET = True
                     Exit For
                 End If
