@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Wnd_TksClass
+Partial Class Wnd_MasterEdit
     Inherits System.Windows.Forms.Form
 
     'Form は、コンポーネント一覧をクリーンアップするために dispose をオーバーライドします。
@@ -22,16 +22,11 @@ Partial Class Wnd_TksClass
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_TksClass))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_MasterEdit))
         Me.Label1 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.TextBox2 = New System.Windows.Forms.TextBox()
-        Me.Label3 = New System.Windows.Forms.Label()
-        Me.TextBox3 = New System.Windows.Forms.TextBox()
-        Me.Label4 = New System.Windows.Forms.Label()
-        Me.TextBox4 = New System.Windows.Forms.TextBox()
-        Me.HLbl4 = New System.Windows.Forms.Label()
         Me.Button3 = New System.Windows.Forms.Button()
         Me.Button5 = New System.Windows.Forms.Button()
         Me.Button6 = New System.Windows.Forms.Button()
@@ -70,7 +65,7 @@ Partial Class Wnd_TksClass
         Me.Label2.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label2.Location = New System.Drawing.Point(16, 50)
         Me.Label2.Size = New System.Drawing.Size(120, 16)
-        Me.Label2.Text = "顧客分類名"
+        Me.Label2.Text = "名称"
         Me.Label2.Name = "Label2"
         Me.Label2.TabIndex = 2
         '
@@ -86,129 +81,66 @@ Partial Class Wnd_TksClass
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.TabIndex = 3
         '
-        'Label3
-        '
-        Me.Label3.AutoSize = False
-        Me.Label3.BackColor = System.Drawing.Color.Transparent
-        Me.Label3.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label3.Location = New System.Drawing.Point(16, 80)
-        Me.Label3.Size = New System.Drawing.Size(120, 16)
-        Me.Label3.Text = "フリガナ"
-        Me.Label3.Name = "Label3"
-        Me.Label3.TabIndex = 4
-        '
-        'TextBox3
-        '
-        Me.TextBox3.BackColor = System.Drawing.Color.White
-        Me.TextBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.TextBox3.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.TextBox3.ImeMode = System.Windows.Forms.ImeMode.KatakanaHalf
-        Me.TextBox3.Location = New System.Drawing.Point(140, 76)
-        Me.TextBox3.MaxLength = 100
-        Me.TextBox3.Size = New System.Drawing.Size(300, 23)
-        Me.TextBox3.Name = "TextBox3"
-        Me.TextBox3.TabIndex = 5
-        '
-        'Label4
-        '
-        Me.Label4.AutoSize = False
-        Me.Label4.BackColor = System.Drawing.Color.Transparent
-        Me.Label4.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label4.Location = New System.Drawing.Point(16, 110)
-        Me.Label4.Size = New System.Drawing.Size(120, 16)
-        Me.Label4.Text = "略称"
-        Me.Label4.Name = "Label4"
-        Me.Label4.TabIndex = 6
-        '
-        'TextBox4
-        '
-        Me.TextBox4.BackColor = System.Drawing.Color.White
-        Me.TextBox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.TextBox4.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.TextBox4.ImeMode = System.Windows.Forms.ImeMode.Hiragana
-        Me.TextBox4.Location = New System.Drawing.Point(140, 106)
-        Me.TextBox4.MaxLength = 2
-        Me.TextBox4.Size = New System.Drawing.Size(40, 23)
-        Me.TextBox4.Name = "TextBox4"
-        Me.TextBox4.TabIndex = 7
-        '
-        'HLbl4
-        '
-        Me.HLbl4.AutoSize = False
-        Me.HLbl4.BackColor = System.Drawing.Color.Transparent
-        Me.HLbl4.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.HLbl4.ForeColor = System.Drawing.Color.Gray
-        Me.HLbl4.Location = New System.Drawing.Point(186, 110)
-        Me.HLbl4.Size = New System.Drawing.Size(260, 16)
-        Me.HLbl4.Text = "１文字"
-        Me.HLbl4.Name = "HLbl4"
-        Me.HLbl4.TabIndex = 8
-        '
         'Button3
         '
         Me.Button3.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button3.Location = New System.Drawing.Point(8, 152)
+        Me.Button3.Location = New System.Drawing.Point(8, 92)
         Me.Button3.Size = New System.Drawing.Size(81, 25)
         Me.Button3.Text = "F3:削除"
         Me.Button3.UseVisualStyleBackColor = True
         Me.Button3.Name = "Button3"
-        Me.Button3.TabIndex = 9
+        Me.Button3.TabIndex = 4
         '
         'Button5
         '
         Me.Button5.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button5.Location = New System.Drawing.Point(208, 152)
+        Me.Button5.Location = New System.Drawing.Point(208, 92)
         Me.Button5.Size = New System.Drawing.Size(81, 25)
         Me.Button5.Text = "F5:検索"
         Me.Button5.UseVisualStyleBackColor = True
         Me.Button5.Name = "Button5"
-        Me.Button5.TabIndex = 10
+        Me.Button5.TabIndex = 5
         '
         'Button6
         '
         Me.Button6.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button6.Location = New System.Drawing.Point(288, 152)
+        Me.Button6.Location = New System.Drawing.Point(288, 92)
         Me.Button6.Size = New System.Drawing.Size(81, 25)
         Me.Button6.Text = "F6:新規"
         Me.Button6.UseVisualStyleBackColor = True
         Me.Button6.Name = "Button6"
-        Me.Button6.TabIndex = 11
+        Me.Button6.TabIndex = 6
         '
         'Button7
         '
         Me.Button7.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button7.Location = New System.Drawing.Point(368, 152)
+        Me.Button7.Location = New System.Drawing.Point(368, 92)
         Me.Button7.Size = New System.Drawing.Size(81, 25)
         Me.Button7.Text = "F7:登録"
         Me.Button7.UseVisualStyleBackColor = True
         Me.Button7.Name = "Button7"
-        Me.Button7.TabIndex = 12
+        Me.Button7.TabIndex = 7
         '
         'Button9
         '
         Me.Button9.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button9.Location = New System.Drawing.Point(468, 152)
+        Me.Button9.Location = New System.Drawing.Point(468, 92)
         Me.Button9.Size = New System.Drawing.Size(81, 25)
         Me.Button9.Text = "F9:閉じる"
         Me.Button9.UseVisualStyleBackColor = True
         Me.Button9.Name = "Button9"
-        Me.Button9.TabIndex = 13
+        Me.Button9.TabIndex = 8
         '
-        'Wnd_TksClass
+        'Wnd_MasterEdit
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(560, 188)
+        Me.ClientSize = New System.Drawing.Size(560, 128)
         Me.Controls.Add(Me.Button9)
         Me.Controls.Add(Me.Button7)
         Me.Controls.Add(Me.Button6)
         Me.Controls.Add(Me.Button5)
         Me.Controls.Add(Me.Button3)
-        Me.Controls.Add(Me.HLbl4)
-        Me.Controls.Add(Me.TextBox4)
-        Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.TextBox3)
-        Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.TextBox2)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.TextBox1)
@@ -217,9 +149,9 @@ Partial Class Wnd_TksClass
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "Wnd_TksClass"
+        Me.Name = "Wnd_MasterEdit"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "顧客分類マスタ"
+        Me.Text = "マスタ"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -228,11 +160,6 @@ Partial Class Wnd_TksClass
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
-    Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
-    Friend WithEvents HLbl4 As System.Windows.Forms.Label
     Friend WithEvents Button3 As System.Windows.Forms.Button
     Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Button6 As System.Windows.Forms.Button
