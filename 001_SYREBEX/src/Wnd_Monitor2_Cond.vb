@@ -2,22 +2,23 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Conditions of the new-customer and expected-visit lists (Wnd_Monitor2_New/Next and their _List), saved in
-''' the array CondStr() of each (Cfg.Monitor2NewStr, Cfg.Monitor2NextStr):
+''' Conditions of the customer lists (Wnd_Monitor2_New/Next/Lost/LostMonth/Repeat and their _List), saved in
+''' the array CondStr() of each (Cfg.Monitor2NewStr, Cfg.Monitor2NextStr, ...):
 ''' 1/2 date range (first visit or next visit), 3 section, 4 staff, 5/6 age range, 7 sex (1 male, 2 female, 3 all).
+''' A list with fewer or other boxes sets TxtEnd and overrides DateBox, CondDefault and CondCheck.
 ''' </summary>
 Public Class Wnd_Monitor2_Cond
     '===================================================================================
     '   クラス内変数宣言
     '===================================================================================
-    Private St As Integer
+    Protected St As Integer
     Private EditFlag As Integer
     Private Key_Shift As Integer
     Private Key_Alt As Integer
     Private Key_Ctrl As Integer
     Private TxtInitialize As Integer
     Private TxtStart As Integer
-    Private TxtEnd As Integer
+    Protected TxtEnd As Integer = 7             ' 欄の数
     Private TxtBeforeStr As String
     Private wkBackColor(30) As Color
     Private _p(30) As String                    ' パラメーター
@@ -168,16 +169,16 @@ Public Class Wnd_Monitor2_Cond
         End Select
     End Sub
 
-    Private Sub RefarenceInput(ByVal Index As Integer)
+    Protected Sub RefarenceInput(ByVal Index As Integer)
         Try
+            If DateBox(Index) Then
+                Dim dlg As New Wnd_Calender()
+                If dlg.ShowDialog(Me, Me.Left + 130, Me.Top + 63) Then
+                    TextBox(Index).Text = Cfg.WinStr(2)
+                End If
+                TextBox(Index).SelectAll()
+            End If
             Select Case Index
-
-                Case 1, 2
-                    Dim dlg As New Wnd_Calender()
-                    If dlg.ShowDialog(Me, Me.Left + 130, Me.Top + 63) Then
-                        TextBox(Index).Text = Cfg.WinStr(2)
-                    End If
-                    TextBox(Index).SelectAll()
 
                 Case 3
                     Dim dlg As New Wnd_SectionSearch()
@@ -240,7 +241,6 @@ Public Class Wnd_Monitor2_Cond
             Me.Icon = ProductMode_SetIcon()
 
             TxtStart = 1
-            TxtEnd = 7
             TxtInitialize = 1
 
             '  すべてのコントロールのタブストップをFalseにする
@@ -284,19 +284,11 @@ Public Class Wnd_Monitor2_Cond
         Dim i As Integer
         Select Case _m
             Case 0
-                Try
-                    TextBox(1).Text = ""        '期間開始
-                    TextBox(2).Text = ""        '期間終了
-                    TextBox(3).Text = ""        '部門
-                    TextBox(4).Text = ""        'スタッフ
-                    TextBox(5).Text = ""        '年齢
-                    TextBox(6).Text = ""        '年齢
-                    TextBox(7).Text = "3"        '性別
-                Catch ex As Exception
-
-                End Try
+                For i = 1 To TxtEnd
+                    TextBox(i).Text = CondDefault(i)
+                Next
             Case Else
-                For i = 1 To 7
+                For i = 1 To TxtEnd
                     TextBox(i).Text = _p(i)
                 Next
         End Select
@@ -339,56 +331,31 @@ Public Class Wnd_Monitor2_Cond
         Select Case Index
             Case 1
                 '入力データチェック-------------------------------------------------
-                TextBox(1).Text = GetYYMMDD(TextBox(1).Text, 0)
-                TextBox(2).Text = GetYYMMDD(TextBox(2).Text, 0)
-                If IsDate(TextBox(1).Text) = False Then
-                    SX_Msgbox("日付が無効です", 8, APPNAME)
-                    TextBox(1).Focus()
-                    Exit Sub
-                End If
-                If IsDate(TextBox(2).Text) = False Then
-                    SX_Msgbox("日付が無効です", 8, APPNAME)
-                    TextBox(2).Focus()
-                    Exit Sub
-                End If
-                If TextBox(3).Text.Length > 0 And Section_ChkEnabled(TextBox(3).Text) = False Then
-                    SX_Msgbox("無効な部門コードです", 8, APPNAME)
-                    TextBox(3).Focus()
-                    Exit Sub
-                End If
-                If TextBox(4).Text.Length > 0 And Staff_ChkEnabled(TextBox(4).Text) = False Then
-                    SX_Msgbox("無効なスタッフコードです", 8, APPNAME)
-                    TextBox(4).Focus()
-                    Exit Sub
-                End If
-                If TextBox(5).Text.Length > 0 And (IsNumeric(TextBox(5).Text) = False OrElse Val(TextBox(5).Text) < 0) Then
-                    SX_Msgbox("年齢が無効です", 8, APPNAME)
-                    TextBox(5).Focus()
-                    Exit Sub
-                End If
-                If TextBox(6).Text.Length > 0 And (IsNumeric(TextBox(6).Text) = False OrElse Val(TextBox(6).Text) < 0) Then
-                    SX_Msgbox("年齢が無効です", 8, APPNAME)
-                    TextBox(6).Focus()
-                    Exit Sub
-                End If
-                If Val(TextBox(7).Text) < 1 Or Val(TextBox(7).Text) > 3 Then
-                    SX_Msgbox("性別は 1 から 3 で指定して下さい", 8, APPNAME)
-                    TextBox(7).Focus()
-                    Exit Sub
-                End If
-                If TextBox(1).Text.Length > 0 And TextBox(2).Text.Length > 0 And TextBox(1).Text > TextBox(2).Text Then
+                Dim i As Integer
+                For i = 1 To TxtEnd
+                    If DateBox(i) Then TextBox(i).Text = GetYYMMDD(TextBox(i).Text, 0)
+                Next
+                Dim Msg As String
+                For i = 1 To TxtEnd
+                    Msg = CondCheck(i)
+                    If Msg <> "" Then
+                        SX_Msgbox(Msg, 8, APPNAME)
+                        TextBox(i).Focus()
+                        Exit Sub
+                    End If
+                Next
+                If DateBox(2) And TextBox(1).Text.Length > 0 And TextBox(2).Text.Length > 0 And TextBox(1).Text > TextBox(2).Text Then
                     SX_Msgbox("期間の指定が逆です", 8, APPNAME)
                     TextBox(1).Focus()
                     Exit Sub
                 End If
-                If TextBox(5).Text.Length > 0 And TextBox(6).Text.Length > 0 And Val(TextBox(5).Text) > Val(TextBox(6).Text) Then
+                If TxtEnd >= 7 And TextBox(5).Text.Length > 0 And TextBox(6).Text.Length > 0 And Val(TextBox(5).Text) > Val(TextBox(6).Text) Then
                     SX_Msgbox("年齢の指定が逆です", 8, APPNAME)
                     TextBox(5).Focus()
                     Exit Sub
                 End If
 
-                Dim i As Integer
-                For i = 1 To 7
+                For i = 1 To TxtEnd
                     CondStr()(i) = TextBox(i).Text
                 Next
 
@@ -406,7 +373,41 @@ Public Class Wnd_Monitor2_Cond
         Return Nothing
     End Function
 
-    Private Function TextBox(ByVal index As Integer) As TextBox
+    ''' <summary>
+    ''' 日付の欄（カレンダーで選び、yyyy/MM/dd に直す）
+    ''' </summary>
+    Protected Overridable Function DateBox(ByVal Index As Integer) As Boolean
+        Return Index = 1 Or Index = 2
+    End Function
+
+    ''' <summary>
+    ''' 欄の初期値
+    ''' </summary>
+    Protected Overridable Function CondDefault(ByVal Index As Integer) As String
+        If Index = 7 Then Return "3" '性別
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' 欄の検査。無効ならそのメッセージを返す
+    ''' </summary>
+    Protected Overridable Function CondCheck(ByVal Index As Integer) As String
+        Select Case Index
+            Case 1, 2
+                If IsDate(TextBox(Index).Text) = False Then Return "日付が無効です"
+            Case 3
+                If TextBox(3).Text.Length > 0 And Section_ChkEnabled(TextBox(3).Text) = False Then Return "無効な部門コードです"
+            Case 4
+                If TextBox(4).Text.Length > 0 And Staff_ChkEnabled(TextBox(4).Text) = False Then Return "無効なスタッフコードです"
+            Case 5, 6
+                If TextBox(Index).Text.Length > 0 And (IsNumeric(TextBox(Index).Text) = False OrElse Val(TextBox(Index).Text) < 0) Then Return "年齢が無効です"
+            Case 7
+                If Val(TextBox(7).Text) < 1 Or Val(TextBox(7).Text) > 3 Then Return "性別は 1 から 3 で指定して下さい"
+        End Select
+        Return ""
+    End Function
+
+    Protected Function TextBox(ByVal index As Integer) As TextBox
         Return CType(Me.Controls("TextBox" & index.ToString()), TextBox)
     End Function
 
@@ -478,10 +479,7 @@ Public Class Wnd_Monitor2_Cond
         KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
         TextBox(KeyIndex).BackColor = wkBackColor(KeyIndex)
         TextBox(KeyIndex).TabStop = False
-        Select Case KeyIndex
-            Case 1, 2
-                TextBox(KeyIndex).Text = GetYYMMDD(TextBox(KeyIndex).Text, 0)
-        End Select
+        If DateBox(KeyIndex) Then TextBox(KeyIndex).Text = GetYYMMDD(TextBox(KeyIndex).Text, 0)
     End Sub
 
     'コントロール上でのキー操作を感知する

@@ -2,332 +2,60 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Conditions of the lost-customer list (Wnd_Monitor2_Lost_List), saved in Cfg.Monitor2LostStr:
-''' 1 last visit on or after, 2 days without a visit, 3 section, 4 staff, 5/6 age range, 7 sex,
-''' 8 base date.
+''' 失客・未来店者リストの条件（Wnd_Monitor2_Lost_List）。画面と処理は Wnd_Monitor2_Cond、条件は Cfg.Monitor2LostStr へ。
+''' 1 最終来店（この日以降）、2 未来店日数、3 部門、4 スタッフ、5/6 年齢、7 性別、8 基準日。
 ''' </summary>
 Public Class Wnd_Monitor2_Lost
-    '===================================================================================
-    '   クラス内変数宣言
-    '===================================================================================
-    Private St As Integer
-    Private EditFlag As Integer
-    Private Key_Shift As Integer
-    Private Key_Alt As Integer
-    Private Key_Ctrl As Integer
-    Private TxtInitialize As Integer
-    Private TxtStart As Integer
-    Private TxtEnd As Integer
-    Private TxtBeforeStr As String
-    Private wkBackColor(30) As Color
-    Private _p(30) As String                    ' パラメーター
-    Private _m As Integer                       ' モード
-    '===================================================================================
-    '   外部公開プロパティ
-    '===================================================================================
-    Public Overloads Function ShowDialog(ByVal Owner As IWin32Window, _
-                                         ByVal m As Integer, ByVal p() As String) As System.Windows.Forms.DialogResult
-        Dim i As Integer
-        For i = 0 To 30
-            _p(i) = p(i)
+    Inherits Wnd_Monitor2_Cond
+
+    Private WithEvents Button18 As Button
+
+    Public Sub New()
+        Me.Name = "Wnd_Monitor2_Lost"
+        Me.Text = "失客・未来店者リスト"
+        Me.Label99.Text = "失客・未来店者リスト"
+        Me.Label1.Text = "最終来店"
+        TxtEnd = 8
+        '２行目は未来店日数、部門から下を１行下げて最後に基準日の行
+        For Each C As Control In Me.Controls
+            If C.Top >= 90 Then C.Top += 30
         Next
-        _m = m
-        Return Me.ShowDialog()
-    End Function
-    '===================================================================================
-    '   クラス内サブルーチン
-    '===================================================================================
-    Private Sub Wnd_Monitor2_Lost_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        Dim endflag As Integer
-        endflag = 0
-        Select Case e.KeyCode
-            Case Keys.Escape                                 'ESCキー
-                TextBox(St).Text = TxtBeforeStr              '以前の入力文字を表示
-                TextBox(St).SelectionStart = TextBox(St).Text.Length
-                TextBox(St).SelectionLength = 0
-
-            Case Keys.Up                                     '↑
-                RefarenceCursorMove(1)
-                TextBox(St).Focus()
-
-            Case Keys.Down                                   '↓
-                If Key_Shift = 1 Or Key_Alt = 1 Then         'Shift ブランクの場合
-                    RefarenceInput(St)
-                    TextBox(St).Focus()
-                    endflag = &HFFFFFFFF                        'KeyPress の動作停止
-                Else
-                    RefarenceCursorMove(0)
-                    TextBox(St).Focus()
-                End If
-
-            Case Keys.Enter                                  'ENTER
-                If Key_Shift = 1 Then
-                    RefarenceCursorMove(1)
-                    TextBox(St).Focus()
-                Else
-                    If (St >= TxtEnd) Then
-                        FunctionMenu(1)
-                    Else
-                        RefarenceCursorMove(0)
-                        TextBox(St).Focus()
-                    End If
-                End If
-
-            Case Keys.PageUp                                 '前頁（Shift+↑）
-                TextBox(TxtStart).Focus()
-
-            Case Keys.PageDown                               '後頁（Shift+↓）
-                TextBox(TxtEnd).Focus()
-
-            Case Keys.F2                                     'F2
-                If TextBox(St).SelectionLength = 0 Then
-                    TextBox(St).SelectAll()
-                Else
-                    TextBox(St).SelectionLength = 0
-                    TextBox(St).SelectionStart = Len(TextBox(St).Text)
-                End If
-
-            Case Keys.F4
-                RefarenceInput(St)
-                TextBox(St).Focus()
-                endflag = &HFFFFFFFF                                '自己発生のKeyPress を停止する。
-
-            Case Keys.F7                                     'F7
-                FunctionMenu(1)
-
-            Case Keys.F9                                     'F9
-                If ((e.KeyData And Keys.Shift) = Keys.Shift) And ((e.KeyData And Keys.Control) = Keys.Control) Then      ' ShiftキーおよびCTRLキーの状態
-                    WindowSetCenter(Me)                         ' 画面サイズの復元（画面中央）
-                Else
-                    FunctionMenu(2)
-                End If
-
-            Case Keys.End                                    'End(Shift)
-                If Key_Shift = 1 Then
-                    RefarenceInput(St)
-                    TextBox(St).Focus()
-                    endflag = &HFFFFFFFF                        'KeyPress の動作停止
-                End If
-        End Select
-
-        If (endflag = 0) Then
-            Key_Shift = 0
-            If ((e.KeyData And Keys.Shift) = Keys.Shift) Then    ' Shiftキーの状態
-                Key_Shift = 1
-            End If
-
-            Key_Alt = 0
-            If ((e.KeyData And Keys.Alt) = Keys.Alt) Then        ' Alt の状態
-                Key_Alt = 1
-            End If
-
-            Key_Ctrl = 0
-            If ((e.KeyData And Keys.Control) = Keys.Control) Then ' CTRLキーの状態
-                Key_Ctrl = 1
-            End If
-        Else
-            Key_Shift = 0
-            Key_Alt = 0
-            Key_Ctrl = 0
-        End If
+        Me.Button12.Visible = False
+        Me.Label2.SetBounds(266, 65, 250, 23)
+        Me.Label2.Text = "以降"
+        Me.TextBox2.SetBounds(130, 92, 50, 23)
+        Me.TextBox2.BackColor = Color.White
+        AddLabel("未来店日数", 20, 95, 110)
+        AddLabel("日以上来店のない顧客", 184, 95, 332)
+        AddLabel("基準日", 20, 245, 110)
+        AddLabel("(標準=本日)", 266, 245, 250)
+        Dim TextBox8 As New TextBox
+        TextBox8.Name = "TextBox8"
+        TextBox8.BackColor = TextBox1.BackColor
+        TextBox8.BorderStyle = TextBox1.BorderStyle
+        TextBox8.Font = TextBox1.Font
+        TextBox8.MaxLength = 10
+        TextBox8.TextAlign = HorizontalAlignment.Right
+        TextBox8.SetBounds(130, 242, 107, 23)
+        Button18 = New Button
+        Button18.Name = "Button18"
+        Button18.Font = Button11.Font
+        Button18.Text = "▼"
+        Button18.UseVisualStyleBackColor = True
+        Button18.SetBounds(237, 241, 23, 25)
+        Me.Controls.AddRange(New Control() {TextBox8, Button18})
+        Me.Button1.Top += 30
+        Me.Button2.Top += 30
+        Me.ClientSize = New Size(520, 323)
     End Sub
 
-    Private Sub RefarenceCursorMove(ByVal MoveKey As Integer)
-        Dim Cnt As Integer
-
-        Select Case St
-            Case 4
-                If Cfg.StaffSearchCodeMode = 0 Then
-                    TextBox(St).Text = Staff_Search(Me, TextBox(St).Text)
-                End If
-        End Select
-
-        Cnt = St
-        'CursorMove(存在するテキストまで移動) 
-        Select Case MoveKey
-            Case 0
-                While Cnt < TxtEnd
-                    Cnt = CursorMove(Cnt, 0, TxtStart, TxtEnd)
-                    If (TextBox(Cnt).Visible) Then
-                        Exit While
-                    End If
-                End While
-                If (TextBox(Cnt).Visible) Then
-                    St = Cnt
-                End If
-            Case 1
-                While Cnt > TxtStart
-                    Cnt = CursorMove(Cnt, 1, TxtStart, TxtEnd)
-                    If (TextBox(Cnt).Visible) Then
-                        Exit While
-                    End If
-                End While
-                If (TextBox(Cnt).Visible) Then
-                    St = Cnt
-                End If
-        End Select
-    End Sub
-
-    Private Sub RefarenceInput(ByVal Index As Integer)
-        Try
-            Select Case Index
-
-                Case 1, 8
-                    Dim dlg As New Wnd_Calender()
-                    If dlg.ShowDialog(Me, Me.Left + 130, Me.Top + 63) Then
-                        TextBox(Index).Text = Cfg.WinStr(2)
-                    End If
-                    TextBox(Index).SelectAll()
-
-                Case 3
-                    Dim dlg As New Wnd_SectionSearch()
-                    If dlg.ShowDialog(Me, 1) = Windows.Forms.DialogResult.OK Then
-                        TextBox(Index).Text = Cfg.WinStr(2)
-                    End If
-                    TextBox(Index).SelectAll()
-
-                Case 4
-                    Dim dlg As New Wnd_StaffSearch()
-                    If dlg.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
-                        TextBox(Index).Text = Cfg.WinStr(2)
-                    End If
-                    TextBox(Index).SelectAll()
-
-            End Select
-
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub Wnd_Monitor2_Lost_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = Chr(Keys.Enter) Then
-            e.Handled = True
-        End If
-        If AscW(e.KeyChar) = Keys.Escape Then
-            e.Handled = True
-        End If
-    End Sub
-
-    Private Sub Wnd_Monitor2_Lost_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
-        Try
-            Key_Shift = 0
-            If ((e.KeyData And Keys.Shift) = Keys.Shift) Then
-                Key_Shift = 1
-            End If
-
-            Key_Alt = 0
-            If ((e.KeyData And Keys.Alt) = Keys.Alt) Then      ' メニューキーの状態
-                Key_Alt = 1
-            End If
-
-            Key_Ctrl = 0
-            If ((e.KeyData And Keys.Control) = Keys.Control) Then ' CTRLキーの状態
-                Key_Ctrl = 1
-            End If
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub Wnd_Monitor2_Lost_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Try
-            '========================================================================
-            '   初期処理
-            '========================================================================
-
-            ' マウスポインタをビジー状態にする
-            Me.Cursor = Cursors.WaitCursor
-            '-- 製品モードに応じたアイコンを設定
-            Me.Icon = ProductMode_SetIcon()
-
-            TxtStart = 1
-            TxtEnd = 8
-            TxtInitialize = 1
-
-            '  すべてのコントロールのタブストップをFalseにする
-            SetWndTabs(Me)
-            '  テキストボックスのイベントを指定する
-            Dim Index As Integer
-            For Index = TxtStart To TxtEnd
-                AddHandler TextBox(Index).TextChanged, AddressOf TextBox_Change
-                AddHandler TextBox(Index).GotFocus, AddressOf TextBox_GotFocus
-                AddHandler TextBox(Index).LostFocus, AddressOf TextBox_LostFocus
-                AddHandler TextBox(Index).PreviewKeyDown, AddressOf TextBox_PreviewKeyDown
-                wkBackColor(Index) = TextBox(Index).BackColor
-                TextBox(Index).Text = ""
-                TextBox_ChangeSub(Index)
-            Next
-
-            '-------------------------------------------------------------------------
-            '   画面初期化
-            '-------------------------------------------------------------------------
-            Call Data_Init()
-
-            ' コントロールボックスを非表示にする
-            WindowExitDisable(Me)
-
-            ' ファンクションキーの初期化
-            WndButtonInitialize(Me, 1)
-
-            '  ビジー状態を解除する
-            Me.Cursor = Cursors.Default
-
-            ' キー制御を有効にする
-            KeyPreview = True
-            ' フォーカス制御
-            Me.ActiveControl = TextBox(TxtInitialize)
-
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub Data_Init()
-        Dim i As Integer
-        Select Case _m
-            Case 0
-                Try
-                    TextBox(1).Text = ""        '最終来店
-                    TextBox(2).Text = "90"        '未来店日数
-                    TextBox(3).Text = ""        '部門
-                    TextBox(4).Text = ""        'スタッフ
-                    TextBox(5).Text = ""        '年齢
-                    TextBox(6).Text = ""        '年齢
-                    TextBox(7).Text = "3"        '性別
-                    TextBox(8).Text = Date.Now.ToString("yyyy/MM/dd")        '基準日
-                Catch ex As Exception
-
-                End Try
-            Case Else
-                For i = 1 To 8
-                    TextBox(i).Text = _p(i)
-                Next
-        End Select
-        EditFlag = 0
-    End Sub
-
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        FunctionMenu(1)
-    End Sub
-
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        FunctionMenu(2)
-    End Sub
-
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
-        St = 1              '最終来店
-        TextBox(St).Focus()
-        RefarenceInput(St)
-    End Sub
-
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
-        St = 3              '部門
-        TextBox(St).Focus()
-        RefarenceInput(St)
-    End Sub
-
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
-        St = 4              'スタッフ
-        TextBox(St).Focus()
-        RefarenceInput(St)
+    Private Sub AddLabel(ByVal Text As String, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer)
+        Dim L As New Label
+        L.BackColor = Color.Transparent
+        L.Font = Label1.Font
+        L.Text = Text
+        L.SetBounds(X, Y, W, 23)
+        Me.Controls.Add(L)
     End Sub
 
     Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
@@ -336,169 +64,35 @@ Public Class Wnd_Monitor2_Lost
         RefarenceInput(St)
     End Sub
 
-    Private Sub FunctionMenu(ByVal Index As Integer)
-        Select Case Index
-            Case 1
-                '入力データチェック-------------------------------------------------
-                TextBox(1).Text = GetYYMMDD(TextBox(1).Text, 0)
-                TextBox(8).Text = GetYYMMDD(TextBox(8).Text, 0)
-                If TextBox(1).Text.Length > 0 And IsDate(TextBox(1).Text) = False Then
-                    SX_Msgbox("日付が無効です", 8, APPNAME)
-                    TextBox(1).Focus()
-                    Exit Sub
-                End If
-                If TextBox(2).Text.Length > 0 And (IsNumeric(TextBox(2).Text) = False OrElse Val(TextBox(2).Text) < 0) Then
-                    SX_Msgbox("未来店日数が無効です", 8, APPNAME)
-                    TextBox(2).Focus()
-                    Exit Sub
-                End If
-                If TextBox(3).Text.Length > 0 And Section_ChkEnabled(TextBox(3).Text) = False Then
-                    SX_Msgbox("無効な部門コードです", 8, APPNAME)
-                    TextBox(3).Focus()
-                    Exit Sub
-                End If
-                If TextBox(4).Text.Length > 0 And Staff_ChkEnabled(TextBox(4).Text) = False Then
-                    SX_Msgbox("無効なスタッフコードです", 8, APPNAME)
-                    TextBox(4).Focus()
-                    Exit Sub
-                End If
-                If TextBox(5).Text.Length > 0 And (IsNumeric(TextBox(5).Text) = False OrElse Val(TextBox(5).Text) < 0) Then
-                    SX_Msgbox("年齢が無効です", 8, APPNAME)
-                    TextBox(5).Focus()
-                    Exit Sub
-                End If
-                If TextBox(6).Text.Length > 0 And (IsNumeric(TextBox(6).Text) = False OrElse Val(TextBox(6).Text) < 0) Then
-                    SX_Msgbox("年齢が無効です", 8, APPNAME)
-                    TextBox(6).Focus()
-                    Exit Sub
-                End If
-                If Val(TextBox(7).Text) < 1 Or Val(TextBox(7).Text) > 3 Then
-                    SX_Msgbox("性別は 1 から 3 で指定して下さい", 8, APPNAME)
-                    TextBox(7).Focus()
-                    Exit Sub
-                End If
-                If IsDate(TextBox(8).Text) = False Then
-                    SX_Msgbox("基準日が無効です", 8, APPNAME)
-                    TextBox(8).Focus()
-                    Exit Sub
-                End If
-                If TextBox(5).Text.Length > 0 And TextBox(6).Text.Length > 0 And Val(TextBox(5).Text) > Val(TextBox(6).Text) Then
-                    SX_Msgbox("年齢の指定が逆です", 8, APPNAME)
-                    TextBox(5).Focus()
-                    Exit Sub
-                End If
-
-                Dim i As Integer
-                For i = 1 To 8
-                    Cfg.Monitor2LostStr(i) = TextBox(i).Text
-                Next
-
-                DialogResult = Windows.Forms.DialogResult.OK
-                Me.Close()
-            Case 2
-                DialogResult = Windows.Forms.DialogResult.Cancel
-                Me.Close()
-        End Select
-    End Sub
-    Private Function TextBox(ByVal index As Integer) As TextBox
-        Return CType(Me.Controls("TextBox" & index.ToString()), TextBox)
+    Protected Overrides Function CondStr() As String()
+        Return Cfg.Monitor2LostStr
     End Function
 
-    Private Sub TextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim NAME, SYS As String
-        Dim KeyIndex As Integer
-        Dim s As TextBox
-        s = CType(sender, TextBox)
-        NAME = CStr(s.Name)
-        'コントロール名の前部に使用するシステム名のサイズを取得
-        SYS = "TextBox"
-        KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
-        Try
-            TextBox(KeyIndex).TabIndex = 0
-            TextBox(KeyIndex).TabStop = True
-            Select Case KeyIndex
-                Case 4
-                    If Cfg.StaffSearchCodeMode = 1 Then
-                        TextBox(KeyIndex).ImeMode = ImeMode.Off
-                    Else
-                        TextBox(KeyIndex).ImeMode = ImeMode.KatakanaHalf
-                    End If
-            End Select
+    Protected Overrides Function DateBox(ByVal Index As Integer) As Boolean
+        Return Index = 1 Or Index = 8
+    End Function
 
-            If St <> KeyIndex Then
-                TxtBeforeStr = TextBox(KeyIndex).Text
-            End If
-            TextBox(KeyIndex).BackColor = ColorTranslator.FromWin32(RGB(240, 208, 240))
-            TextBox(KeyIndex).SelectAll()
-            St = KeyIndex
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub TextBox_Change(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim NAME, SYS As String
-        Dim s As TextBox
-        Dim KeyIndex As Integer
-        s = CType(sender, TextBox)
-        NAME = CStr(s.Name)
-        'コントロール名の前部に使用するシステム名のサイズを取得
-        SYS = "TextBox"
-        KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
-        Try
-            TextBox_ChangeSub(KeyIndex)
-            EditFlag = -1
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub TextBox_ChangeSub(ByVal Index As Integer)
+    Protected Overrides Function CondDefault(ByVal Index As Integer) As String
         Select Case Index
-            Case 3
-                RefTxt3.Text = Section_GetName(TextBox(Index).Text)
-            Case 4
-                RefTxt4.Text = Staff_GetName(TextBox(Index).Text)
+            Case 2
+                Return "90"                                 '未来店日数
+            Case 8
+                Return Date.Now.ToString("yyyy/MM/dd")      '基準日
         End Select
-    End Sub
+        Return MyBase.CondDefault(Index)
+    End Function
 
-    'Leaveイベント
-    Private Sub TextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim NAME, SYS As String
-        Dim s As TextBox
-        Dim KeyIndex As Integer
-        s = CType(sender, TextBox)
-        NAME = CStr(s.Name)
-        'コントロール名の前部に使用するシステム名のサイズを取得
-        SYS = "TextBox"
-        KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
-        TextBox(KeyIndex).BackColor = wkBackColor(KeyIndex)
-        TextBox(KeyIndex).TabStop = False
-        Select Case KeyIndex
-            Case 1, 8
-                TextBox(KeyIndex).Text = GetYYMMDD(TextBox(KeyIndex).Text, 0)
+    Protected Overrides Function CondCheck(ByVal Index As Integer) As String
+        Select Case Index
+            Case 1
+                If TextBox(1).Text.Length > 0 And IsDate(TextBox(1).Text) = False Then Return "日付が無効です"
+            Case 2
+                If TextBox(2).Text.Length > 0 And (IsNumeric(TextBox(2).Text) = False OrElse Val(TextBox(2).Text) < 0) Then Return "未来店日数が無効です"
+            Case 8
+                If IsDate(TextBox(8).Text) = False Then Return "基準日が無効です"
+            Case Else
+                Return MyBase.CondCheck(Index)
         End Select
-    End Sub
-
-    'コントロール上でのキー操作を感知する
-    Private Sub TextBox_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
-        Dim NAME, SYS As String
-        Dim s As TextBox
-        Dim KeyIndex As Integer
-        s = CType(sender, TextBox)
-        NAME = CStr(s.Name)
-        'コントロール名の前部に使用するシステム名のサイズを取得
-        SYS = "TextBox"
-        KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
-        Try
-            Select Case e.KeyCode
-                Case Keys.Tab
-                    If Key_Shift = 1 Then
-                        RefarenceCursorMove(1)
-                    Else
-                        RefarenceCursorMove(0)
-                    End If
-                    TextBox(St).Focus()
-            End Select
-        Catch ex As Exception
-        End Try
-    End Sub
+        Return ""
+    End Function
 End Class
