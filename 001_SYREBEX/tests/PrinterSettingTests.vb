@@ -21,12 +21,13 @@ Public Class PrinterSettingTests
         Return O.GetType().GetMethod(Name, NP).Invoke(O, Args)
     End Function
 
+    ' 欄は画面の型か、それが継ぐ共通の画面（Wnd_OutputPrnSetting_Bar1 → Wnd_OutputPrnSetting_Bar など）にある
     Private Shared Sub SetField(ByVal O As Object, ByVal Name As String, ByVal V As Object)
-        O.GetType().GetField(Name, NP).SetValue(O, V)
+        Call If(O.GetType().GetField(Name, NP), O.GetType().BaseType.GetField(Name, NP)).SetValue(O, V)
     End Sub
 
     Private Shared Function GetField(ByVal O As Object, ByVal Name As String) As Object
-        Return O.GetType().GetField(Name, NP).GetValue(O)
+        Return If(O.GetType().GetField(Name, NP), O.GetType().BaseType.GetField(Name, NP)).GetValue(O)
     End Function
 
     ' 画面を開いて欄に書く（"TextBox3" → "2" など）

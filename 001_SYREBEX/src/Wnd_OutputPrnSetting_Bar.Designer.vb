@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class Wnd_OutputPrnSetting_Bar3
+Partial Class Wnd_OutputPrnSetting_Bar
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -23,7 +23,7 @@ Partial Class Wnd_OutputPrnSetting_Bar3
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_OutputPrnSetting_Bar3))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Wnd_OutputPrnSetting_Bar))
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
@@ -57,7 +57,7 @@ Partial Class Wnd_OutputPrnSetting_Bar3
         Me.Label1.Location = New System.Drawing.Point(0, 0)
         Me.Label1.Size = New System.Drawing.Size(626, 48)
         Me.Label1.TabIndex = 0
-        Me.Label1.Text = "スタッフバーコードの印刷"
+        Me.Label1.Text = "顧客バーコードの印刷"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Label1.Name = "Label1"
         '
@@ -68,7 +68,7 @@ Partial Class Wnd_OutputPrnSetting_Bar3
         Me.Label2.Location = New System.Drawing.Point(16, 65)
         Me.Label2.Size = New System.Drawing.Size(170, 20)
         Me.Label2.TabIndex = 102
-        Me.Label2.Text = "スタッフコード(から)"
+        Me.Label2.Text = "顧客コード(から)"
         Me.Label2.Name = "Label2"
         '
         'TextBox1
@@ -88,7 +88,7 @@ Partial Class Wnd_OutputPrnSetting_Bar3
         Me.Label3.Location = New System.Drawing.Point(16, 93)
         Me.Label3.Size = New System.Drawing.Size(170, 20)
         Me.Label3.TabIndex = 103
-        Me.Label3.Text = "スタッフコード(まで)"
+        Me.Label3.Text = "顧客コード(まで)"
         Me.Label3.Name = "Label3"
         '
         'TextBox2
@@ -279,7 +279,7 @@ Partial Class Wnd_OutputPrnSetting_Bar3
         'PrintDocument1
         '
         '
-        'Wnd_OutputPrnSetting_Bar3
+        'Wnd_OutputPrnSetting_Bar
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -310,9 +310,9 @@ Partial Class Wnd_OutputPrnSetting_Bar3
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "Wnd_OutputPrnSetting_Bar3"
+        Me.Name = "Wnd_OutputPrnSetting_Bar"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "スタッフバーコードの印刷"
+        Me.Text = "顧客バーコードの印刷"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
