@@ -407,6 +407,23 @@ Public Class Wnd_Monitor2_Cond
         Return ""
     End Function
 
+    ''' <summary>
+    ''' 欄を Designer の単位（AutoScaleDimensions 6×12）の位置と大きさで置く。画面はフォントに合わせて拡大済みなので同じ倍率を掛ける
+    ''' </summary>
+    Protected Sub Place(ByVal C As Control, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, ByVal H As Integer)
+        Dim F As SizeF = CurrentAutoScaleDimensions
+        C.SetBounds(CInt(X * F.Width / 6), CInt(Y * F.Height / 12), CInt(W * F.Width / 6), CInt(H * F.Height / 12))
+    End Sub
+
+    ''' <summary>
+    ''' 画面の高さを H（Designer の単位）にして、F7・F9 をその下端に置く
+    ''' </summary>
+    Protected Sub CondHeight(ByVal H As Integer)
+        Place(Button1, 280, H - 39, 121, 25)
+        Place(Button2, 404, H - 39, 101, 25)
+        Me.ClientSize = New Size(Me.ClientSize.Width, CInt(H * CurrentAutoScaleDimensions.Height / 12))
+    End Sub
+
     Protected Function TextBox(ByVal index As Integer) As TextBox
         Return CType(Me.Controls("TextBox" & index.ToString()), TextBox)
     End Function

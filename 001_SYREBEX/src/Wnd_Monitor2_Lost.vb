@@ -17,13 +17,15 @@ Public Class Wnd_Monitor2_Lost
         Me.Label1.Text = "最終来店"
         TxtEnd = 8
         '２行目は未来店日数、部門から下を１行下げて最後に基準日の行
+        Dim Row As Integer = Label4.Top - Label3.Top
+        Dim Row3 As Integer = Button13.Top              '部門の行の上端（▼）
         For Each C As Control In Me.Controls
-            If C.Top >= 90 Then C.Top += 30
+            If C.Top >= Row3 Then C.Top += Row
         Next
         Me.Button12.Visible = False
-        Me.Label2.SetBounds(266, 65, 250, 23)
+        Place(Label2, 266, 65, 250, 23)
         Me.Label2.Text = "以降"
-        Me.TextBox2.SetBounds(130, 92, 50, 23)
+        Place(TextBox2, 130, 92, 50, 23)
         Me.TextBox2.BackColor = Color.White
         AddLabel("未来店日数", 20, 95, 110)
         AddLabel("日以上来店のない顧客", 184, 95, 332)
@@ -36,17 +38,15 @@ Public Class Wnd_Monitor2_Lost
         TextBox8.Font = TextBox1.Font
         TextBox8.MaxLength = 10
         TextBox8.TextAlign = HorizontalAlignment.Right
-        TextBox8.SetBounds(130, 242, 107, 23)
+        Place(TextBox8, 130, 242, 107, 23)
         Button18 = New Button
         Button18.Name = "Button18"
         Button18.Font = Button11.Font
         Button18.Text = "▼"
         Button18.UseVisualStyleBackColor = True
-        Button18.SetBounds(237, 241, 23, 25)
+        Place(Button18, 237, 241, 23, 25)
         Me.Controls.AddRange(New Control() {TextBox8, Button18})
-        Me.Button1.Top += 30
-        Me.Button2.Top += 30
-        Me.ClientSize = New Size(520, 323)
+        CondHeight(323)
     End Sub
 
     Private Sub AddLabel(ByVal Text As String, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer)
@@ -54,7 +54,7 @@ Public Class Wnd_Monitor2_Lost
         L.BackColor = Color.Transparent
         L.Font = Label1.Font
         L.Text = Text
-        L.SetBounds(X, Y, W, 23)
+        Place(L, X, Y, W, 23)
         Me.Controls.Add(L)
     End Sub
 

@@ -19,11 +19,9 @@ Public Class Wnd_Monitor2_LostMonth
         For Each C As Control In New Control() {TextBox6, Label56, Label7, TextBox7, Label57}
             C.Visible = False
         Next
-        Me.Label6.SetBounds(184, 155, 332, 23)
+        Place(Label6, 184, 155, 332, 23)
         Me.Label6.Text = "日来店がない場合失客とする"
-        Me.Button1.Top -= 30
-        Me.Button2.Top -= 30
-        Me.ClientSize = New Size(520, 233)
+        CondHeight(233)
     End Sub
 
     Protected Overrides Function CondStr() As String()

@@ -17,9 +17,7 @@ Public Class Wnd_Monitor2_Repeat
         For Each C As Control In New Control() {Label5, TextBox5, Label6, TextBox6, Label56, Label7, TextBox7, Label57}
             C.Visible = False
         Next
-        Me.Button1.Top -= 60
-        Me.Button2.Top -= 60
-        Me.ClientSize = New Size(520, 203)
+        CondHeight(203)
     End Sub
 
     Protected Overrides Function CondStr() As String()
