@@ -26,9 +26,6 @@ Public Class Wnd_OutputPrnSetting_Bar
     Dim PrnPos As Integer                               '次に印刷するラベル
 
     ''' <summary>
-    ''' p2 はコードの範囲（から・まで）の初期値
-    ''' </summary>
-    ''' <summary>
     ''' 種類（バーコードの１桁目）、読むテーブル、表示名（"顧客" など）を決める
     ''' </summary>
     Protected Sub SetKind(ByVal Kind As String, ByVal Table As String, ByVal KindName As String)
@@ -43,6 +40,9 @@ Public Class Wnd_OutputPrnSetting_Bar
         Label3.Text = KindName & "コード(まで)"
     End Sub
 
+    ''' <summary>
+    ''' p2 はコードの範囲（から・まで）の初期値
+    ''' </summary>
     Public Overloads Function ShowDialog(ByVal Owner As System.Windows.Forms.IWin32Window, ByVal p2 As String) As DialogResult
         DefaultCode = p2
         Return Me.ShowDialog(Owner)
