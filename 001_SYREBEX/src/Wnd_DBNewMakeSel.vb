@@ -63,6 +63,8 @@ Public Class Wnd_DBNewMakeSel
                     Call MkDir(Cfg.DataPath & RESERVEDATAFOLDERNAME)
                     Call MkDir(Cfg.DataPath & SCANDATAFOLDERNAME)
                     Call MkDir(Cfg.DataPath & SENDMAILFOLDER)
+                    Call MkDir(Cfg.DataPath & SCANDATAFOLDERNAME & "\" & INITIALIZEIMGFOLDER)
+                    Call MkDir(Cfg.DataPath & SENDMAILFOLDER & "\" & INITIALIZEMAILFOLDER)
                     SX_Msgbox("データベースを作成しました", 4, APPNAME)
                     Me.DialogResult = DialogResult.OK
                     Me.Close()

@@ -53,6 +53,8 @@ Public Class Wnd_MainOpening
             Call MkDir(Cfg.DataPath & RESERVEDATAFOLDERNAME)
             Call MkDir(Cfg.DataPath & SCANDATAFOLDERNAME)
             Call MkDir(Cfg.DataPath & SENDMAILFOLDER)
+            Call MkDir(Cfg.DataPath & SCANDATAFOLDERNAME & "\" & INITIALIZEIMGFOLDER)
+            Call MkDir(Cfg.DataPath & SENDMAILFOLDER & "\" & INITIALIZEMAILFOLDER)
         End If
 
         ' データベースに接続

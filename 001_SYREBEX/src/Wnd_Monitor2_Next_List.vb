@@ -1273,7 +1273,7 @@ ERR_TRAP:
 
                     Try
                         Prn2g(2, i, PrnRightStr(.SubItems(1).Text, 8), e, g, fnt, br)
-                        Prn2g(11, i, PrnRightStr(.SubItems(2).Text, 6), e, g, fnt, br)
+                        Prn2g(11, i, PrnRightStr(.SubItems(2).Text, 8), e, g, fnt, br)
                         Prn2g(19, i, PrnLeftStr(.SubItems(3).Text, 8), e, g, fnt, br)
                         Prn2g(28, i, PrnRightStr(.SubItems(4).Text, 6), e, g, fnt, br)
                         Prn2g(35, i, PrnRightStr(.SubItems(5).Text, 6), e, g, fnt, br)

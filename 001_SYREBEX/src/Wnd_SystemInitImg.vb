@@ -308,7 +308,8 @@ Public Class Wnd_SystemInitImg
         If LenDir(tmpPath & "\DefImg" & P.ToString & ".jpg") Then
             ' A Bitmap opened from a file holds that file until disposed. The Dispose below frees
             ' it so delete and browse can replace the file.
-            Dim Image1 As Bitmap = New Bitmap(tmpPath & "\DefImg" & P.ToString & ".jpg")
+            ' Mono の GDI+ は \ 区切りのパスを一つのファイル名として扱うので、ファイルはストリームで読む
+            Dim Image1 As Bitmap = New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(tmpPath & "\DefImg" & P.ToString & ".jpg")))
             ' Fit inside the box while keeping the aspect ratio, anchored top-left. For example, a
             ' 246x123 image in a 123x123 box gets scale 123/246 = 0.5 and is drawn at 123x61.5.
             If Image1.Height > Image1.Width Then

@@ -262,6 +262,7 @@ Public Class Wnd_ZipCodeDBCreate
         Me.Cursor = System.Windows.Forms.Cursors.Default
 
         ' Closing the form ends ShowDialog in the caller, after both success and failure.
+        Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 

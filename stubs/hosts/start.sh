@@ -9,7 +9,8 @@
 #                    modem lines a pty lacks.
 #   mail servers     SMTP 127.0.0.1:2525 (each message a file in $STUBS_RUN/mail/new), POP3 127.0.0.1:2110
 #   download server  http://127.0.0.1/ and http://support.example/ (hosts entry):
-#                    DL/QuickSupport/njcsupport.exe (remote support), update/hm6.txt + update/salon6upg.zip
+#                    DL/QuickSupport/njcsupport.exe (remote support), DL/QuickSupport/JETCOMP.exe
+#                    (database repair), update/hm6.txt + update/salon6upg.zip
 #                    (hm6's update server: HKCU\SOFTWARE\MITEBEX\UPDATE URL = http://127.0.0.1/update/)
 # (The caller-ID helper NJCCTI.exe is built beside the program: stubs/cti/.)
 #
@@ -72,6 +73,7 @@ mkdir -p "$STUBS_RUN/mail/tmp" "$STUBS_RUN/mail/new" "$STUBS_RUN/mail/cur"
 www="$STUBS_RUN/www"
 mkdir -p "$www/DL/QuickSupport" "$www/update"
 mcs -nologo -out:"$www/DL/QuickSupport/njcsupport.exe" "$here/downloaded.cs"
+mcs -nologo -out:"$www/DL/QuickSupport/JETCOMP.exe" "$here/downloaded.cs"
 mcs -nologo -out:"$STUBS_RUN/salon6upg.exe" "$here/downloaded.cs"
 echo 999 > "$www/update/hm6.txt"
 /usr/bin/python3 -c 'import sys, zipfile; zipfile.ZipFile(sys.argv[1], "w").write(sys.argv[2], "salon6upg.exe")' \
