@@ -1,6 +1,6 @@
 Imports System.Text
 
-' 起動・終了、バックアップと復元、郵便番号簿、新しいデータベース、お店情報、メールテンプレート、着信
+' 起動・終了、バックアップと復元、郵便番号簿、新しいデータベース、お店情報、メールテンプレートと署名、着信
 ' 各画面を開き、利用者と同じようにボタンを押して（メッセージボックスは最初のボタン）結果を見る。
 Public Class StartupTests
     Implements IDisposable
@@ -221,6 +221,52 @@ Public Class StartupTests
         Assert.Equal("ご案内", MailTemplate_GetName("1"))
         Assert.Equal("いつもありがとうございます。" & vbCrLf & "次回のご来店をお待ちしております。", MailTemplate_GetStr("1"))
         MDB_Close()
+    End Sub
+
+    ' 新しいデータベース：初期化イメージと署名のフォルダがあり、メール設定で登録した署名が個別メールの本文の末尾に付いて積まれる
+    <Fact>
+    Public Sub SignatureOnNewDatabaseIsAddedToMail()
+        Dim P As String = NewDataPath("sign")
+        Using W As New Wnd_MainOpening
+            W.ShowDialog()
+        End Using
+        Assert.True(Directory.Exists(P & SCANDATAFOLDERNAME & "/" & INITIALIZEIMGFOLDER))
+        Cfg.SendMailSetting = 1                                '設定済み（テスト送信なしで登録する）
+        Dim D As New Driver
+        D.Add(GetType(Wnd_SystemSendMail), Sub(F)
+                                                SetText(F, "Sign1", "サロン桜 TEL 03-1234-5678")
+                                                CType(F.Controls("Button1"), Button).PerformClick()
+                                            End Sub)
+        Using W As New Wnd_SystemSendMail
+            Assert.Equal(DialogResult.OK, W.ShowDialog(Nothing, 0, 0))
+        End Using
+        Dim Cmd = Db.CreateCommand()
+        Cmd.CommandText = "INSERT INTO [Tks]([Index],[Code],[Name]) VALUES (?,?,?)"
+        For Each V As String In {"00000001", "1", "山田"} : Cmd.Parameters.AddWithValue("?", V) : Next
+        Cmd.ExecuteNonQuery()
+        Cmd.Parameters.Clear()
+        Dim Old As String = Environment.CurrentDirectory
+        Try
+            Environment.CurrentDirectory = P                   '本文は作業フォルダの "SendMail\" の下
+            D.Add(GetType(Wnd_TksSendMail), Sub(F)
+                                                 SetText(F, "TextBox3", "お知らせ")
+                                                 CType(F.Controls("Button1"), Button).PerformClick()
+                                             End Sub)
+            D.Ok()      '送信しますか？
+            D.Ok()      '送信しました
+            Dim M As New Wnd_TksSendMail
+            M.Show(0, 0, 1, {"1"}, 1, "yamada@example.jp", 1)
+            Dim T As Date = Now
+            Do Until M.IsDisposed OrElse (Now - T).TotalSeconds > 30
+                Application.DoEvents()
+            Loop
+            Cmd.CommandText = "SELECT [BodyFileName] FROM [SendMail]"
+            Assert.EndsWith("サロン桜 TEL 03-1234-5678", File.ReadAllText(P & SENDMAILFOLDER & "/" & CStr(Cmd.ExecuteScalar())))
+        Finally
+            Environment.CurrentDirectory = Old
+            Cfg.SendMailNow = 0
+            MDB_Close()
+        End Try
     End Sub
 
     ' 着信：未登録の番号は「新規登録」で名前を、「履歴削除」で削除の指示を返す
