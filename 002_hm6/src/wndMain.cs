@@ -196,6 +196,8 @@ namespace hm6
             switch(index){
                 case 1:
                     quit = true;
+                    notifyIcon1.Visible = false;
+                    notifyIcon1.Dispose();
                         this.Close();
                     break;
 

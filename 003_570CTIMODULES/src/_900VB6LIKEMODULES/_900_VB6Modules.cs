@@ -466,13 +466,13 @@ namespace _900VB6LIKEMODULES
         // 関数 fileCopy
         //
         // 引数  コピー元、コピー先
-        // 戻値　なし（エラーは無視、上書きはしない）
+        // 戻値　なし（エラーは無視、コピー先があれば上書き）
         //==============================================================================
         public void fileCopy(string s1, string s2)
         {
             try
             {
-                File.Copy(s1, s2);
+                File.Copy(s1, s2, true);
             }
             catch (Exception)
             {
