@@ -57,6 +57,7 @@ namespace _500PRNMODULES
             v6.windowSetCenter(this);
             v6.windowButtonInitialize(this);
 
+            pd.QueryPageSettings += PreviewPageSettings;
             ppc.Document = pd;
 
             KeyPreview = true;
@@ -101,11 +102,11 @@ namespace _500PRNMODULES
                     break;
                 case 3:
                     ppc.AutoZoom = false;
-                    ppc.Zoom = ppc.Zoom * 1.25;
+                    ppc.Zoom = zoomNow() * 1.25;
                     break;
                 case 4:
                     ppc.AutoZoom = false;
-                    ppc.Zoom = ppc.Zoom / 1.25;
+                    ppc.Zoom = zoomNow() / 1.25;
                     break;
                 case 5:
                     if (prnSet != null)
@@ -120,8 +121,36 @@ namespace _500PRNMODULES
             }
         }
 
+        /// <summary>
+        /// 今の倍率（自動の間、Mono の Zoom は 0：Mono の自動の倍率を返す。幅に合わせ、高さは Rows+1 ページ分に収める、間は 8）
+        /// </summary>
+        private double zoomNow()
+        {
+            if (ppc.Zoom > 0)
+            {
+                return ppc.Zoom;
+            }
+            PaperSize p = pd.DefaultPageSettings.PaperSize;
+            int w = pd.DefaultPageSettings.Landscape ? p.Height : p.Width;
+            return Math.Min((ppc.ClientSize.Width - 16d) / ppc.Columns / w, (ppc.ClientSize.Height - 16d - 8 * ppc.Rows) / (ppc.Rows + 1) / (p.Width + p.Height - w));
+        }
+
+        /// <summary>
+        /// プレビューの間だけ、横向きの用紙を縦横入れ替えた縦向きにする（Mono のプレビューは横向きでも縦の用紙に描く）
+        /// </summary>
+        private void PreviewPageSettings(object sender, QueryPageSettingsEventArgs e)
+        {
+            if (pd.PrintController != prnController && e.PageSettings.Landscape)
+            {
+                PaperSize p = e.PageSettings.PaperSize;
+                e.PageSettings.PaperSize = new PaperSize(p.PaperName, p.Height, p.Width);
+                e.PageSettings.Landscape = false;
+            }
+        }
+
         private void WndClosing(object sender, FormClosingEventArgs e)
         {
+            pd.QueryPageSettings -= PreviewPageSettings;
             pd.PrintController = prnController;
             if (WindowState == FormWindowState.Normal)
             {
