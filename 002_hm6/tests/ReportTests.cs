@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Text;
@@ -115,6 +116,80 @@ namespace hm6.Tests
             }
         }
     
+        /// <summary>
+        /// 印刷プレビューに見えているページ（白い部分）の大きさ
+        /// </summary>
+        static Size PreviewPage(Control ppc)
+        {
+            using (var bmp = new Bitmap(ppc.Width, ppc.Height))
+            {
+                ppc.DrawToBitmap(bmp, new Rectangle(Point.Empty, ppc.Size));
+                int x1 = bmp.Width, y1 = bmp.Height, x2 = -1, y2 = -1;
+                for (int y = 0; y < bmp.Height; y++)
+                {
+                    for (int x = 0; x < bmp.Width; x++)
+                    {
+                        if (bmp.GetPixel(x, y).ToArgb() == Color.White.ToArgb())
+                        {
+                            x1 = Math.Min(x1, x); y1 = Math.Min(y1, y); x2 = Math.Max(x2, x); y2 = Math.Max(y2, y);
+                        }
+                    }
+                }
+                return new Size(x2 - x1 + 1, y2 - y1 + 1);
+            }
+        }
+
+        /// <summary>
+        /// プレビューのページを作っている（Mono の印刷中の画面が出ている）。その間に描かせると二重に印刷が走る
+        /// </summary>
+        static bool Printing()
+        {
+            return Application.OpenForms.Cast<Form>().Any(o => o.Visible && o.GetType().Name == "PrintingDialog");
+        }
+
+        // 印刷プレビュー：横向きに印刷する集計表が、横長のページで見える
+        [Fact]
+        public void PreviewShowsLandscapePage()
+        {
+            using (var cn = TestUtil.NewDb())
+            {
+                TestUtil.Exec(cn, "INSERT INTO [Staff] VALUES ('1','山田','ﾔﾏﾀﾞ','','0','1')");
+                TestUtil.Slip(cn, "1", "2024/05/10", "100", "1", "10", "1", "1", "4000", "320");
+            }
+
+            var view = OpenReport("2024/05/01", "2024/05/31");
+            Size page = Size.Empty;
+            try
+            {
+                using (var p = new Presser(
+                    () =>
+                    {
+                        var sel = TestUtil.Open<cs3_wndMainViewPrnSel>();
+                        if (sel == null) return false;
+                        TestUtil.Click(TestUtil.Find<Button>(sel, "Button2"));
+                        return true;
+                    },
+                    () =>
+                    {
+                        var f = TestUtil.Open<_500PRNMODULES.wndOutputPrnPreview>();
+                        if (f == null || Printing()) return false;
+                        page = PreviewPage(TestUtil.Find<PrintPreviewControl>(f, "ppc"));
+                        TestUtil.Click(TestUtil.Find<Button>(f, "Button9"));
+                        return true;
+                    }))
+                {
+                    TestUtil.Find<Button>(view, "Button7").PerformClick();
+                    Assert.True(TestUtil.Pump(() => p.Done && TestUtil.Open<_500PRNMODULES.wndOutputPrnPreview>() == null));
+                }
+                Assert.True(page.Width > page.Height, "page " + page);
+            }
+            finally
+            {
+                view.Close();
+                _020_mdb.Instance().Close();
+            }
+        }
+
         // 月度：締日を過ぎた日は翌月度、月度の期間は前月の締日の翌日から（30以上は月末締め）
         [Theory]
         [InlineData("2024/12/25", "20", 2025, 1, "2024/12/21", "2025/01/20")]

@@ -90,7 +90,7 @@ namespace hm6.Tests
             Assert.Equal(expected.StartsWith("最新版をダ") ? "1" : "0", v6._getini(UPDATEKEY, "NEXTSTART"));
         }
 
-        // upd：upd\ の新しい exe を、インストール先のフォルダにコピーする
+        // upd：upd\ の新しい exe を、インストール先のフォルダにコピーする（古い exe は上書き）
         [Fact]
         public void UpdCopiesIntoInstallFolders()
         {
@@ -107,6 +107,7 @@ namespace hm6.Tests
             Directory.CreateDirectory(Path.Combine(work, "C:", "MITEBEX", "HM6"));
             Process.Start("mkdir", "\"" + work + "/C:\\MITEBEX\\HM6\"").WaitForExit(); //\ を含む名前（MONO_IOMAP では作れない）
             string target = Path.Combine(work, "C:", "MITEBEX", "HM6", "SYREBEX.exe");
+            File.WriteAllText(target, "OLD");
 
             var psi = new ProcessStartInfo("mono", "\"" + Path.Combine(bin, "upd.exe") + "\"") { WorkingDirectory = work, UseShellExecute = false };
             psi.EnvironmentVariables["MONO_IOMAP"] = "all";
@@ -114,8 +115,7 @@ namespace hm6.Tests
             {
                 try
                 {
-                    Assert.True(TestUtil.Pump(() => File.Exists(target), 60));
-                    Assert.Equal("NEW", File.ReadAllText(target));
+                    Assert.True(TestUtil.Pump(() => File.ReadAllText(target) == "NEW", 60));
                 }
                 finally
                 {
