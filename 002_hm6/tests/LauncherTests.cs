@@ -65,6 +65,9 @@ namespace hm6.Tests
             var v6 = new _900VB6LIKEMODULES._900_VB6Modules();
             v6._putini(@"SOFTWARE\MITEBEX\UPDATE", "URL", "");
             v6._putini(_000_hm6.REGKEYBASE + @"\UPDATE", "NEXTSTART", "0");
+            // 起動時の自動確認（wndAutoUpDate の Shown の DoEvents）の最中に 999: を受けると、Mono では
+            // 終了の知らせがその中で消えて hm6 が終わらない。SYREBEX はそんなに早く終わらないので、ここでは確認しない
+            v6._putini(_000_hm6.REGKEYBASE + @"\UPDATE", "AUTO", "0");
 
             try
             {
