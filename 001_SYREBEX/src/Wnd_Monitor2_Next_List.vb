@@ -1236,7 +1236,7 @@ ERR_TRAP:
                 'Title
                 Prn2g(2, i, "来店予定", e, g, fnt, br)
                 Prn2g(11, i, "最終来店", e, g, fnt, br)
-                Prn2g(19, i, "最終担当", e, g, fnt, br)
+                Prn2g(20, i, "最終担当", e, g, fnt, br)
                 Prn2g(28, i, "コード", e, g, fnt, br)
                 Prn2g(35, i, "ｶﾙﾃNo", e, g, fnt, br)
                 Prn2g(42, i, "顧客名", e, g, fnt, br)
@@ -1249,7 +1249,7 @@ ERR_TRAP:
                 PrnL3g(1, i, 1, i + 1, e, g, fnt, Pn)
 
                 PrnL3g(10, i, 10, i + 1, e, g, fnt, Pn)
-                PrnL3g(18, i, 18, i + 1, e, g, fnt, Pn)
+                PrnL3g(19, i, 19, i + 1, e, g, fnt, Pn)
                 PrnL3g(27, i, 27, i + 1, e, g, fnt, Pn)
                 PrnL3g(34, i, 34, i + 1, e, g, fnt, Pn)
                 PrnL3g(41, i, 41, i + 1, e, g, fnt, Pn)
@@ -1274,7 +1274,7 @@ ERR_TRAP:
                     Try
                         Prn2g(2, i, PrnRightStr(.SubItems(1).Text, 8), e, g, fnt, br)
                         Prn2g(11, i, PrnRightStr(.SubItems(2).Text, 8), e, g, fnt, br)
-                        Prn2g(19, i, PrnLeftStr(.SubItems(3).Text, 8), e, g, fnt, br)
+                        Prn2g(20, i, PrnLeftStr(.SubItems(3).Text, 7), e, g, fnt, br)
                         Prn2g(28, i, PrnRightStr(.SubItems(4).Text, 6), e, g, fnt, br)
                         Prn2g(35, i, PrnRightStr(.SubItems(5).Text, 6), e, g, fnt, br)
                         Prn2g(42, i, PrnLeftStr(.SubItems(6).Text, 17), e, g, fnt, br)
@@ -1290,7 +1290,7 @@ ERR_TRAP:
 
                     PrnL3g(1, i, 1, i + 1, e, g, fnt, Pn)
                     PrnL3g(10, i, 10, i + 1, e, g, fnt, Pn)
-                    PrnL3g(18, i, 18, i + 1, e, g, fnt, Pn)
+                    PrnL3g(19, i, 19, i + 1, e, g, fnt, Pn)
                     PrnL3g(27, i, 27, i + 1, e, g, fnt, Pn)
                     PrnL3g(34, i, 34, i + 1, e, g, fnt, Pn)
                     PrnL3g(41, i, 41, i + 1, e, g, fnt, Pn)
