@@ -978,25 +978,8 @@ Partial Public Class Wnd_Tks
             N = N + 1
             Prn2g(2, N, "分類３", e, g, f, br) : Prn2g(13, N, PrnLeftStr(TextBox(18).Text & " " & RefTxt3.Text, 32), e, g, f, br)
             N = N + 1
-            '備考は１行を幅で折り返す
-            Prn2g(2, N, "備考", e, g, f, br)
-            For Each Str In Bikou1.Lines
-                Do
-                    Prn2g(13, N, PrnLeftStr(Str, 76), e, g, f, br)
-                    N = N + 1
-                    Str = Str.Substring(PrnLeftStr(Str, 76).Length)
-                Loop While Str.Length > 0
-            Next
-            If Bikou1.Lines.Length = 0 Then N = N + 1
-            Prn2g(2, N, "家族・関連", e, g, f, br)
-            For Each Str In Bikou2.Lines
-                Do
-                    Prn2g(13, N, PrnLeftStr(Str, 76), e, g, f, br)
-                    N = N + 1
-                    Str = Str.Substring(PrnLeftStr(Str, 76).Length)
-                Loop While Str.Length > 0
-            Next
-            If Bikou2.Lines.Length = 0 Then N = N + 1
+            N = DaicyoPrintMemo("備考", Bikou1, N, e, g, f, br)
+            N = DaicyoPrintMemo("家族・関連", Bikou2, N, e, g, f, br)
             N = N + 1
         End If
 
@@ -1038,6 +1021,21 @@ Partial Public Class Wnd_Tks
             PrnPageCount = 0
         End If
     End Sub
+
+    '顧客台帳の備考欄：N 行目から見出しと各行（幅で折り返す）を書き、次の行を返す。空の欄は１行とる
+    Private Function DaicyoPrintMemo(ByVal Title As String, ByVal Memo As TextBox, ByVal N As Integer,
+                                     ByVal e As PrintPageEventArgs, ByVal g As Graphics, ByVal f As Font, ByVal br As Brush) As Integer
+        Prn2g(2, N, Title, e, g, f, br)
+        For Each Str As String In Memo.Lines
+            Do
+                Prn2g(13, N, PrnLeftStr(Str, 76), e, g, f, br)
+                N = N + 1
+                Str = Str.Substring(PrnLeftStr(Str, 76).Length)
+            Loop While Str.Length > 0
+        Next
+        If Memo.Lines.Length = 0 Then N = N + 1
+        Return N
+    End Function
 #End Region
 
 End Class
