@@ -87,18 +87,14 @@ Partial Public Class Wnd_Tks
             Select Case OpenMode
                 Case 1
                     Data_Set(DataSetIndex)
-                    'CTIからの電話番号（既存顧客）
-                    If SetTel1.Length > 0 Then TextBox(9).Text = SetTel1
-                    If SetTel2.Length > 0 Then TextBox(10).Text = SetTel2
-                    If SetTel3.Length > 0 Then TextBox(11).Text = SetTel3
                 Case Else
                     Data_Init()
-                    'CTIからの電話番号
-                    If SetTel1.Length > 0 Then TextBox(9).Text = SetTel1
-                    If SetTel2.Length > 0 Then TextBox(10).Text = SetTel2
-                    If SetTel3.Length > 0 Then TextBox(11).Text = SetTel3
-                    EditFlag = 0
             End Select
+            'CTIからの電話番号（既存顧客では修正になる）
+            If SetTel1.Length > 0 Then TextBox(9).Text = SetTel1
+            If SetTel2.Length > 0 Then TextBox(10).Text = SetTel2
+            If SetTel3.Length > 0 Then TextBox(11).Text = SetTel3
+            If OpenMode <> 1 Then EditFlag = 0
 
             Wnd_Tks_Resize(Me, Nothing)
 
