@@ -72,9 +72,9 @@ mkdir -p "$STUBS_RUN/mail/tmp" "$STUBS_RUN/mail/new" "$STUBS_RUN/mail/cur"
 # ---- download server ----
 www="$STUBS_RUN/www"
 mkdir -p "$www/DL/QuickSupport" "$www/update"
-mcs -nologo -out:"$www/DL/QuickSupport/njcsupport.exe" "$here/downloaded.cs"
-mcs -nologo -out:"$www/DL/QuickSupport/JETCOMP.exe" "$here/downloaded.cs"
 mcs -nologo -out:"$STUBS_RUN/salon6upg.exe" "$here/downloaded.cs"
+cp "$STUBS_RUN/salon6upg.exe" "$www/DL/QuickSupport/njcsupport.exe"
+cp "$STUBS_RUN/salon6upg.exe" "$www/DL/QuickSupport/JETCOMP.exe"
 echo 999 > "$www/update/hm6.txt"
 /usr/bin/python3 -c 'import sys, zipfile; zipfile.ZipFile(sys.argv[1], "w").write(sys.argv[2], "salon6upg.exe")' \
   "$www/update/salon6upg.zip" "$STUBS_RUN/salon6upg.exe"
