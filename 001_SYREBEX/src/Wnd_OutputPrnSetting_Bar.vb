@@ -1,5 +1,6 @@
 ''' <summary>
-''' バーコードの印刷（顧客・技術・スタッフ：Wnd_OutputPrnSetting_Bar1/2/3 が種類とテーブルと表示を SetKind で決める）。
+''' バーコードの印刷（顧客・技術・スタッフ：Wnd_OutputPrnSetting_Bar1/2/3 が種類とテーブルと表示を SetKind で決める。
+''' 顧客リストからの Wnd_OutputPrnSetting_Bar5 は表題を SetTitle で決め、範囲の欄を除いてリストの顧客を Data_Get で読む）。
 ''' コードの範囲の行を JAN（種類＋コード8桁＋000＋ﾁｪｯｸﾃﾞｼﾞｯﾄ）のラベルにして、A4 の 44 面（4列×11段）ラベル用紙に印刷する。プリンタ・調整・枚数・名前の印字は Cfg.PrnBar* に登録する。
 ''' </summary>
 Public Class Wnd_OutputPrnSetting_Bar
@@ -31,13 +32,20 @@ Public Class Wnd_OutputPrnSetting_Bar
     Protected Sub SetKind(ByVal Kind As String, ByVal Table As String, ByVal KindName As String)
         BARKIND = Kind
         TABLENAME = Table
-        WNDNAME = KindName & "バーコードの印刷"
-        MSGBOXAPPNAME = APPNAME & "(" & WNDNAME & ")"
+        Call SetTitle(KindName & "バーコードの印刷")
         Me.Name = "Wnd_OutputPrnSetting_Bar" & Kind
-        Me.Text = WNDNAME
-        Label1.Text = WNDNAME
         Label2.Text = KindName & "コード(から)"
         Label3.Text = KindName & "コード(まで)"
+    End Sub
+
+    ''' <summary>
+    ''' 画面の表題（メッセージボックスの表示名にも使う）
+    ''' </summary>
+    Protected Sub SetTitle(ByVal Title As String)
+        WNDNAME = Title
+        MSGBOXAPPNAME = APPNAME & "(" & WNDNAME & ")"
+        Me.Text = WNDNAME
+        Label1.Text = WNDNAME
     End Sub
 
     ''' <summary>
@@ -139,6 +147,8 @@ Public Class Wnd_OutputPrnSetting_Bar
                 Cfg.PrnBarCount = CInt(Val(TextBox5.Text))
                 Cfg.PrnBarNamePrnMode = CInt(Val(TextBox6.Text))
 
+                PrnCode.Clear()
+                PrnName.Clear()
                 Call Data_Get()
                 If PrnCode.Count = 0 Then
                     Call SX_Msgbox("出力可能なﾃﾞｰﾀがありません", 8, MSGBOXAPPNAME)
@@ -161,38 +171,42 @@ Public Class Wnd_OutputPrnSetting_Bar
     End Sub
 
     ''' <summary>
-    ''' コードが範囲（空欄は制限なし）に入る行を、１件の枚数ずつバーコードにする。
-    ''' バーコードは数字８桁までのコードだけ（スキャンしたときに１桁目の後の８桁をコードとして読む）。
+    ''' テーブルの行を AddLabel でバーコードにする
     ''' </summary>
-    Private Sub Data_Get()
+    Protected Overridable Sub Data_Get()
         Dim Cmd As System.Data.OleDb.OleDbCommand
         Dim Rd As System.Data.OleDb.OleDbDataReader
-        Dim Code As String
-        Dim Bar As String
-        Dim I As Integer
 
-        PrnCode.Clear()
-        PrnName.Clear()
         Try
             Cmd = Db.CreateCommand()
             Cmd.CommandText = "SELECT [Code],[Name] FROM " & TABLENAME & " ORDER BY [Code]"
             Rd = Cmd.ExecuteReader()
             Do While Rd.Read()
-                Code = SRtrim(Rd("Code"))
-                If Code.Length = 0 Or Code.Length > 8 Or IsNumeric(Code) = False Then Continue Do
-                If Code.IndexOfAny(".,-+ ".ToCharArray) >= 0 Then Continue Do
-                If TextBox1.Text.Length > 0 And Val(Code) < Val(TextBox1.Text) Then Continue Do
-                If TextBox2.Text.Length > 0 And Val(Code) > Val(TextBox2.Text) Then Continue Do
-                Bar = BARKIND & Val(Code).ToString("00000000") & "000"
-                Bar = Bar & JAN_ChkDigit(Bar)
-                For I = 1 To Cfg.PrnBarCount
-                    PrnCode.Add(Bar)
-                    PrnName.Add(SRtrim(Rd("Name")))
-                Next
+                Call AddLabel(SRtrim(Rd("Code")), SRtrim(Rd("Name")))
             Loop
             Rd.Close()
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' コードが範囲（空欄は制限なし）に入れば、１件の枚数ずつバーコードにする。
+    ''' バーコードは数字８桁までのコードだけ（スキャンしたときに１桁目の後の８桁をコードとして読む）。
+    ''' </summary>
+    Protected Sub AddLabel(ByVal Code As String, ByVal Name As String)
+        Dim Bar As String
+        Dim I As Integer
+
+        If Code.Length = 0 Or Code.Length > 8 Or IsNumeric(Code) = False Then Exit Sub
+        If Code.IndexOfAny(".,-+ ".ToCharArray) >= 0 Then Exit Sub
+        If TextBox1.Text.Length > 0 And Val(Code) < Val(TextBox1.Text) Then Exit Sub
+        If TextBox2.Text.Length > 0 And Val(Code) > Val(TextBox2.Text) Then Exit Sub
+        Bar = BARKIND & Val(Code).ToString("00000000") & "000"
+        Bar = Bar & JAN_ChkDigit(Bar)
+        For I = 1 To Cfg.PrnBarCount
+            PrnCode.Add(Bar)
+            PrnName.Add(Name)
+        Next
     End Sub
 
     ''' <summary>
