@@ -28,6 +28,7 @@ Partial Class Wnd_MasterEdit
         Me.Label2 = New System.Windows.Forms.Label()
         Me.TextBox2 = New System.Windows.Forms.TextBox()
         Me.Button3 = New System.Windows.Forms.Button()
+        Me.Button4 = New System.Windows.Forms.Button()
         Me.Button5 = New System.Windows.Forms.Button()
         Me.Button6 = New System.Windows.Forms.Button()
         Me.Button7 = New System.Windows.Forms.Button()
@@ -91,6 +92,17 @@ Partial Class Wnd_MasterEdit
         Me.Button3.Name = "Button3"
         Me.Button3.TabIndex = 4
         '
+        'Button4（参照欄があるときだけ出す）
+        '
+        Me.Button4.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button4.Location = New System.Drawing.Point(88, 92)
+        Me.Button4.Size = New System.Drawing.Size(81, 25)
+        Me.Button4.Text = "F4:参照"
+        Me.Button4.UseVisualStyleBackColor = True
+        Me.Button4.Visible = False
+        Me.Button4.Name = "Button4"
+        Me.Button4.TabIndex = 9
+        '
         'Button5
         '
         Me.Button5.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
@@ -140,6 +152,7 @@ Partial Class Wnd_MasterEdit
         Me.Controls.Add(Me.Button7)
         Me.Controls.Add(Me.Button6)
         Me.Controls.Add(Me.Button5)
+        Me.Controls.Add(Me.Button4)
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.TextBox2)
         Me.Controls.Add(Me.Label2)
@@ -161,6 +174,7 @@ Partial Class Wnd_MasterEdit
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
     Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
     Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Button6 As System.Windows.Forms.Button
     Friend WithEvents Button7 As System.Windows.Forms.Button

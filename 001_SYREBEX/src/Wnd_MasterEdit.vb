@@ -4,9 +4,9 @@ Option Explicit On
 Imports System.Data.OleDb
 
 ''' <summary>
-''' コード・名称などを持つ一つの表のマスタ（来店動機・敬称・顧客分類・単位・売上分類・部門・技術分類）の登録・修正・削除。
-''' 各マスタの画面はこれを継いで、Master_Init で表・列・見出し・３行目からの入力欄を、WndPos で画面位置の Cfg を、
-''' SearchDialog で検索画面を決める。Show(0,"") で新規、Show(1,Index) でその行を開く。
+''' コード・名称などを持つ一つの表のマスタ（来店動機・敬称・顧客分類・単位・売上分類・部門・技術分類・スタッフ・技術小分類）の登録・修正・削除。
+''' 各マスタの画面はこれを継いで、Master_Init で表・列・見出し・３行目からの入力欄（AddRow、参照欄は AddPickRow）を、WndPos で画面位置の Cfg を、
+''' SearchDialog で検索画面を、Data_ChkValue で足りない入力チェックを決める。Show(0,"") で新規、Show(1,Index) でその行を開く。
 ''' 検索画面の新規追加からは ShowDialog(Me) で開き、登録すると新しいコードを Cfg.WinStr(2) に入れて OK を返す。
 ''' </summary>
 Public Class Wnd_MasterEdit
@@ -20,6 +20,13 @@ Public Class Wnd_MasterEdit
 
     ' 規定値の欄（0:なし）。1 を登録すると他の行の規定値を消す
     Protected DefaultBox As Integer
+
+    ' コードを桁揃えして入れる列
+    Protected IndexCols() As String = {"CODEINDEX"}
+
+    ' 参照欄（AddPickRow）の検索画面と、コードから HLblN に出す名称
+    Private PickDialog As New Dictionary(Of Integer, Func(Of DialogResult))
+    Private PickName As New Dictionary(Of Integer, Func(Of String, String))
 
     ' タブストップ用BackColor格納配列
     Private TxtBkColor() As System.Drawing.Color
@@ -81,6 +88,12 @@ Public Class Wnd_MasterEdit
     Protected Overridable Sub Data_InitValue()
     End Sub
 
+    ''' <summary>
+    ''' 名称と規定値の間の入力チェック（エラーは Abnm = -1、Err に文言、IdxBack に欄）
+    ''' </summary>
+    Protected Overridable Sub Data_ChkValue(ByRef Abnm As Integer, ByRef Err As String, ByRef IdxBack As Integer)
+    End Sub
+
     '-------------------------------------------------------------------------------
     '　機能：３行目からの入力欄（見出し LabelN・TextBoxN・説明 HLblN）を足し、ボタンと画面を１行（30）下げる
     '-------------------------------------------------------------------------------
@@ -98,10 +111,30 @@ Public Class Wnd_MasterEdit
             Me.Controls.Add(New Label With {.Name = "HLbl" & N, .AutoSize = False, .BackColor = Color.Transparent, .Font = Label1.Font, _
                                             .ForeColor = Color.Gray, .Location = New Point(146 + Width, 20 + Y), .Size = New Size(260, 16), .Text = Hint})
         End If
-        For Each B As Button In {Button3, Button5, Button6, Button7, Button9}
+        For Each B As Button In {Button3, Button4, Button5, Button6, Button7, Button9}
             B.Top += 30
         Next
         Me.ClientSize = New Size(Me.ClientSize.Width, Me.ClientSize.Height + 30)
+    End Sub
+
+    '-------------------------------------------------------------------------------
+    '　機能：コードを入れる参照欄（▼ Button1N・名称 HLblN つき）を足し、F4:参照 を出す
+    '　　　　F4・Shift+↓・▼ で Dialog を開き、OK なら Cfg.WinStr(2) を入れる。名称は GetName(コード)
+    '-------------------------------------------------------------------------------
+    Protected Sub AddPickRow(ByVal Caption As String, ByVal Dialog As Func(Of DialogResult), ByVal GetName As Func(Of String, String))
+        Call AddRow(Caption, ImeMode.Off, 10, 80, "", HorizontalAlignment.Right)
+        Dim N As Integer = Me.Controls.OfType(Of System.Windows.Forms.TextBox)().Count()
+        Dim Y As Integer = 30 * (N - 1)
+        Dim B As New Button With {.Name = "Button1" & N, .Font = Button3.Font, .Location = New Point(226, 15 + Y), _
+                                  .Size = New Size(23, 25), .Text = "▼", .UseVisualStyleBackColor = True}
+
+        AddHandler B.Click, AddressOf PickButton_Click
+        Me.Controls.Add(B)
+        Me.Controls.Add(New Label With {.Name = "HLbl" & N, .AutoSize = False, .BackColor = Color.Transparent, .Font = Label1.Font, _
+                                        .ForeColor = Color.Gray, .Location = New Point(253, 20 + Y), .Size = New Size(260, 16)})
+        PickDialog(N) = Dialog
+        PickName(N) = GetName
+        Button4.Visible = True
     End Sub
 
     ''' <summary>
@@ -259,9 +292,11 @@ Public Class Wnd_MasterEdit
 
     Private Sub RefarenceInput(ByVal Index As Integer)
         Try
-            Select Case Index
-                ' 参照する項目なし
-            End Select
+            If PickDialog.ContainsKey(Index) Then
+                If PickDialog(Index)() = DialogResult.OK Then
+                    TextBox(Index).Text = Cfg.WinStr(2)
+                End If
+            End If
         Catch ex As Exception
         End Try
         Key_Shift = 0
@@ -342,6 +377,7 @@ Public Class Wnd_MasterEdit
             If TextBox(2).Text.Length = 0 Then
                 Abnm = -1 : Err = Err & Label2.Text & "が入力されていません" & vbCr : IdxBack = 2
             End If
+            Call Data_ChkValue(Abnm, Err, IdxBack)
             If DefaultBox > 0 AndAlso (TextBox(DefaultBox).Text <> "" And TextBox(DefaultBox).Text <> "1") Then
                 Abnm = -1 : Err = Err & "規定値は 1 か空白で入力してください" & vbCr : IdxBack = DefaultBox
             End If
@@ -383,14 +419,16 @@ Public Class Wnd_MasterEdit
             cm = Db.CreateCommand
             cm.Transaction = tr
             If SetNew = -1 Then
-                cm.CommandText = "INSERT INTO " & TABLENAME & "([" & String.Join("],[", TxtCols) & "],[CODEINDEX],[EDITCL],[EDITDateTime],[Index],[ADDCL],[ADDDateTime]) VALUES (" & String.Join(",", Enumerable.Repeat("?", TxtCols.Length + 6).ToArray()) & ")"
+                cm.CommandText = "INSERT INTO " & TABLENAME & "([" & String.Join("],[", TxtCols.Concat(IndexCols)) & "],[EDITCL],[EDITDateTime],[Index],[ADDCL],[ADDDateTime]) VALUES (" & String.Join(",", Enumerable.Repeat("?", TxtCols.Length + IndexCols.Length + 5).ToArray()) & ")"
             Else
-                cm.CommandText = "UPDATE " & TABLENAME & " SET [" & String.Join("]=?,[", TxtCols) & "]=?,[CODEINDEX]=?,[EDITCL]=?,[EDITDateTime]=? WHERE [Index]=?"
+                cm.CommandText = "UPDATE " & TABLENAME & " SET [" & String.Join("]=?,[", TxtCols.Concat(IndexCols)) & "]=?,[EDITCL]=?,[EDITDateTime]=? WHERE [Index]=?"
             End If
             For Which = TxtStart To TxtEnd
                 cm.Parameters.AddWithValue("?", TextBox(Which).Text)
             Next
-            cm.Parameters.AddWithValue("?", Val(TextBox(1).Text).ToString(INDEXKETA))
+            For Each Col As String In IndexCols
+                cm.Parameters.AddWithValue("?", Val(TextBox(1).Text).ToString(INDEXKETA))
+            Next
             cm.Parameters.AddWithValue("?", Cfg.ClientNo)
             cm.Parameters.AddWithValue("?", NowStr)
             cm.Parameters.AddWithValue("?", IndexCode)
@@ -515,6 +553,10 @@ Public Class Wnd_MasterEdit
         Call FunctionMenu(3)
     End Sub
 
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Call FunctionMenu(4)
+    End Sub
+
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Call FunctionMenu(5)
     End Sub
@@ -530,6 +572,14 @@ Public Class Wnd_MasterEdit
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Call FunctionMenu(9)
     End Sub
+
+    ' ▼：参照欄（Button1N の N）
+    Private Sub PickButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+        St = CInt(CType(sender, Button).Name.Substring("Button1".Length))
+        TextBox(St).Focus()
+        Call RefarenceInput(St)
+        TextBox(St).Focus()
+    End Sub
 #End Region
 
 #Region "テキストボックスのイベント処理"
@@ -543,6 +593,7 @@ Public Class Wnd_MasterEdit
 
         Try
             EditFlag = -1
+            If PickName.ContainsKey(Index) Then Me.Controls("HLbl" & Index).Text = PickName(Index)(TextBox(Index).Text)
         Catch ex As Exception
         End Try
     End Sub
