@@ -5,7 +5,8 @@ Option Explicit On
 ''' Conditions of the customer lists (Wnd_Monitor2_New/Next/Lost/LostMonth/Repeat and their _List), saved in
 ''' the array CondStr() of each (Cfg.Monitor2NewStr, Cfg.Monitor2NextStr, ...):
 ''' 1/2 date range (first visit or next visit), 3 section, 4 staff, 5/6 age range, 7 sex (1 male, 2 female, 3 all).
-''' A list with fewer or other boxes sets TxtEnd and overrides DateBox, CondDefault and CondCheck.
+''' A list with fewer or other boxes sets TxtEnd and overrides DateBox, CondDefault and CondCheck;
+''' a window with more code boxes (Wnd_Monitor3_Cond) also CodeSearch, CodeImeMode, TextBox_ChangeSub and RefarenceInput.
 ''' </summary>
 Public Class Wnd_Monitor2_Cond
     '===================================================================================
@@ -136,12 +137,7 @@ Public Class Wnd_Monitor2_Cond
     Private Sub RefarenceCursorMove(ByVal MoveKey As Integer)
         Dim Cnt As Integer
 
-        Select Case St
-            Case 4
-                If Cfg.StaffSearchCodeMode = 0 Then
-                    TextBox(St).Text = Staff_Search(Me, TextBox(St).Text)
-                End If
-        End Select
+        CodeSearch(St)
 
         Cnt = St
         'CursorMove(存在するテキストまで移動) 
@@ -169,7 +165,22 @@ Public Class Wnd_Monitor2_Cond
         End Select
     End Sub
 
-    Protected Sub RefarenceInput(ByVal Index As Integer)
+    ''' <summary>
+    ''' コードの欄を離れるとき、カナで探す設定ならコードに直す
+    ''' </summary>
+    Protected Overridable Sub CodeSearch(ByVal Index As Integer)
+        Select Case Index
+            Case 4
+                If Cfg.StaffSearchCodeMode = 0 Then
+                    TextBox(Index).Text = Staff_Search(Me, TextBox(Index).Text)
+                End If
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' 欄の選択画面（F4・▼）
+    ''' </summary>
+    Protected Overridable Sub RefarenceInput(ByVal Index As Integer)
         Try
             If DateBox(Index) Then
                 Dim dlg As New Wnd_Calender()
@@ -440,14 +451,7 @@ Public Class Wnd_Monitor2_Cond
         Try
             TextBox(KeyIndex).TabIndex = 0
             TextBox(KeyIndex).TabStop = True
-            Select Case KeyIndex
-                Case 4
-                    If Cfg.StaffSearchCodeMode = 1 Then
-                        TextBox(KeyIndex).ImeMode = ImeMode.Off
-                    Else
-                        TextBox(KeyIndex).ImeMode = ImeMode.KatakanaHalf
-                    End If
-            End Select
+            CodeImeMode(KeyIndex)
 
             If St <> KeyIndex Then
                 TxtBeforeStr = TextBox(KeyIndex).Text
@@ -457,6 +461,20 @@ Public Class Wnd_Monitor2_Cond
             St = KeyIndex
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' コードの欄に入るときの IME（コードで探す設定なら Off、カナなら半角カナ）
+    ''' </summary>
+    Protected Overridable Sub CodeImeMode(ByVal Index As Integer)
+        Select Case Index
+            Case 4
+                If Cfg.StaffSearchCodeMode = 1 Then
+                    TextBox(Index).ImeMode = ImeMode.Off
+                Else
+                    TextBox(Index).ImeMode = ImeMode.KatakanaHalf
+                End If
+        End Select
     End Sub
 
     Private Sub TextBox_Change(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -475,7 +493,10 @@ Public Class Wnd_Monitor2_Cond
         End Try
     End Sub
 
-    Private Sub TextBox_ChangeSub(ByVal Index As Integer)
+    ''' <summary>
+    ''' コードの欄の名前を隣に出す
+    ''' </summary>
+    Protected Overridable Sub TextBox_ChangeSub(ByVal Index As Integer)
         Select Case Index
             Case 3
                 RefTxt3.Text = Section_GetName(TextBox(Index).Text)

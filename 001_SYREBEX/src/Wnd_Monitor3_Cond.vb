@@ -6,201 +6,52 @@ Option Explicit On
 ''' array CondStr() of each (Cfg.Monitor3ItemStr, …ItemClassStr, …StaffStr, …TksStr):
 ''' 1/2 date range, 3 section, 4 staff, 5/6 age range, 7 sex, 8 customer class, 9 item class,
 ''' 10 order (1 amount, 2 quantity or visits), 11 top N (blank = all).
+''' Boxes 1-7 and the handling are Wnd_Monitor2_Cond's; here only boxes 8-11.
 ''' </summary>
 Public Class Wnd_Monitor3_Cond
-    '===================================================================================
-    '   クラス内変数宣言
-    '===================================================================================
-    Private St As Integer
-    Private EditFlag As Integer
-    Private Key_Shift As Integer
-    Private Key_Alt As Integer
-    Private Key_Ctrl As Integer
-    Private TxtInitialize As Integer
-    Private TxtStart As Integer
-    Private TxtEnd As Integer
-    Private TxtBeforeStr As String
-    Private wkBackColor(30) As Color
-    Private _p(30) As String                    ' パラメーター
-    Private _m As Integer                       ' モード
-    '===================================================================================
-    '   外部公開プロパティ
-    '===================================================================================
-    Public Overloads Function ShowDialog(ByVal Owner As IWin32Window, _
-                                         ByVal m As Integer, ByVal p() As String) As System.Windows.Forms.DialogResult
-        Dim i As Integer
-        For i = 0 To 30
-            _p(i) = p(i)
+    Inherits Wnd_Monitor2_Cond
+
+    Public Sub New()
+        InitializeComponent()
+        TxtEnd = 11
+        '増やした欄は Designer の単位なので、Wnd_Monitor2_Cond の欄と同じ倍率で置く
+        For Each C As Control In New Control() {Label8, TextBox8, Button18, RefTxt8, Label9, TextBox9, Button19, RefTxt9,
+                                                Label10, TextBox10, Label60, Label11, TextBox11, Label61}
+            Place(C, C.Left, C.Top, C.Width, C.Height)
         Next
-        _m = m
-        Return Me.ShowDialog()
-    End Function
-    '===================================================================================
-    '   クラス内サブルーチン
-    '===================================================================================
-    Private Sub Wnd_Monitor3_Cond_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        Dim endflag As Integer
-        endflag = 0
-        Select Case e.KeyCode
-            Case Keys.Escape                                 'ESCキー
-                TextBox(St).Text = TxtBeforeStr              '以前の入力文字を表示
-                TextBox(St).SelectionStart = TextBox(St).Text.Length
-                TextBox(St).SelectionLength = 0
-
-            Case Keys.Up                                     '↑
-                RefarenceCursorMove(1)
-                TextBox(St).Focus()
-
-            Case Keys.Down                                   '↓
-                If Key_Shift = 1 Or Key_Alt = 1 Then         'Shift ブランクの場合
-                    RefarenceInput(St)
-                    TextBox(St).Focus()
-                    endflag = &HFFFFFFFF                        'KeyPress の動作停止
-                Else
-                    RefarenceCursorMove(0)
-                    TextBox(St).Focus()
-                End If
-
-            Case Keys.Enter                                  'ENTER
-                If Key_Shift = 1 Then
-                    RefarenceCursorMove(1)
-                    TextBox(St).Focus()
-                Else
-                    If (St >= TxtEnd) Then
-                        FunctionMenu(1)
-                    Else
-                        RefarenceCursorMove(0)
-                        TextBox(St).Focus()
-                    End If
-                End If
-
-            Case Keys.PageUp                                 '前頁（Shift+↑）
-                TextBox(TxtStart).Focus()
-
-            Case Keys.PageDown                               '後頁（Shift+↓）
-                TextBox(TxtEnd).Focus()
-
-            Case Keys.F2                                     'F2
-                If TextBox(St).SelectionLength = 0 Then
-                    TextBox(St).SelectAll()
-                Else
-                    TextBox(St).SelectionLength = 0
-                    TextBox(St).SelectionStart = Len(TextBox(St).Text)
-                End If
-
-            Case Keys.F4
-                RefarenceInput(St)
-                TextBox(St).Focus()
-                endflag = &HFFFFFFFF                                '自己発生のKeyPress を停止する。
-
-            Case Keys.F7                                     'F7
-                FunctionMenu(1)
-
-            Case Keys.F9                                     'F9
-                If ((e.KeyData And Keys.Shift) = Keys.Shift) And ((e.KeyData And Keys.Control) = Keys.Control) Then      ' ShiftキーおよびCTRLキーの状態
-                    WindowSetCenter(Me)                         ' 画面サイズの復元（画面中央）
-                Else
-                    FunctionMenu(2)
-                End If
-
-            Case Keys.End                                    'End(Shift)
-                If Key_Shift = 1 Then
-                    RefarenceInput(St)
-                    TextBox(St).Focus()
-                    endflag = &HFFFFFFFF                        'KeyPress の動作停止
-                End If
-        End Select
-
-        If (endflag = 0) Then
-            Key_Shift = 0
-            If ((e.KeyData And Keys.Shift) = Keys.Shift) Then    ' Shiftキーの状態
-                Key_Shift = 1
-            End If
-
-            Key_Alt = 0
-            If ((e.KeyData And Keys.Alt) = Keys.Alt) Then        ' Alt の状態
-                Key_Alt = 1
-            End If
-
-            Key_Ctrl = 0
-            If ((e.KeyData And Keys.Control) = Keys.Control) Then ' CTRLキーの状態
-                Key_Ctrl = 1
-            End If
-        Else
-            Key_Shift = 0
-            Key_Alt = 0
-            Key_Ctrl = 0
-        End If
+        CondHeight(383)
     End Sub
 
-    Private Sub RefarenceCursorMove(ByVal MoveKey As Integer)
-        Dim Cnt As Integer
+    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
+        St = 8              '顧客分類
+        TextBox(St).Focus()
+        RefarenceInput(St)
+    End Sub
 
-        Select Case St
-            Case 4
-                If Cfg.StaffSearchCodeMode = 0 Then
-                    TextBox(St).Text = Staff_Search(Me, TextBox(St).Text)
-                End If
+    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
+        St = 9              '技術分類
+        TextBox(St).Focus()
+        RefarenceInput(St)
+    End Sub
+
+    Protected Overrides Sub CodeSearch(ByVal Index As Integer)
+        Select Case Index
             Case 8
                 If Cfg.TksClassSearchCodeMode = 0 Then
-                    TextBox(St).Text = TksClass_Search(Me, TextBox(St).Text)
+                    TextBox(Index).Text = TksClass_Search(Me, TextBox(Index).Text)
                 End If
             Case 9
                 If Cfg.ItemClass1SearchCodeMode = 0 Then
-                    TextBox(St).Text = ItemClass1_Search(Me, TextBox(St).Text)
+                    TextBox(Index).Text = ItemClass1_Search(Me, TextBox(Index).Text)
                 End If
-        End Select
-
-        Cnt = St
-        'CursorMove(存在するテキストまで移動) 
-        Select Case MoveKey
-            Case 0
-                While Cnt < TxtEnd
-                    Cnt = CursorMove(Cnt, 0, TxtStart, TxtEnd)
-                    If (TextBox(Cnt).Visible) Then
-                        Exit While
-                    End If
-                End While
-                If (TextBox(Cnt).Visible) Then
-                    St = Cnt
-                End If
-            Case 1
-                While Cnt > TxtStart
-                    Cnt = CursorMove(Cnt, 1, TxtStart, TxtEnd)
-                    If (TextBox(Cnt).Visible) Then
-                        Exit While
-                    End If
-                End While
-                If (TextBox(Cnt).Visible) Then
-                    St = Cnt
-                End If
+            Case Else
+                MyBase.CodeSearch(Index)
         End Select
     End Sub
 
-    Private Sub RefarenceInput(ByVal Index As Integer)
+    Protected Overrides Sub RefarenceInput(ByVal Index As Integer)
         Try
             Select Case Index
-
-                Case 1, 2
-                    Dim dlg As New Wnd_Calender()
-                    If dlg.ShowDialog(Me, Me.Left + 130, Me.Top + 63) Then
-                        TextBox(Index).Text = Cfg.WinStr(2)
-                    End If
-                    TextBox(Index).SelectAll()
-
-                Case 3
-                    Dim dlg As New Wnd_SectionSearch()
-                    If dlg.ShowDialog(Me, 1) = Windows.Forms.DialogResult.OK Then
-                        TextBox(Index).Text = Cfg.WinStr(2)
-                    End If
-                    TextBox(Index).SelectAll()
-
-                Case 4
-                    Dim dlg As New Wnd_StaffSearch()
-                    If dlg.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
-                        TextBox(Index).Text = Cfg.WinStr(2)
-                    End If
-                    TextBox(Index).SelectAll()
 
                 Case 8
                     Dim dlg As New Wnd_TksClassSearch()
@@ -216,370 +67,62 @@ Public Class Wnd_Monitor3_Cond
                     End If
                     TextBox(Index).SelectAll()
 
+                Case Else
+                    MyBase.RefarenceInput(Index)
             End Select
 
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub Wnd_Monitor3_Cond_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = Chr(Keys.Enter) Then
-            e.Handled = True
-        End If
-        If AscW(e.KeyChar) = Keys.Escape Then
-            e.Handled = True
-        End If
-    End Sub
-
-    Private Sub Wnd_Monitor3_Cond_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
-        Try
-            Key_Shift = 0
-            If ((e.KeyData And Keys.Shift) = Keys.Shift) Then
-                Key_Shift = 1
-            End If
-
-            Key_Alt = 0
-            If ((e.KeyData And Keys.Alt) = Keys.Alt) Then      ' メニューキーの状態
-                Key_Alt = 1
-            End If
-
-            Key_Ctrl = 0
-            If ((e.KeyData And Keys.Control) = Keys.Control) Then ' CTRLキーの状態
-                Key_Ctrl = 1
-            End If
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub Wnd_Monitor3_Cond_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Try
-            '========================================================================
-            '   初期処理
-            '========================================================================
-
-            ' マウスポインタをビジー状態にする
-            Me.Cursor = Cursors.WaitCursor
-            '-- 製品モードに応じたアイコンを設定
-            Me.Icon = ProductMode_SetIcon()
-
-            TxtStart = 1
-            TxtEnd = 11
-            TxtInitialize = 1
-
-            '  すべてのコントロールのタブストップをFalseにする
-            SetWndTabs(Me)
-            '  テキストボックスのイベントを指定する
-            Dim Index As Integer
-            For Index = TxtStart To TxtEnd
-                AddHandler TextBox(Index).TextChanged, AddressOf TextBox_Change
-                AddHandler TextBox(Index).GotFocus, AddressOf TextBox_GotFocus
-                AddHandler TextBox(Index).LostFocus, AddressOf TextBox_LostFocus
-                AddHandler TextBox(Index).PreviewKeyDown, AddressOf TextBox_PreviewKeyDown
-                wkBackColor(Index) = TextBox(Index).BackColor
-                TextBox(Index).Text = ""
-                TextBox_ChangeSub(Index)
-            Next
-
-            '-------------------------------------------------------------------------
-            '   画面初期化
-            '-------------------------------------------------------------------------
-            Call Data_Init()
-
-            ' コントロールボックスを非表示にする
-            WindowExitDisable(Me)
-
-            ' ファンクションキーの初期化
-            WndButtonInitialize(Me, 1)
-
-            '  ビジー状態を解除する
-            Me.Cursor = Cursors.Default
-
-            ' キー制御を有効にする
-            KeyPreview = True
-            ' フォーカス制御
-            Me.ActiveControl = TextBox(TxtInitialize)
-
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub Data_Init()
-        Dim i As Integer
-        Select Case _m
-            Case 0
-                Try
-                    TextBox(1).Text = ""        '集計期間開始
-                    TextBox(2).Text = ""        '集計期間終了
-                    TextBox(3).Text = ""        '部門
-                    TextBox(4).Text = ""        'スタッフ
-                    TextBox(5).Text = ""        '年齢
-                    TextBox(6).Text = ""        '年齢
-                    TextBox(7).Text = "3"        '性別
-                    TextBox(8).Text = ""        '顧客分類
-                    TextBox(9).Text = ""        '技術分類
-                    TextBox(10).Text = "1"        '並び順
-                    TextBox(11).Text = ""        '表示件数
-                Catch ex As Exception
-
-                End Try
+    Protected Overrides Sub CodeImeMode(ByVal Index As Integer)
+        Select Case Index
+            Case 8
+                If Cfg.TksClassSearchCodeMode = 1 Then
+                    TextBox(Index).ImeMode = ImeMode.Off
+                Else
+                    TextBox(Index).ImeMode = ImeMode.KatakanaHalf
+                End If
+            Case 9
+                If Cfg.ItemClass1SearchCodeMode = 1 Then
+                    TextBox(Index).ImeMode = ImeMode.Off
+                Else
+                    TextBox(Index).ImeMode = ImeMode.KatakanaHalf
+                End If
             Case Else
-                For i = 1 To 11
-                    TextBox(i).Text = _p(i)
-                Next
-        End Select
-        EditFlag = 0
-    End Sub
-
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        FunctionMenu(1)
-    End Sub
-
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        FunctionMenu(2)
-    End Sub
-
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
-        St = 1              '集計期間開始
-        TextBox(St).Focus()
-        RefarenceInput(St)
-    End Sub
-
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
-        St = 2              '集計期間終了
-        TextBox(St).Focus()
-        RefarenceInput(St)
-    End Sub
-
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
-        St = 3              '部門
-        TextBox(St).Focus()
-        RefarenceInput(St)
-    End Sub
-
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
-        St = 4              'スタッフ
-        TextBox(St).Focus()
-        RefarenceInput(St)
-    End Sub
-
-    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
-        St = 8              '顧客分類
-        TextBox(St).Focus()
-        RefarenceInput(St)
-    End Sub
-
-    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
-        St = 9              '技術分類
-        TextBox(St).Focus()
-        RefarenceInput(St)
-    End Sub
-
-    Protected Sub FunctionMenu(ByVal Index As Integer)
-        Select Case Index
-            Case 1
-                '入力データチェック-------------------------------------------------
-                TextBox(1).Text = GetYYMMDD(TextBox(1).Text, 0)
-                TextBox(2).Text = GetYYMMDD(TextBox(2).Text, 0)
-                If IsDate(TextBox(1).Text) = False Then
-                    SX_Msgbox("日付が無効です", 8, APPNAME)
-                    TextBox(1).Focus()
-                    Exit Sub
-                End If
-                If IsDate(TextBox(2).Text) = False Then
-                    SX_Msgbox("日付が無効です", 8, APPNAME)
-                    TextBox(2).Focus()
-                    Exit Sub
-                End If
-                If TextBox(3).Text.Length > 0 And Section_ChkEnabled(TextBox(3).Text) = False Then
-                    SX_Msgbox("無効な部門コードです", 8, APPNAME)
-                    TextBox(3).Focus()
-                    Exit Sub
-                End If
-                If TextBox(4).Text.Length > 0 And Staff_ChkEnabled(TextBox(4).Text) = False Then
-                    SX_Msgbox("無効なスタッフコードです", 8, APPNAME)
-                    TextBox(4).Focus()
-                    Exit Sub
-                End If
-                If TextBox(5).Text.Length > 0 And (IsNumeric(TextBox(5).Text) = False OrElse Val(TextBox(5).Text) < 0) Then
-                    SX_Msgbox("年齢が無効です", 8, APPNAME)
-                    TextBox(5).Focus()
-                    Exit Sub
-                End If
-                If TextBox(6).Text.Length > 0 And (IsNumeric(TextBox(6).Text) = False OrElse Val(TextBox(6).Text) < 0) Then
-                    SX_Msgbox("年齢が無効です", 8, APPNAME)
-                    TextBox(6).Focus()
-                    Exit Sub
-                End If
-                If Val(TextBox(7).Text) < 1 Or Val(TextBox(7).Text) > 3 Then
-                    SX_Msgbox("性別は 1 から 3 で指定して下さい", 8, APPNAME)
-                    TextBox(7).Focus()
-                    Exit Sub
-                End If
-                If TextBox(8).Text.Length > 0 And TksClass_ChkEnabled(TextBox(8).Text) = False Then
-                    SX_Msgbox("無効な顧客分類コードです", 8, APPNAME)
-                    TextBox(8).Focus()
-                    Exit Sub
-                End If
-                If TextBox(9).Text.Length > 0 And ItemClass1_ChkEnabled(TextBox(9).Text) = False Then
-                    SX_Msgbox("無効な技術分類コードです", 8, APPNAME)
-                    TextBox(9).Focus()
-                    Exit Sub
-                End If
-                If Val(TextBox(10).Text) < 1 Or Val(TextBox(10).Text) > 2 Then
-                    SX_Msgbox("並び順は 1 から 2 で指定して下さい", 8, APPNAME)
-                    TextBox(10).Focus()
-                    Exit Sub
-                End If
-                If TextBox(11).Text.Length > 0 And (IsNumeric(TextBox(11).Text) = False OrElse Val(TextBox(11).Text) < 0) Then
-                    SX_Msgbox("表示件数が無効です", 8, APPNAME)
-                    TextBox(11).Focus()
-                    Exit Sub
-                End If
-                If TextBox(1).Text.Length > 0 And TextBox(2).Text.Length > 0 And TextBox(1).Text > TextBox(2).Text Then
-                    SX_Msgbox("期間の指定が逆です", 8, APPNAME)
-                    TextBox(1).Focus()
-                    Exit Sub
-                End If
-                If TextBox(5).Text.Length > 0 And TextBox(6).Text.Length > 0 And Val(TextBox(5).Text) > Val(TextBox(6).Text) Then
-                    SX_Msgbox("年齢の指定が逆です", 8, APPNAME)
-                    TextBox(5).Focus()
-                    Exit Sub
-                End If
-
-                Dim i As Integer
-                For i = 1 To 11
-                    CondStr()(i) = TextBox(i).Text
-                Next
-
-                DialogResult = Windows.Forms.DialogResult.OK
-                Me.Close()
-            Case 2
-                DialogResult = Windows.Forms.DialogResult.Cancel
-                Me.Close()
+                MyBase.CodeImeMode(Index)
         End Select
     End Sub
-    ''' <summary>
-    ''' 条件を書く先（順位表ごとの Cfg の配列）
-    ''' </summary>
-    Protected Overridable Function CondStr() As String()
-        Return Nothing
-    End Function
 
-    Private Function TextBox(ByVal index As Integer) As TextBox
-        Return CType(Me.Controls("TextBox" & index.ToString()), TextBox)
-    End Function
-
-    Private Sub TextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim NAME, SYS As String
-        Dim KeyIndex As Integer
-        Dim s As TextBox
-        s = CType(sender, TextBox)
-        NAME = CStr(s.Name)
-        'コントロール名の前部に使用するシステム名のサイズを取得
-        SYS = "TextBox"
-        KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
-        Try
-            TextBox(KeyIndex).TabIndex = 0
-            TextBox(KeyIndex).TabStop = True
-            Select Case KeyIndex
-                Case 4
-                    If Cfg.StaffSearchCodeMode = 1 Then
-                        TextBox(KeyIndex).ImeMode = ImeMode.Off
-                    Else
-                        TextBox(KeyIndex).ImeMode = ImeMode.KatakanaHalf
-                    End If
-                Case 8
-                    If Cfg.TksClassSearchCodeMode = 1 Then
-                        TextBox(KeyIndex).ImeMode = ImeMode.Off
-                    Else
-                        TextBox(KeyIndex).ImeMode = ImeMode.KatakanaHalf
-                    End If
-                Case 9
-                    If Cfg.ItemClass1SearchCodeMode = 1 Then
-                        TextBox(KeyIndex).ImeMode = ImeMode.Off
-                    Else
-                        TextBox(KeyIndex).ImeMode = ImeMode.KatakanaHalf
-                    End If
-            End Select
-
-            If St <> KeyIndex Then
-                TxtBeforeStr = TextBox(KeyIndex).Text
-            End If
-            TextBox(KeyIndex).BackColor = ColorTranslator.FromWin32(RGB(240, 208, 240))
-            TextBox(KeyIndex).SelectAll()
-            St = KeyIndex
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub TextBox_Change(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim NAME, SYS As String
-        Dim s As TextBox
-        Dim KeyIndex As Integer
-        s = CType(sender, TextBox)
-        NAME = CStr(s.Name)
-        'コントロール名の前部に使用するシステム名のサイズを取得
-        SYS = "TextBox"
-        KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
-        Try
-            TextBox_ChangeSub(KeyIndex)
-            EditFlag = -1
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Sub TextBox_ChangeSub(ByVal Index As Integer)
+    Protected Overrides Sub TextBox_ChangeSub(ByVal Index As Integer)
         Select Case Index
-            Case 3
-                RefTxt3.Text = Section_GetName(TextBox(Index).Text)
-            Case 4
-                RefTxt4.Text = Staff_GetName(TextBox(Index).Text)
             Case 8
                 RefTxt8.Text = TksClass_GetName(TextBox(Index).Text)
             Case 9
                 RefTxt9.Text = ItemClass1_GetName(TextBox(Index).Text)
+            Case Else
+                MyBase.TextBox_ChangeSub(Index)
         End Select
     End Sub
 
-    'Leaveイベント
-    Private Sub TextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim NAME, SYS As String
-        Dim s As TextBox
-        Dim KeyIndex As Integer
-        s = CType(sender, TextBox)
-        NAME = CStr(s.Name)
-        'コントロール名の前部に使用するシステム名のサイズを取得
-        SYS = "TextBox"
-        KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
-        TextBox(KeyIndex).BackColor = wkBackColor(KeyIndex)
-        TextBox(KeyIndex).TabStop = False
-        Select Case KeyIndex
-            Case 1, 2
-                TextBox(KeyIndex).Text = GetYYMMDD(TextBox(KeyIndex).Text, 0)
-        End Select
-    End Sub
+    Protected Overrides Function CondDefault(ByVal Index As Integer) As String
+        If Index = 10 Then Return "1" '並び順
+        Return MyBase.CondDefault(Index)
+    End Function
 
-    'コントロール上でのキー操作を感知する
-    Private Sub TextBox_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
-        Dim NAME, SYS As String
-        Dim s As TextBox
-        Dim KeyIndex As Integer
-        s = CType(sender, TextBox)
-        NAME = CStr(s.Name)
-        'コントロール名の前部に使用するシステム名のサイズを取得
-        SYS = "TextBox"
-        KeyIndex = CInt(NAME.Substring(SYS.Length, NAME.Length - SYS.Length))
-        Try
-            Select Case e.KeyCode
-                Case Keys.Tab
-                    If Key_Shift = 1 Then
-                        RefarenceCursorMove(1)
-                    Else
-                        RefarenceCursorMove(0)
-                    End If
-                    TextBox(St).Focus()
-            End Select
-        Catch ex As Exception
-        End Try
-    End Sub
+    Protected Overrides Function CondCheck(ByVal Index As Integer) As String
+        Select Case Index
+            Case 8
+                If TextBox(8).Text.Length > 0 And TksClass_ChkEnabled(TextBox(8).Text) = False Then Return "無効な顧客分類コードです"
+            Case 9
+                If TextBox(9).Text.Length > 0 And ItemClass1_ChkEnabled(TextBox(9).Text) = False Then Return "無効な技術分類コードです"
+            Case 10
+                If Val(TextBox(10).Text) < 1 Or Val(TextBox(10).Text) > 2 Then Return "並び順は 1 から 2 で指定して下さい"
+            Case 11
+                If TextBox(11).Text.Length > 0 And (IsNumeric(TextBox(11).Text) = False OrElse Val(TextBox(11).Text) < 0) Then Return "表示件数が無効です"
+            Case Else
+                Return MyBase.CondCheck(Index)
+        End Select
+        Return ""
+    End Function
 End Class
