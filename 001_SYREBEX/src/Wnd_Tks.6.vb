@@ -511,7 +511,7 @@ Partial Public Class Wnd_Tks
                 Cmd.CommandText = "INSERT INTO " & Table & "([Index],[TksCode],[Str]) VALUES (?,?,?)"
                 Cmd.Parameters.AddWithValue("@Index", IndexCode & No.ToString("00000000"))
                 Cmd.Parameters.AddWithValue("@TksCode", Code)
-                Cmd.Parameters.AddWithValue("@Str", PrnLeftStr(L, 100))
+                Cmd.Parameters.AddWithValue("@Str", Strings.Left(L, 100))
                 Cmd.ExecuteNonQuery()
                 No += 1
                 L = If(L.Length > 100, L.Substring(100), "")

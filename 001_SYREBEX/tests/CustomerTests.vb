@@ -68,7 +68,8 @@ Public Class CustomerTests
         Assert.Equal("1", Box(W, "TextBox1").Text)
         Box(W, "TextBox3").Text = "山田 花子"
         Box(W, "TextBox9").Text = "03-1234-5678"
-        Box(W, "Bikou1").Text = "一行目" & vbCrLf & "二行目"
+        Dim Line2 As String = "二行目" & StrDup(60, "長")
+        Box(W, "Bikou1").Text = "一行目" & vbCrLf & Line2
         Run(W, "FunctionMenu", 7)
         Assert.Empty(Msgs)
         Assert.Equal("0312345678", Sql("SELECT [Tel_NumOnly] FROM [Tks] WHERE [Code]=?", "1"))
@@ -78,7 +79,7 @@ Public Class CustomerTests
 
         Dim W2 As Wnd_Tks = Open(1, Idx)
         Assert.Equal("山田 花子", Box(W2, "TextBox3").Text)
-        Assert.Equal("一行目" & vbCrLf & "二行目", Box(W2, "Bikou1").Text)
+        Assert.Equal("一行目" & vbCrLf & Line2, Box(W2, "Bikou1").Text)
         Box(W2, "TextBox7").Text = "東京都"
         Run(W2, "FunctionMenu", 7)
         W2.Close()
