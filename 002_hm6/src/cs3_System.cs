@@ -247,9 +247,13 @@ namespace hm6 {
       decimal r = 5.0m;
 
       // Plain string comparison, which is correct only for zero-padded "YYYY/MM/DD". From
-      // "2014/04/01" on, the rate is 8, before that 5.
+      // "2019/10/01" on, the rate is 10, from "2014/04/01" on 8, before that 5.
       if (date.CompareTo("2014/04/01") >= 0) {
         r = 8.0m;
+      }
+
+      if (date.CompareTo("2019/10/01") >= 0) {
+        r = 10.0m;
       }
 
       // Returns a multiplier, not a percent. For example, 8 gives (100+8)/100 = 1.08, and 5 gives

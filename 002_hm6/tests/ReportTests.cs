@@ -88,25 +88,25 @@ namespace hm6.Tests
                 // 佐藤は3月が初回で5月に再来、鈴木は5月が初回（新規）
                 TestUtil.Slip(cn, "1", "2024/03/10", "100", "1", "10", "1", "1", "4000", "320");
                 TestUtil.Slip(cn, "2", "2024/05/10", "100", "1", "10", "1", "1", "4000", "320");
-                TestUtil.Slip(cn, "3", "2024/05/20", "200", "1", "10", "1", "2", "1080", "(80)");
+                TestUtil.Slip(cn, "3", "2024/05/20", "200", "1", "10", "1", "2", "1100", "(100)");
             }
 
             var view = OpenReport("2024/05/01", "2024/05/31");
             try
             {
                 string dir = Path.Combine(Path.GetTempPath(), "hm6out_" + Guid.NewGuid().ToString("N"));
-                // 1.スタッフ別：技術 4,000 + 1,000（内税 1,080 を税抜に）、店販 0
+                // 1.スタッフ別：技術 4,000 + 1,000（内税 1,100 を税抜に）、店販 0
                 Assert.StartsWith("\"山田\",\"5000\",\"0\"", Csv(view, dir, 1)[1]);
                 // 2.新規客の来店動機、3.リピート率：3月の新規客は2ヶ月で100%再来
                 Assert.Contains(Csv(view, dir, 2), r => r.StartsWith("\"紹介\",\"1\""));
                 Assert.Contains(Csv(view, dir, 3), r => r.StartsWith("\"山田\",\"(新)\",\"100.00%\""));
-                // 4.売上区分別（Excel）：現金 5,080
+                // 4.売上区分別（Excel）：現金 5,100
                 Export(view, "excelBtn4", Path.Combine(dir, "4.xlsx"));
                 using (var wb = new XLWorkbook(Path.Combine(dir, "4.xlsx")))
                 {
                     var ws = wb.Worksheet("売上区分別集計表");
                     Assert.Equal("現金", ws.Cell(2, 1).GetString());
-                    Assert.Equal(5080m, ws.Cell(2, 2).GetValue<decimal>());
+                    Assert.Equal(5100m, ws.Cell(2, 2).GetValue<decimal>());
                 }
             }
             finally
@@ -205,10 +205,11 @@ namespace hm6.Tests
             Assert.Equal(new object[] { y, m, d1, d2 }, new object[] { yy, mm, s1, s2 });
         }
 
-        // 消費税：2014/04/01 から 8%、その前は 5%
+        // 消費税：2019/10/01 から 10%、2014/04/01 から 8%、その前は 5%
         [Theory]
         [InlineData("2014/03/31", "1.05")]
         [InlineData("2014/04/01", "1.08")]
+        [InlineData("2019/10/01", "1.10")]
         public void TaxRate(string date, string rate)
         {
             Assert.Equal(decimal.Parse(rate), new cs3_System().taxPar(date));
