@@ -171,10 +171,10 @@ namespace hm6
 			string name, int count, decimal amountExcludeTax, decimal amountIncludeTax)
 		{
 			DType1Sub ret = new DType1Sub();
-			// The name argument is not copied; every DType1Sub built here, and every copy made
-			// through dtype1_set, comes out with an empty name, including the "**1**".."**5**" and
+			// The name argument is copied; every DType1Sub built here, and every copy made
+			// through dtype1_set, keeps its name, including the "**1**".."**5**" and
 			// menu labels passed in.
-			ret.name = "";
+			ret.name = name;
 			ret.count = count;
 			ret.amountExcludeTax = amountExcludeTax;
 			ret.amountIncludeTax = amountIncludeTax;
