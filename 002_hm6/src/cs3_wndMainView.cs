@@ -3207,9 +3207,9 @@ namespace hm6
 
         private int ExcelCsvOutPut_getFieldCount3()
         {
-            // Columns 0 and 1 hold the name and the label, and month i goes in column i, so the
-            // width is sys.Period() + 1.
-            return sys.Period() + 1;
+            // Columns 0 and 1 hold the name and the label, and month i goes in column
+            // i + 2 - sys.GetStartMonth(), so the first month is in column 2.
+            return sys.Period() + 3 - sys.GetStartMonth();
         }
 
         private Boolean ExcelCsvOutPut_getData3(IWin32Window owner, ref string[,] dataStr, Int32 dataCount, Int32 dataFieldCount, object PB1)
@@ -3222,13 +3222,14 @@ namespace hm6
             try
             {
                 int n = 0;
+                int c = 2 - sys.GetStartMonth();
 
                 try { prg.Value++; } catch { }
                 dataStr[n, 0] = "スタッフ名";
                 dataStr[n, 1] = "";
                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                 {
-                    dataStr[n, i] = i.ToString("") + "ヶ月";
+                    dataStr[n, i + c] = i.ToString("") + "ヶ月";
                 }
                 n++;
 
@@ -3254,7 +3255,7 @@ namespace hm6
                                 dataStr[n, 1] = "(新)";
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
-                                    dataStr[n, i] = bufferRow.newRepeat(i).ToString("0.00") + "%";
+                                    dataStr[n, i + c] = bufferRow.newRepeat(i).ToString("0.00") + "%";
                                 }
                             }
                             else if (bufferRow.type == cs3_wndMainSubClass.DType3Type.SUB1)
@@ -3262,7 +3263,7 @@ namespace hm6
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
                                     String tmpstr = bufferRow.newCountResult[i].ToString() + "/" + bufferRow.newCount[i].ToString();
-                                    dataStr[n, i] = "(" + tmpstr + ")";
+                                    dataStr[n, i + c] = "(" + tmpstr + ")";
                                 }
                             }
                             else if (bufferRow.type == cs3_wndMainSubClass.DType3Type.MAIN2)
@@ -3270,7 +3271,7 @@ namespace hm6
                                 dataStr[n, 1] = "(固)";
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
-                                    dataStr[n, i] = bufferRow.regularRepeat(i).ToString("0.00") + "%";
+                                    dataStr[n, i + c] = bufferRow.regularRepeat(i).ToString("0.00") + "%";
                                 }
                             }
                             else if (bufferRow.type == cs3_wndMainSubClass.DType3Type.SUB2)
@@ -3278,7 +3279,7 @@ namespace hm6
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
                                     String tmpstr = bufferRow.regularCountResult[i].ToString() + "/" + bufferRow.regularCount[i].ToString();
-                                    dataStr[n, i] = "(" + tmpstr + ")";
+                                    dataStr[n, i + c] = "(" + tmpstr + ")";
                                 }
                             }
                         }
@@ -3291,7 +3292,7 @@ namespace hm6
                                 dataStr[n, 1] = "(新)";
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
-                                    dataStr[n, i] = bufferRow.newRepeat(i).ToString("0.00") + "%";
+                                    dataStr[n, i + c] = bufferRow.newRepeat(i).ToString("0.00") + "%";
                                 }
                             }
                             else if (bufferRow.type == cs3_wndMainSubClass.DType3Type.SUB1)
@@ -3299,7 +3300,7 @@ namespace hm6
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
                                     String tmpstr = bufferRow.newCountResult[i].ToString() + "/" + bufferRow.newCount[i].ToString();
-                                    dataStr[n, i] = "(" + tmpstr + ")";
+                                    dataStr[n, i + c] = "(" + tmpstr + ")";
                                 }
                             }
                             else if (bufferRow.type == cs3_wndMainSubClass.DType3Type.MAIN2)
@@ -3307,7 +3308,7 @@ namespace hm6
                                 dataStr[n, 1] = "(再)";
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
-                                    dataStr[n, i] = bufferRow.repRepeat(i).ToString("0.00") + "%";
+                                    dataStr[n, i + c] = bufferRow.repRepeat(i).ToString("0.00") + "%";
                                 }
                             }
                             else if (bufferRow.type == cs3_wndMainSubClass.DType3Type.SUB2)
@@ -3315,7 +3316,7 @@ namespace hm6
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
                                     String tmpstr = bufferRow.repCountResult[i].ToString() + "/" + bufferRow.repCount[i].ToString();
-                                    dataStr[n, i] = "(" + tmpstr + ")";
+                                    dataStr[n, i + c] = "(" + tmpstr + ")";
                                 }
                             }
                             else if (bufferRow.type == cs3_wndMainSubClass.DType3Type.MAIN3)
@@ -3323,7 +3324,7 @@ namespace hm6
                                 dataStr[n, 1] = "(固)";
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
-                                    dataStr[n, i] = bufferRow.regularRepeat(i).ToString("0.00") + "%";
+                                    dataStr[n, i + c] = bufferRow.regularRepeat(i).ToString("0.00") + "%";
                                 }
                             }
                             else if (bufferRow.type == cs3_wndMainSubClass.DType3Type.SUB3)
@@ -3331,7 +3332,7 @@ namespace hm6
                                 for (int i = sys.GetStartMonth(); i < sys.Period() + 1; i++)
                                 {
                                     String tmpstr = bufferRow.regularCountResult[i].ToString() + "/" + bufferRow.regularCount[i].ToString();
-                                    dataStr[n, i] = "(" + tmpstr + ")";
+                                    dataStr[n, i + c] = "(" + tmpstr + ")";
                                 }
                             }
                         }

@@ -108,9 +108,15 @@ namespace hm6.Tests
                     Assert.Equal("現金", ws.Cell(2, 1).GetString());
                     Assert.Equal(5100m, ws.Cell(2, 2).GetValue<decimal>());
                 }
+                // 1ヶ月目から（STARTMONTH 2）の集計でも、月は区の次の列から
+                view.Close();
+                v6._putini(PREFERENCE, "STARTMONTH", "2");
+                view = OpenReport("2024/05/01", "2024/05/31");
+                Assert.Contains(Csv(view, dir, 3), r => r.StartsWith("\"山田\",\"(新)\",\"0.00%\",\"100.00%\""));
             }
             finally
             {
+                v6._putini(PREFERENCE, "STARTMONTH", "1");
                 view.Close();
                 _020_mdb.Instance().Close();
             }
