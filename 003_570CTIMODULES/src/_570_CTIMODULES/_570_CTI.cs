@@ -279,11 +279,16 @@ namespace _570_CTIMODULES
                     //現行のプロセスファイルを削除して、
                     killFile(startupProcess);
                     //ダウンロードしたファイルをコピーして、
-                    fileCopy(newProcess, startupProcess);
-                    //ダウンロードファイルを削除して、
-                    killFile(newProcess);
+                    if (fileCopy(newProcess, startupProcess))
+                    {
+                        //ダウンロードファイルを削除して、
+                        killFile(newProcess);
+                    }
                     //最新のプロセスを起動する。
-                    System.Diagnostics.Process.Start(startupProcess);
+                    if (lenDir(startupProcess))
+                    {
+                        System.Diagnostics.Process.Start(startupProcess);
+                    }
                 }
             }
 
