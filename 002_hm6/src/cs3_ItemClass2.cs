@@ -60,7 +60,7 @@ namespace hm6
 
         public List<ItemClass2> Get(ProgressBar pb, List<cs3_ItemClass1.ItemClass1> ic1list)
         {
-            List<ItemClass2> la = new List<ItemClass2>();
+            List<ItemClass2> list = new List<ItemClass2>();
 
             if (pb != null)
             {
@@ -72,7 +72,7 @@ namespace hm6
 
             try
             {
-                using (DataTable ua = new DataTable())
+                using (DataTable dt = new DataTable())
                 {
                     using (OleDbCommand cm = db.Cn.CreateCommand())
                     {
@@ -80,9 +80,9 @@ namespace hm6
                         {
                             cm.CommandText = "SELECT * FROM [ItemClass2] ORDER BY [CODEINDEX]";
 
-                            da.Fill(ua);
+                            da.Fill(dt);
 
-                            foreach (DataRow dr in ua.Rows)
+                            foreach (DataRow dr in dt.Rows)
                             {
                                 if (pb != null)
                                 {
@@ -95,7 +95,7 @@ namespace hm6
 
                                 // A parent code that is not in ic1list gives whatever ic1.Find
                                 // returns for a missing code.
-                                la.Add(Set(v6.srTrim(dr["Code"]), v6.srTrim(dr["Name"]), ic1.Find(v6.srTrim(dr["ItemClass1Code"]), ic1list)));
+                                list.Add(Set(v6.srTrim(dr["Code"]), v6.srTrim(dr["Name"]), ic1.Find(v6.srTrim(dr["ItemClass1Code"]), ic1list)));
                             }
                         }
                     }
@@ -104,7 +104,7 @@ namespace hm6
             catch (Exception ex)
             {
             }
-            return la;
+            return list;
         }
 
         /// <summary>
@@ -113,13 +113,13 @@ namespace hm6
         /// </summary>
         public ItemClass2 Find(string code, List<ItemClass2> d)
         {
-            ItemClass2 a = Init();
-            ItemClass2 b = d.FirstOrDefault(x => x.code.Equals(code));
-            if (b != null)
+            ItemClass2 r = Init();
+            ItemClass2 ans = d.FirstOrDefault(x => x.code.Equals(code));
+            if (ans != null)
             {
-                a = b;
+                r = ans;
             }
-            return a;
+            return r;
         }
     }
 }
