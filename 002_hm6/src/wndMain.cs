@@ -69,10 +69,10 @@ namespace hm6
                     // Places the window at the bottom-right of the working area. For a 1920x1040
                     // area and a 200x120 window: Location = (1720, 920).
                     this.StartPosition = FormStartPosition.Manual;
-                    int x = Screen.GetWorkingArea(this).Height;
-                    int y = Screen.GetWorkingArea(this).Width - this.Width;
-                    int z = x - this.Height;
-                    this.Location = new Point(y, z);
+                    int areaHeight = Screen.GetWorkingArea(this).Height;
+                    int left = Screen.GetWorkingArea(this).Width - this.Width;
+                    int top = areaHeight - this.Height;
+                    this.Location = new Point(left, top);
                     this.TopMost = false;
                 }
                 catch (Exception) { }
