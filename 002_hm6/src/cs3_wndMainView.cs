@@ -1203,9 +1203,7 @@ namespace hm6
                                                                     }
                                                                     if (indexTmp == -1)
                                                                     {
-                                                                        cs3_wndMainSubClass.DType1 tmpdType1 = new cs3_wndMainSubClass.DType1();
-                                                                        tmpdType1 = sub.dtype1_init(tmpheader.staff.code, tmpstaffname, "", subItemClassList);
-                                                                        data1.Add(tmpdType1);
+                                                                        data1.Add(sub.dtype1_init(tmpheader.staff.code, tmpstaffname, "", subItemClassList));
                                                                     }
                                                                 }
 
