@@ -2560,7 +2560,7 @@ namespace hm6
                 pd.DefaultPageSettings.Margins.Top = topMargin; //上余白
                 pd.DefaultPageSettings.Margins.Left = leftMargin; //左余白
 
-                pd.PrinterSettings.Copies = (short)1; //このドキュメント印刷時に枚数指定指示ないのでここで指示してる
+                pd.PrinterSettings.Copies = 1; //このドキュメント印刷時に枚数指定指示ないのでここで指示してる
                 pd.PrnMax = 4; //最終用紙ページ番号
                 pd.PrnKensu = 4; //一部あたり用紙印刷枚数 
                 pd.PB1 = panelPB; //プログレスバー
