@@ -852,10 +852,10 @@ namespace hm6
                                                         // A Tax value that contains "(" keeps the slip
                                                         // inclusive (2). Any other value makes it exclusive
                                                         // (1).
-                                                        int taxMode = 2; //2=内税 1=外税
+                                                        int taxMode = (int)TAXMODE.KOMI; //2=内税 1=外税
                                                         if (v6.srTrim(r["Tax"]).Contains("(") == false) //先行の「税抜定あり」の場合も外税
                                                         {
-                                                            taxMode = 1;
+                                                            taxMode = (int)TAXMODE.SOTO;
                                                         }
                                                         // Built first with no lines and zero tech/other. It
                                                         // is rebuilt below once those totals are known.
