@@ -178,9 +178,7 @@ namespace _900VB6LIKEMODULES {
         }
 
         private void FormKeyDown(object sender, KeyEventArgs e) {
-            Keys KeyPress = e.KeyCode;
-
-            switch (KeyPress) {
+            switch (e.KeyCode) {
                 case Keys.Return:
                     break;
                 case Keys.Escape:
