@@ -111,13 +111,13 @@ namespace _570_CTIMODULES
         /// <summary>
         /// Raises OnTrance with the given command and string; with no subscribers it does nothing.
         /// </summary>
-        public void DataTrance(int tmpmode, string tmpfname)
+        public void DataTrance(int command, string str)
         {
             if (h != null)
             {
                 // h can be emptied by another thread after the null check, since it is read twice
                 // without a local copy.
-                h(new ClassFileInfoEventArg(tmpmode, tmpfname));
+                h(new ClassFileInfoEventArg(command, str));
             }
         }
 
