@@ -2127,7 +2127,6 @@ namespace hm6
         private void lv1_MouseDoubleClick(object sender, MouseEventArgs e)
         {
             focus();
-            LVSearch lv = (LVSearch)sender;
             // Opens a new aggregation window over the same dates for the selected row's name.
             // Blank and total rows pass their own names as well.
             if (lvSelection1.Count > 0)
@@ -2292,7 +2291,6 @@ namespace hm6
         private void lv3_MouseDoubleClick(object sender, MouseEventArgs e)
         {
             focus();
-            LVSearch lv = (LVSearch)sender;
             if (lvSelection3.Count > 0)
             {
                 int x = lvSelection3[0];

@@ -102,7 +102,6 @@ namespace hm6
         }
         void bkw_DoWork(object sender, DoWorkEventArgs e)
         {
-            BackgroundWorker worker = sender as BackgroundWorker;
             num = -1; //成功（num = 0）するまではダウンロード失敗
 
 
