@@ -257,7 +257,7 @@ Partial Public Class Wnd_Tks
 
     Private Sub Wnd_Tks_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         'Shift、Ctrl、Altキー以外の処理
-        Dim wRtn As Integer = CInt(0)
+        Dim wRtn As Integer = 0
 
         ' Key_Shift, Key_Alt and Key_Ctrl are read here before being updated at the end. They
         ' reflect the previous KeyDown, usually the modifier key itself. F9 reads e.KeyData

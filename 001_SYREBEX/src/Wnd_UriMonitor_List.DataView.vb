@@ -177,8 +177,8 @@ Partial Public Class Wnd_UriMonitor_List
                                     ' first line shares the slip's header row.
                                     GS = GS + 1
                                     Me.ListView1.Items.Add("", GS)      'Listviewアイテムの追加
-                                    Me.ListView1.Items(GS).SubItems.Add(CStr(""))                           'NO.
-                                    Me.ListView1.Items(GS).SubItems.Add(CStr(""))                           '伝票№
+                                    Me.ListView1.Items(GS).SubItems.Add("")                           'NO.
+                                    Me.ListView1.Items(GS).SubItems.Add("")                           '伝票№
                                     Me.ListView1.Items(GS).SubItems.Add("")                         '現金掛け区分
                                     Me.ListView1.Items(GS).SubItems.Add("")                       '売上区分
                                     Me.ListView1.Items(GS).SubItems.Add("")     '課
@@ -241,10 +241,10 @@ Partial Public Class Wnd_UriMonitor_List
                         Else
                             ' A slip with no lines still fills the item columns and the index, so
                             ' its row has the same column count as the others.
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '個数
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '個数
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
                             Me.ListView1.Items(GS).SubItems.Add(D(i).IndexCode & "00000000")     'index
                         End If
                         For k = 0 To ItemClassListSize - 2
@@ -515,8 +515,8 @@ Partial Public Class Wnd_UriMonitor_List
                                 If j > 0 Then
                                     GS = GS + 1
                                     Me.ListView1.Items.Add("", GS)      'Listviewアイテムの追加
-                                    Me.ListView1.Items(GS).SubItems.Add(CStr(""))                           'NO.
-                                    Me.ListView1.Items(GS).SubItems.Add(CStr(""))                           '伝票№
+                                    Me.ListView1.Items(GS).SubItems.Add("")                           'NO.
+                                    Me.ListView1.Items(GS).SubItems.Add("")                           '伝票№
                                     Me.ListView1.Items(GS).SubItems.Add("")                         '現金掛け区分
                                     Me.ListView1.Items(GS).SubItems.Add("")                       '売上区分
                                     Me.ListView1.Items(GS).SubItems.Add("")     '課
@@ -569,10 +569,10 @@ Partial Public Class Wnd_UriMonitor_List
                                 Next k
                             Next j
                         Else
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '個数
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '個数
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
                             Me.ListView1.Items(GS).SubItems.Add(D(i).IndexCode & "00000000")     'index
                         End If
                         For k = 0 To ItemClassListSize - 2
