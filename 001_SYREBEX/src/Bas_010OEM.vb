@@ -302,8 +302,7 @@ Module Bas_010OEM
     ''' </summary>
     Public Function ProductMode_GetSupportProgramName() As String
 
-        Dim SuppotName As String = "njcsupport.exe"
-        Return SuppotName
+        Return "njcsupport.exe"
 
     End Function
 

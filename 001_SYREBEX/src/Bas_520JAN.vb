@@ -218,7 +218,6 @@ Module Bas_520JAN
         Dim C As Integer
         Dim CodeWork As String
         Dim ChkDigit As Integer
-        Dim RetStr As String
 
         CodeWork = ""
         If Code.Length > 0 Then
@@ -254,8 +253,7 @@ Module Bas_520JAN
             CodeWork = C.ToString
         End If
 
-        RetStr = CodeWork
-        Return RetStr
+        Return CodeWork
     End Function
 
 End Module

@@ -757,10 +757,7 @@ Module Bas_900VB6ConvenienceModule
     End Function
 
     Public Function DesktopFolder() As String
-        Dim Ret As String
-
-        Ret = System.Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        Return Ret
+        Return System.Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
     End Function
 
     ''' <summary>

@@ -653,8 +653,6 @@ Public Class Wnd_SystemSendMailTemplateSearch
         Dim dr As OleDbDataReader
         Dim A As String
 
-        Dim FuncReturn As Object
-
 
         A = ""
         Try
@@ -674,8 +672,7 @@ Public Class Wnd_SystemSendMailTemplateSearch
             dr.Close()
         Catch ex As Exception
         End Try
-        FuncReturn = A
-        Return FuncReturn
+        Return A
     End Function
 
     '--------------------------------------------------------------------------------
