@@ -555,13 +555,13 @@ Module Bas_900VB6ConvenienceModule
             ' back one year. Today itself is never moved.
             If IsDate(Ret) Then
                 Select Case Futuremode
-                    Case 1
+                    Case FUTUREONLY
                         If Ret >= DateTime.Now.ToString("yyyy/MM/dd") Then
 
                         Else
                             Ret = DateTime.Parse(Ret).AddYears(1)
                         End If
-                    Case 2
+                    Case PASSONLY
                         If Ret > DateTime.Now.ToString("yyyy/MM/dd") Then Ret = DateTime.Parse(Ret).AddYears(-1)
                     Case Else
 
@@ -1616,11 +1616,11 @@ Module Bas_900VB6ConvenienceModule
             '11	Excel 2003	
             '12	Excel 2007	
             '14	Excel 2010	
-            If Ver = 11 Then
+            If Ver = XLSVERSION_2003 Then
                 Ret = XLSVERSION_2003
-            ElseIf Ver = 12 Then
+            ElseIf Ver = XLSVERSION_2007 Then
                 Ret = XLSVERSION_2007
-            ElseIf Ver = 14 Then
+            ElseIf Ver = XLSVERSION_2010 Then
                 Ret = XLSVERSION_2010
             End If
 

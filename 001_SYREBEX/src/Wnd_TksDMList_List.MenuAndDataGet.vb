@@ -186,7 +186,7 @@ Partial Public Class Wnd_TksDMList_List
             Case 8
                 ' Restores entries 0 to 100 from tmpTksDMListStr before the condition window
                 ' opens; tmpTksDMListStr must hold at least 101 entries.
-                For i = 0 To 100
+                For i = 0 To TKSDMLISTCNT
                     Cfg.TksDMListStr(i) = tmpTksDMListStr(i)
                 Next i
                 Dim fm As New Wnd_TksDMList
