@@ -78,7 +78,7 @@ Partial Public Class Wnd_UriMonitor_List
             ' that follow land on the wrong row.
             GS = 0                              'Listviewポインタ
             ' With no slips, control goes straight to "0件", and the list is shown again empty.
-            If DSize <= 0 Then GoTo DataView_Renamed_Err
+            If DSize <= 0 Then GoTo DataView_NoData
             ' ItemClassTotal, ItemClassNinzu and ItemClassRaiten are never cleared in this method;
             ' each mode adds onto whatever they hold on entry. The grand totals therefore include
             ' any earlier figures unless those arrays are zeroed before the call.
@@ -1023,10 +1023,10 @@ Partial Public Class Wnd_UriMonitor_List
                     ' Always seven weekday rows, whatever the data.
                     Label4.Text = "7件"
             End Select
-            GoTo DataView_Renamed_End
-DataView_Renamed_Err:
+            GoTo DataView_End
+DataView_NoData:
             Label4.Text = "0件"
-DataView_Renamed_End:
+DataView_End:
             Me.ListView1.EndUpdate() 'Listviewの更新開始
         Catch ex As Exception
 
