@@ -728,11 +728,9 @@ Public Class Wnd_Monitor2_RepeatStaff_List
         Return (Ret)
     End Function
     Function GetRaitenKaisu(ByVal TksCode As String, ByVal D2 As String) As Integer
-        Dim Ret As Integer
         ' "0000/00/00" sorts below any yyyy/MM/dd string. With the strict >, this counts every row
         ' of the customer up to D2.
-        Ret = GetRaitenKaisu2(TksCode, "0000/00/00", D2)
-        GetRaitenKaisu = Ret
+        Return GetRaitenKaisu2(TksCode, "0000/00/00", D2)
     End Function
     ''' <summary>
     ''' Counts Uri_Main rows for the customer with D1 &lt; Date &lt;= D2, compared as strings. Only
