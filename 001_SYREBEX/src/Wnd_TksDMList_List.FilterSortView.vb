@@ -471,7 +471,7 @@ Partial Public Class Wnd_TksDMList_List
                 With D(i)
                     ' Rows are added in order after Clear, so Items(i) is the row just added. The
                     ' second argument is the image index.
-                    ListView1.Items.Add("", CInt(i))
+                    ListView1.Items.Add("", i)
                     ListView1.Items(i).SubItems.Add(.Code)
                     ListView1.Items(i).SubItems.Add(.KarteNo)
                     ListView1.Items(i).SubItems.Add(.Name)

@@ -415,8 +415,8 @@ Public Class Wnd_UriMonitorWeekDay
                     ' GetMonth fills the start and end dates from today's date and the shop
                     ' closing day.
                     Call GetMonth(w_YYYYMMDD, Val(Cfg.ShopShimebi), BufStr1, BufStr2)
-                    TextBox(1).Text = CStr(BufStr1)     '開始日
-                    TextBox(2).Text = CStr(BufStr2)     '終了日
+                    TextBox(1).Text = BufStr1     '開始日
+                    TextBox(2).Text = BufStr2     '終了日
 
                     TextBox(3).Text = ""
                     TextBox(4).Text = ""
