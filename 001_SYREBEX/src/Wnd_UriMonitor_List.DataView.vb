@@ -78,7 +78,7 @@ Partial Public Class Wnd_UriMonitor_List
             ' that follow land on the wrong row.
             GS = 0                              'Listviewポインタ
             ' With no slips, control goes straight to "0件", and the list is shown again empty.
-            If DSize <= 0 Then GoTo DataView_Renamed_Err
+            If DSize <= 0 Then GoTo DataView_NoData
             ' ItemClassTotal, ItemClassNinzu and ItemClassRaiten are never cleared in this method;
             ' each mode adds onto whatever they hold on entry. The grand totals therefore include
             ' any earlier figures unless those arrays are zeroed before the call.
@@ -177,8 +177,8 @@ Partial Public Class Wnd_UriMonitor_List
                                     ' first line shares the slip's header row.
                                     GS = GS + 1
                                     Me.ListView1.Items.Add("", GS)      'Listviewアイテムの追加
-                                    Me.ListView1.Items(GS).SubItems.Add(CStr(""))                           'NO.
-                                    Me.ListView1.Items(GS).SubItems.Add(CStr(""))                           '伝票№
+                                    Me.ListView1.Items(GS).SubItems.Add("")                           'NO.
+                                    Me.ListView1.Items(GS).SubItems.Add("")                           '伝票№
                                     Me.ListView1.Items(GS).SubItems.Add("")                         '現金掛け区分
                                     Me.ListView1.Items(GS).SubItems.Add("")                       '売上区分
                                     Me.ListView1.Items(GS).SubItems.Add("")     '課
@@ -241,10 +241,10 @@ Partial Public Class Wnd_UriMonitor_List
                         Else
                             ' A slip with no lines still fills the item columns and the index, so
                             ' its row has the same column count as the others.
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '個数
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '個数
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
                             Me.ListView1.Items(GS).SubItems.Add(D(i).IndexCode & "00000000")     'index
                         End If
                         For k = 0 To ItemClassListSize - 2
@@ -515,8 +515,8 @@ Partial Public Class Wnd_UriMonitor_List
                                 If j > 0 Then
                                     GS = GS + 1
                                     Me.ListView1.Items.Add("", GS)      'Listviewアイテムの追加
-                                    Me.ListView1.Items(GS).SubItems.Add(CStr(""))                           'NO.
-                                    Me.ListView1.Items(GS).SubItems.Add(CStr(""))                           '伝票№
+                                    Me.ListView1.Items(GS).SubItems.Add("")                           'NO.
+                                    Me.ListView1.Items(GS).SubItems.Add("")                           '伝票№
                                     Me.ListView1.Items(GS).SubItems.Add("")                         '現金掛け区分
                                     Me.ListView1.Items(GS).SubItems.Add("")                       '売上区分
                                     Me.ListView1.Items(GS).SubItems.Add("")     '課
@@ -569,10 +569,10 @@ Partial Public Class Wnd_UriMonitor_List
                                 Next k
                             Next j
                         Else
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '個数
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
-                            Me.ListView1.Items(GS).SubItems.Add(CStr(""))           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '個数
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
+                            Me.ListView1.Items(GS).SubItems.Add("")           '外税額
                             Me.ListView1.Items(GS).SubItems.Add(D(i).IndexCode & "00000000")     'index
                         End If
                         For k = 0 To ItemClassListSize - 2
@@ -1023,10 +1023,10 @@ Partial Public Class Wnd_UriMonitor_List
                     ' Always seven weekday rows, whatever the data.
                     Label4.Text = "7件"
             End Select
-            GoTo DataView_Renamed_End
-DataView_Renamed_Err:
+            GoTo DataView_End
+DataView_NoData:
             Label4.Text = "0件"
-DataView_Renamed_End:
+DataView_End:
             Me.ListView1.EndUpdate() 'Listviewの更新開始
         Catch ex As Exception
 
