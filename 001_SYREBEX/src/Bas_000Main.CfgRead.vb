@@ -15,12 +15,6 @@ Partial Module Bas_000Main
         ' 100.
         Dim K As Short
 
-        ' The default preview position centres the preview on the primary screen. It uses the
-        ' preview size Cfg already holds when this runs, because PRINTER_PREVIEW WIDTH and HEIGHT
-        ' are only read further down. Example: a 1920x1080 screen and a held size of 960x756 give
-        ' top 540 - 378 = 162 and left 960 - 480 = 480.
-        wTop = (Screen.PrimaryScreen.Bounds.Height / 2) - (Cfg.PrnPreviewWndHeight / 2)
-        wLeft = (Screen.PrimaryScreen.Bounds.Width / 2) - (Cfg.PrnPreviewWndWidth / 2)
         wWidth = Screen.PrimaryScreen.Bounds.Width * 0.7
         ' The default preview height is 70% of the screen height, so 1080 gives 756. The default
         ' preview width is set where it is read, as half the screen width.
@@ -314,6 +308,11 @@ Partial Module Bas_000Main
         Cfg.PrnPreviewWndWidth = Val(GetIni("PRINTER_PREVIEW", "WIDTH", (Screen.PrimaryScreen.Bounds.Width * 0.5).ToString, F))
         'プレビューウインドサイズ：Ｈｅｉｇｈｔ
         Cfg.PrnPreviewWndHeight = Val(GetIni("PRINTER_PREVIEW", "HEIGHT", wHeight.ToString, F))
+        ' The default preview position centres the preview, at the size just read, on the primary
+        ' screen. Example: a 1920x1080 screen and a size of 960x756 give top 540 - 378 = 162 and
+        ' left 960 - 480 = 480.
+        wTop = (Screen.PrimaryScreen.Bounds.Height / 2) - (Cfg.PrnPreviewWndHeight / 2)
+        wLeft = (Screen.PrimaryScreen.Bounds.Width / 2) - (Cfg.PrnPreviewWndWidth / 2)
         'プレビューウインド位置：Ｔｏｐ
         Cfg.PrnPreviewWndTop = Val(GetIni("PRINTER_PREVIEW", "TOP", wTop.ToString, F))
         'プレビューウインド位置：Ｌｅｆｔ
