@@ -1,6 +1,10 @@
 Imports System.Drawing.Drawing2D
 
 Partial Module Bas_000Main
+    Private ReadOnly BtnImgBa As Image = My.Resources.Ba
+    Private ReadOnly BtnImgBb As Image = My.Resources.Bb
+    Private ReadOnly BtnImgBc As Image = My.Resources.Bc
+
     Public Sub WndButtonPOSPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim Brushtk As SolidBrush
         Dim MyButton As Button = CType(sender, Button)
@@ -26,6 +30,8 @@ Partial Module Bas_000Main
         PathU.CloseFigure()
 
         e.Graphics.DrawPath(Pn, PathU)
+        Pn.Dispose()
+        PathU.Dispose()
 
         Dim Sft As New StringFormat()
         ' The caption is left-aligned here, unlike WndButtonPOSPaint1, which centres it.
@@ -40,6 +46,7 @@ Partial Module Bas_000Main
 
         e.Graphics.DrawString(MyButton.Text, MyButton.Font, Brushtk, MyButton.ClientRectangle, Sft)
         Brushtk.Dispose()
+        Sft.Dispose()
     End Sub
 
     Public Sub WndButtonPOSPaint1(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
@@ -63,6 +70,8 @@ Partial Module Bas_000Main
         PathU.CloseFigure()
 
         e.Graphics.DrawPath(Pn, PathU)
+        Pn.Dispose()
+        PathU.Dispose()
 
         Dim Sft As New StringFormat()
         Sft.Alignment = StringAlignment.Center
@@ -74,6 +83,7 @@ Partial Module Bas_000Main
 
         e.Graphics.DrawString(MyButton.Text, MyButton.Font, Brushtk, MyButton.ClientRectangle, Sft)
         Brushtk.Dispose()
+        Sft.Dispose()
     End Sub
 
     Public Sub WndButtonInitialize(ByVal top As System.Windows.Forms.Control, ByVal Mode As Integer)
@@ -135,21 +145,21 @@ Partial Module Bas_000Main
     Private Sub WndButtonClick(ByVal sender As Object, ByVal e As EventArgs)
         Dim But As Windows.Forms.Button = CType(sender, Windows.Forms.Button)
 
-        But.BackgroundImage = My.Resources.Ba
+        But.BackgroundImage = BtnImgBa
         But.ForeColor = Color.DimGray
     End Sub
 
     Public Sub WndButtonMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim But As Windows.Forms.Button = CType(sender, Windows.Forms.Button)
 
-        But.BackgroundImage = My.Resources.Bc
+        But.BackgroundImage = BtnImgBc
         But.ForeColor = Color.Red
     End Sub
 
     Public Sub WndButtonMouseLeave(ByVal sender As Object, ByVal e As EventArgs)
         Dim But As Windows.Forms.Button = CType(sender, Windows.Forms.Button)
 
-        But.BackgroundImage = My.Resources.Ba
+        But.BackgroundImage = BtnImgBa
         But.ForeColor = Color.DimGray
     End Sub
 
@@ -162,7 +172,7 @@ Partial Module Bas_000Main
            e.Button = System.Windows.Forms.MouseButtons.Right Then
             But.ForeColor = Color.Red
         Else
-            But.BackgroundImage = My.Resources.Bb
+            But.BackgroundImage = BtnImgBb
             But.ForeColor = Color.Blue
         End If
     End Sub
@@ -170,7 +180,7 @@ Partial Module Bas_000Main
     Public Sub WndButtonMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim But As Windows.Forms.Button = CType(sender, Windows.Forms.Button)
 
-        But.BackgroundImage = My.Resources.Ba
+        But.BackgroundImage = BtnImgBa
         But.ForeColor = Color.DimGray
     End Sub
 
@@ -196,6 +206,7 @@ Partial Module Bas_000Main
 
         ' Pens.DimGray is a shared system pen and must not be disposed.
         e.Graphics.DrawPath(Pens.DimGray, PathU)
+        PathU.Dispose()
 
         Dim Sft As New StringFormat()
         Sft.Alignment = StringAlignment.Near
@@ -206,6 +217,7 @@ Partial Module Bas_000Main
 
         e.Graphics.DrawString(MyButton.Text, MyButton.Font, Brushtk, MyButton.ClientRectangle, Sft)
         Brushtk.Dispose()
+        Sft.Dispose()
     End Sub
 
 End Module
