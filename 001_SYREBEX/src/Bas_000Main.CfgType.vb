@@ -44,6 +44,7 @@ Partial Module Bas_000Main
         gp.CloseFigure()
         '枠線を書く
         e.Graphics.DrawPath(Pens.DimGray, gp)
+        gp.Dispose()
         Dim sf As New StringFormat()
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
@@ -52,9 +53,10 @@ Partial Module Bas_000Main
         sf.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
         Dim textBrush As New SolidBrush(button1.ForeColor)
         e.Graphics.DrawString(button1.Text, button1.Font, textBrush, button1.ClientRectangle, sf)
-        ' Only the brush made here is disposed. Pens.DimGray is a shared system pen and must not
-        ' be disposed.
+        ' Only the path, format and brush made here are disposed. Pens.DimGray is a shared system
+        ' pen and must not be disposed.
         textBrush.Dispose()
+        sf.Dispose()
     End Sub
     ''' <summary>
     ''' Writes three text files of licence keys, SYREBEX_LIGHT.TXT, SYREBEX_STD.TXT and SYREBEX_PRO.TXT, to the
