@@ -246,10 +246,10 @@ Module Bas_010OEM
 
         If LenDir(Application.StartupPath & "\SM5STORE.txt") = True Then
 
-            ' ReadToEnd keeps every line break in the file, so a trailing newline becomes part of
-            ' the store name. Encoding.Default is the system ANSI code page.
+            ' Trailing line breaks in the file are removed from the store name. Encoding.Default
+            ' is the system ANSI code page.
             Using objfile As System.IO.StreamReader = New IO.StreamReader(Application.StartupPath & "\SM5STORE.txt", System.Text.Encoding.Default)
-                Cfg.ClientStoreName = objfile.ReadToEnd
+                Cfg.ClientStoreName = objfile.ReadToEnd.TrimEnd(VB.ControlChars.Cr, VB.ControlChars.Lf)
                 objfile.Close()
             End Using
 
