@@ -135,7 +135,10 @@ Module Bas_530CashDrawer
                 Case "2"
                     .StopBits = System.IO.Ports.StopBits.Two
                 Case "なし"
-                    .StopBits = System.IO.Ports.StopBits.None
+                    Try
+                        .StopBits = System.IO.Ports.StopBits.None
+                    Catch ex As Exception
+                    End Try
             End Select
 
             ''フロー制御を設定
