@@ -88,7 +88,7 @@ Module Bas_600Mail
                     rs.Close()
 
                 Catch ex As Exception
-
+                    Throw
                 End Try
             Else
                 Str = Str.Replace("<%code%>", "(顧客ｺｰﾄﾞ番号)")
@@ -225,7 +225,7 @@ Module Bas_600Mail
                 tran.Rollback()
             End Try
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
         MDBWriteWaitEnd()
 
@@ -305,10 +305,10 @@ Module Bas_600Mail
         Try
 
             Dim vi As Text.Encoding = System.Text.Encoding.GetEncoding("iso-2022-jp")
-            Dim Message As New System.Net.Mail.MailMessage(SenderMailAddress, ToMailAddress, String.Format("=?{0}?B?{1}?=", vi.HeaderName, Convert.ToBase64String(vi.GetBytes(SubjectStr), Base64FormattingOptions.None)), BodyStr)
+            Using Message As New System.Net.Mail.MailMessage(SenderMailAddress, ToMailAddress, String.Format("=?{0}?B?{1}?=", vi.HeaderName, Convert.ToBase64String(vi.GetBytes(SubjectStr), Base64FormattingOptions.None)), BodyStr)
             If SenderMailName.Length > 0 Then Message.From = New System.Net.Mail.MailAddress(SenderMailAddress, SenderMailName)
 
-            Dim cl As New System.Net.Mail.SmtpClient
+            Using cl As New System.Net.Mail.SmtpClient
             cl.Host = SmtpHost
             If SmtpAcceptMode = 1 Then
                 cl.Credentials = New System.Net.NetworkCredential(SmtpAcceptUser, SmtpAcceptPass)
@@ -324,8 +324,10 @@ Module Bas_600Mail
 
 
             cl.Send(Message)
+            End Using
             Message.Dispose()
             bl = True
+            End Using
         Catch ex As Exception
         End Try
         Return bl
@@ -353,10 +355,10 @@ Module Bas_600Mail
         Dim IsServerConnect As Integer = 0
         Try
             'POP3サーバーに接続
-            Dim tcp As New System.Net.Sockets.TcpClient
+            Using tcp As New System.Net.Sockets.TcpClient
             tcp.Connect(POP3Host, POP3Port) 'POP3サーバーのホスト名とポート番号を指定
 
-            Dim stm As System.Net.Sockets.NetworkStream = tcp.GetStream()
+            Using stm As System.Net.Sockets.NetworkStream = tcp.GetStream()
 
             Dim Res As String
 
@@ -390,6 +392,8 @@ Module Bas_600Mail
                 Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
             End If
 
+            End Using
+            End Using
         Catch ex As Exception
             IsServerConnect = -1
         End Try
@@ -404,11 +408,11 @@ Module Bas_600Mail
         Dim IsServerConnect As Integer = 0
         Try
             'POP3サーバーに接続
-            Dim tcp As New System.Net.Sockets.TcpClient
+            Using tcp As New System.Net.Sockets.TcpClient
             tcp.Connect(POP3Host, POP3Port) 'POP3サーバーのホスト名とポート番号を指定
 
             'SslStream を取得 サーバー証明書を要求する
-            Dim stm As New System.Net.Security.SslStream(tcp.GetStream())
+            Using stm As New System.Net.Security.SslStream(tcp.GetStream())
 
             'SSL で通信開始
             stm.AuthenticateAsClient(POP3Host)
@@ -445,6 +449,8 @@ Module Bas_600Mail
                 Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
             End If
 
+            End Using
+            End Using
         Catch ex As Exception
             IsServerConnect = -1
         End Try
@@ -521,6 +527,7 @@ Module Bas_600Mail
         Try
             Do
                 len = stream.Read(data, 0, data.Length)
+                If len = 0 Then Exit Do
                 mem.Write(data, 0, len)
                 msg = enc.GetString(mem.ToArray())
                 If Not stream.DataAvailable Then
