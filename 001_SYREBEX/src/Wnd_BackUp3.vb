@@ -314,15 +314,17 @@ Public Class Wnd_BackUp3
                 Bas_900VB6ConvenienceModule.FileCopy(Cfg.DataPath & "SYREBEX.MDB", Cfg.DataPath & "SYREBEX.MDBBAK")
                 ' CompactDatabase will not write over an existing file, so the live database is
                 ' removed first. From here until compaction succeeds, SYREBEX.MDBBAK holds the only
-                ' copy of the current data, and a failed compaction leaves SYREBEX.MDB absent with the
-                ' result still -1.
+                ' copy of the current data, and a failed compaction copies it back to SYREBEX.MDB with
+                ' the result still -1.
                 Bas_900VB6ConvenienceModule.Kill(Cfg.DataPath & "SYREBEX.MDB")
                 '復元＝バックアップフォルダのファイルを現在のDBフォルダにコピー
                 Try
                     Jet.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0; Data Source =" & WkStr, "Provider=Microsoft.Jet.OLEDB.4.0; Data Source =" & Cfg.DataPath & "SYREBEX.MDB")
                     ExecuteRestore = 0
                 Catch ex As Exception
-
+                    '失敗時は退避したファイルを戻す
+                    Bas_900VB6ConvenienceModule.Kill(Cfg.DataPath & "SYREBEX.MDB")
+                    Bas_900VB6ConvenienceModule.FileCopy(Cfg.DataPath & "SYREBEX.MDBBAK", Cfg.DataPath & "SYREBEX.MDB")
                 End Try
             End If
         End If
