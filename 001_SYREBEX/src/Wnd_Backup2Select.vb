@@ -31,7 +31,7 @@ Public Class Wnd_Backup2Select
         ' FDATASIZE is the count used everywhere else. A row can be chosen only when Pt + St is
         ' below it.
         FDATASIZE = _p1
-        Return MyBase.ShowDialog()                                          ''既存フォームのShowDialogへデリゲート（委譲）
+        Return MyBase.ShowDialog(Owner)                                     ''既存フォームのShowDialogへデリゲート（委譲）
     End Function
 
     Private Sub Wnd_Backup2Select_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
@@ -53,7 +53,7 @@ Public Class Wnd_Backup2Select
             Case Keys.Down      '下
                 If St < 14 Then
                     St = St + 1
-                ElseIf Pt < VScrollBar1.Maximum Then
+                ElseIf VScrollBar1.Visible = True AndAlso Pt < VScrollBar1.Maximum Then
                     Pt = Pt + 1
                     ' When the value changes, ValueChanged copies it back into Pt and redraws, so
                     ' Data_View runs twice here.
