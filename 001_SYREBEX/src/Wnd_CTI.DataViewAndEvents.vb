@@ -374,6 +374,10 @@ Partial Public Class Wnd_CTI
         Catch ex As Exception
         End Try
 
+        For Each F As Drawing.Font In New Drawing.Font() {FontG1, FontG2, FontG3, FontG4, FontG21, FontG22, FontG23, FontG24}
+            If F IsNot FontG AndAlso F IsNot FontG2a Then F.Dispose()
+        Next
+
         Try
             VIEWDATALINEMAX = 1
             For I = 1 To DATALINEMAX
@@ -453,12 +457,11 @@ Partial Public Class Wnd_CTI
                 End If
             Case Keys.Down
                 If Key_Shift <> 1 Then
-                    ' The cursor is bounded by DATALINEMAX, not by the number of rows actually
-                    ' visible.
-                    If SSt < DATALINEMAX - 1 Then
+                    ' The cursor is bounded by the number of rows actually visible.
+                    If SSt < VIEWDATALINEMAX - 1 Then
                         SSt = SSt + 1
                         Call DataView()
-                    ElseIf VScroll1.Visible = True And VScroll1.Value < VScroll1.Maximum Then
+                    ElseIf VScroll1.Visible = True And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                         Pt = Pt + 1
                         VScroll1.Value = Pt
                     End If
@@ -474,9 +477,11 @@ Partial Public Class Wnd_CTI
                 If Pt < 0 Then Pt = 0
                 VScroll1.Value = Pt
             Case Keys.Next
-                Pt = Pt + DATALINEMAX
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible = True Then
+                    Pt = Pt + DATALINEMAX
+                    If Pt > VScroll1.Maximum - VScroll1.LargeChange + 1 Then Pt = VScroll1.Maximum - VScroll1.LargeChange + 1
+                    VScroll1.Value = Pt
+                End If
             Case Keys.F1
             Case Keys.F2
             Case Keys.F3
