@@ -264,6 +264,7 @@ Partial Public Class Wnd_CTI
                     DataViewSetting()
                     DataView()
                 End If
+                Wnd_CTI_Setting.Dispose()
             Case 99
                 ' Setting DialogResult before Close makes a caller using ShowDialog get Cancel.
                 DialogResult = Windows.Forms.DialogResult.Cancel
@@ -354,6 +355,7 @@ Partial Public Class Wnd_CTI
                         End Select
                     End With
                 End If
+                Wnd_CTI_TksSetSel.Dispose()
             End If
 
         End If
