@@ -326,6 +326,9 @@ Public Class Wnd_Calender
         ' Reset after the text is filled, because TextBox_Change is already attached and has just
         ' set EditFlag to -1.
         EditFlag = 0
+        ' Setting the calendar above raised DateChanged, which preset St; clear it so the first
+        ' GotFocus saves the loaded text.
+        St = 0
     End Sub
 
     '関数名　：FunctionMenu()
