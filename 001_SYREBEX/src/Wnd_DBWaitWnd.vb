@@ -115,6 +115,7 @@ Public Class Wnd_DBWaitWnd
                 Me.Close()
             End If
         Catch ex As System.Exception
+            If CMD.Visible Then Timer2.Enabled = True
             Exit Sub
         End Try
     End Sub
@@ -129,8 +130,8 @@ Public Class Wnd_DBWaitWnd
         Dim NowTime As DateTime
 
         Try
-            ' Timer2 stays off while the files are checked, and is turned back on only when locks
-            ' remain.
+            ' Timer2 stays off while the files are checked, and is turned back on when locks
+            ' remain or a check fails.
             Timer2.Enabled = False
             TimeStart = 1       '  1秒
             MaxWaitTime = 360   '1分(1秒に6人までをチェックするため)
@@ -187,6 +188,7 @@ Public Class Wnd_DBWaitWnd
             End If
 
         Catch ex As System.Exception
+            Timer2.Enabled = True
             Exit Sub
         End Try
     End Sub
@@ -197,7 +199,7 @@ Public Class Wnd_DBWaitWnd
         Try
             ' The bar is held still while the five rows are redrawn.
             VScroll1.Enabled = False
-            Pt = VScroll1.Value
+            Pt = e.NewValue
             DView()
             VScroll1.Enabled = True
 
