@@ -197,7 +197,9 @@ Partial Public Class Wnd_Item
                 dr.Close()
             End If
         Catch ex As System.Exception
-            System.Diagnostics.Debugger.Break()
+            If System.Diagnostics.Debugger.IsAttached Then
+                System.Diagnostics.Debugger.Break()
+            End If
         End Try
 
         ' After any record move, focus returns to the first input field.
@@ -256,6 +258,9 @@ Partial Public Class Wnd_Item
                 ' This handles a match on the lowest row, where the loop ends before the deferred
                 ' load can run. In that case str2 still holds the next higher Index.
                 If FFLAG = 0 Then
+                    If FindFlag <> 0 Then
+                        str2 = str
+                    End If
                     If str2.Length = 0 Then
                         Data_Init()
                     Else
