@@ -11,6 +11,7 @@ Public Class Wnd_ItemClass1Search
 
     Private DBEnabled As Integer
     Private St As Integer
+    Private GotFocusSt As Integer
     Private SSt As Integer
     Private Pt As Integer
 
@@ -136,7 +137,7 @@ Public Class Wnd_ItemClass1Search
         If ItemClass1DataSize > DATALINEMAX Then
             VScroll1.Minimum = 0
             ' Maximum is the last row index. Dragging the bar stops at Maximum-LargeChange+1, so
-            ' the last page stays full. Keys and the wheel set Value up to Maximum, which leaves
+            ' the last page stays full. PageDown and the wheel set Value up to Maximum, which leaves
             ' trailing rows blank. Example: with 40 rows, dragging reaches 25 and PageDown reaches
             ' 39.
             VScroll1.Maximum = ItemClass1DataSize - 1
@@ -303,7 +304,7 @@ Public Class Wnd_ItemClass1Search
                 ElseIf SSt < DATALINEMAX - 1 Then
                     SSt = SSt + 1
                     DataView()
-                ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum Then
+                ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                     Pt = Pt + 1
                     VScroll1.Value = Pt
                     TextBox(St).Focus()
@@ -335,10 +336,12 @@ Public Class Wnd_ItemClass1Search
                 TextBox(St).Focus()
             Case Windows.Forms.Keys.PageDown
 17:
-                Pt = Pt + DATALINEMAX
-                ' Clamps to Maximum, the last row index, not the start of the last full page.
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible Then
+                    Pt = Pt + DATALINEMAX
+                    ' Clamps to Maximum, the last row index, not the start of the last full page.
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt
+                End If
                 TextBox(St).Focus()
             Case Windows.Forms.Keys.F1
 18:
@@ -611,6 +614,7 @@ Public Class Wnd_ItemClass1Search
                 DataView()
                 TextBox(St).Focus()
         End Select
+        wnd.Dispose()
     End Sub
 
     ''' <summary>
@@ -672,16 +676,17 @@ Public Class Wnd_ItemClass1Search
         Try
             TextBox(index).TabIndex = 0
             TextBox(index).TabStop = True
-            ' Saves text and colour only when focus comes from another box, as St still names the
-            ' previous one. Refocusing the same box, as the key handlers do, keeps the text Esc
-            ' reverts to.
-            If St <> index Then
+            ' Saves text and colour only when focus comes from another box, as GotFocusSt still
+            ' names the previous one. Refocusing the same box, as the key handlers do, keeps the
+            ' text Esc reverts to.
+            If GotFocusSt <> index Then
                 TxtBeforeStr = TextBox(index).Text
                 wkBackColor = TextBox(index).BackColor
             End If
             TextBox(index).BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(240, 208, 240))
             TextBox(index).SelectAll()
             St = index
+            GotFocusSt = index
         Catch ex As Exception
         End Try
 
