@@ -21,6 +21,7 @@ Public Class Wnd_ItemClass2Search
     ''' DATALINEMAX-1), and St is the number of the text box with focus (TxtStart to TxtEnd).
     ''' </summary>
     Dim St, SSt, Pt As Integer '開始点
+    Dim GotFocusSt As Integer
 
     Dim EditFlag As Integer
     Dim CEditFlag As Integer
@@ -342,7 +343,7 @@ Public Class Wnd_ItemClass2Search
                             SSt = SSt + 1
                             Call DataView()
                         Else
-                            If VScroll1.Visible And VScroll1.Value < VScroll1.Maximum Then
+                            If VScroll1.Visible And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                                 Pt = Pt + 1
                                 VScroll1.Value = Pt
                                 TextBox(St).Focus()
@@ -384,9 +385,11 @@ Public Class Wnd_ItemClass2Search
                 TextBox(St).Focus()
 
             Case Keys.PageDown
-                Pt = Pt + DATALINEMAX
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible Then
+                    Pt = Pt + DATALINEMAX
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt
+                End If
                 TextBox(St).Focus()
 
             Case Keys.F1
@@ -499,6 +502,7 @@ Public Class Wnd_ItemClass2Search
             End Select
         Catch ex As Exception
         End Try
+        ItemClass1Search.Dispose()
         ' The chord's KeyUp went to the child dialog, so the modifiers are cleared here to avoid a
         ' stuck Shift or Alt.
         Key_Shift = 0
@@ -684,6 +688,7 @@ Public Class Wnd_ItemClass2Search
                 Call DataView()
                 TextBox(St).Focus()
         End Select
+        CodeWindow.Dispose()
 
     End Sub
 
@@ -760,13 +765,14 @@ Public Class Wnd_ItemClass2Search
             End Select
             ' The restore point and original colour are saved only when focus comes from another
             ' box, so refocusing the same box keeps the Escape value.
-            If St <> Index Then
+            If GotFocusSt <> Index Then
                 TxtBeforeStr = TextBox(Index).Text
                 wkBackColor = TextBox(Index).BackColor
             End If
             TextBox(Index).BackColor = ColorTranslator.FromWin32(RGB(&HF0, &HD0, &HF0))
             TextBox(Index).SelectAll()
             St = Index
+            GotFocusSt = Index
             ' Only edits made after this focus count for the ItemClass1_Search step on Enter or
             ' Tab.
             CEditFlag = 0
