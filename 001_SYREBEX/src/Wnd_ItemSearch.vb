@@ -14,6 +14,7 @@ Public Class Wnd_ItemSearch
     Dim DBEnabled As Integer
     '   データ処理
     Dim St As Integer
+    Dim GotFocusSt As Integer
     ''' <summary>
     ''' SSt is the highlighted row within the window, 0 to DATALINEMAX-1. Pt is the ItemData index
     ''' shown in the first row.
@@ -155,7 +156,7 @@ Public Class Wnd_ItemSearch
             VScroll1.Minimum = 0
             ' With LargeChange = DATALINEMAX, dragging the bar stops at Maximum - 14, so the last
             ' page is full. For example, 40 matches give Maximum 39 and a last drag position of 25
-            ' (rows 25 to 39). Keys and wheel set Value directly and can go up to Maximum.
+            ' (rows 25 to 39). PageDown and the wheel set Value directly and can go up to Maximum.
             VScroll1.Maximum = ItemDataSize - 1
             VScroll1.SmallChange = 1
             VScroll1.LargeChange = DATALINEMAX
@@ -386,7 +387,7 @@ Public Class Wnd_ItemSearch
                         SSt = SSt + 1
                         DataView()
                     Else
-                        If VScroll1.Visible = True And VScroll1.Value < VScroll1.Maximum Then
+                        If VScroll1.Visible = True And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                             Pt = Pt + 1
                             VScroll1.Value = Pt
                             TextBox(St).Focus()
@@ -427,9 +428,11 @@ Public Class Wnd_ItemSearch
                 VScroll1.Value = Pt
                 TextBox(St).Focus()
             Case Keys.PageDown
-                Pt = Pt + DATALINEMAX
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible = True Then
+                    Pt = Pt + DATALINEMAX
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt
+                End If
                 TextBox(St).Focus()
             Case Keys.F1
                 FunctionMenu(97)
@@ -567,6 +570,7 @@ Public Class Wnd_ItemSearch
         Catch ex As Exception
 
         End Try
+        FrmC1.Dispose() : FrmC2.Dispose()
         ' The flags are cleared because the modal dialog may have received the key release.
         Key_Shift = 0 : Key_Alt = 0 : Key_Ctrl = 0
     End Sub
@@ -766,6 +770,7 @@ Public Class Wnd_ItemSearch
                 DataView()
                 TextBox(St).Focus()
         End Select
+        WndItem.Dispose()
     End Sub
     Private Function ToIndex(ByVal Code As String)
         Dim dbCommand As System.Data.OleDb.OleDbCommand
@@ -852,11 +857,12 @@ Public Class Wnd_ItemSearch
             End Select
             ' These values are saved only when focus arrives from another box. Refocusing the same
             ' box after a dialog keeps the original Escape text and colour.
-            If St <> Index Then TxtBeforeStr = TextBox(Index).Text
-            If St <> Index Then wkBackColor = TextBox(Index).BackColor
+            If GotFocusSt <> Index Then TxtBeforeStr = TextBox(Index).Text
+            If GotFocusSt <> Index Then wkBackColor = TextBox(Index).BackColor
             TextBox(Index).BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(&HF0, &HD0, &HF0))
             TextBox(Index).SelectAll()
             St = Index
+            GotFocusSt = Index
             ' A box starts each focus with no edit, so Enter or Tab without typing skips the
             ' category lookup.
             CEditFlag = 0
@@ -997,8 +1003,6 @@ Public Class Wnd_ItemSearch
         FunctionMenu(3)
     End Sub
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
-        ' St is set before Focus, so TextBox_GotFocus treats this as the same box and does not
-        ' save TxtBeforeStr or the back colour again.
         St = 3
         TextBox(St).Focus()
         RefarenceInput(St)
