@@ -282,7 +282,7 @@ Public Class Wnd_ItemUnitSearch
                     '表示範囲
                     SSt = SSt + 1
                     DataView()
-                ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum Then
+                ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                     '非表示分
                     Pt = Pt + 1
                     VScroll1.Value = Pt
@@ -315,11 +315,13 @@ Public Class Wnd_ItemUnitSearch
                 VScroll1.Value = Pt
                 TextBox(St).Focus()
             Case System.Windows.Forms.Keys.PageDown     'PageDown------------------------------------------ -
-                Pt = Pt + DATALINEMAX
-                If Pt > VScroll1.Maximum Then
-                    Pt = VScroll1.Maximum
+                If VScroll1.Visible Then
+                    Pt = Pt + DATALINEMAX
+                    If Pt > VScroll1.Maximum Then
+                        Pt = VScroll1.Maximum
+                    End If
+                    VScroll1.Value = Pt
                 End If
-                VScroll1.Value = Pt
                 TextBox(St).Focus()
             Case System.Windows.Forms.Keys.F1           'F1-------------------------------------------------クリア
                 FunctionMenu(97)
@@ -578,6 +580,7 @@ Public Class Wnd_ItemUnitSearch
                         DBOpen()
                         DataView()
                     End If
+                    objFrm.Dispose()
                 End If
                 Exit Sub
             Case 97     '- - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - --クリア
