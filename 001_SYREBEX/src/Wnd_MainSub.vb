@@ -133,8 +133,8 @@ KeyDownNext:
     '########################################################################################################################
     Private Sub Wnd_MainSub_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' If any step here throws, the exception is swallowed and the window still opens. The
-        ' cursor reset, KeyPreview and Cfg.YesNo lines after the failing step are then skipped.
+        ' If any step here throws, the exception is swallowed and the window still opens, with the
+        ' cursor, KeyPreview and Cfg.YesNo set in the Catch as they are at the end of the Try.
         Try
             Me.Cursor = Cursors.WaitCursor
 
@@ -156,7 +156,9 @@ KeyDownNext:
             Cfg.YesNo = True
 
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            KeyPreview = True
+            Cfg.YesNo = True
         End Try
     End Sub
 
@@ -212,6 +214,8 @@ KeyDownNext:
                 DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
         End Select
+        DataMentForm.Dispose()
+        SysForm.Dispose()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
