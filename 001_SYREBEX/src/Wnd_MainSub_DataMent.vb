@@ -166,6 +166,7 @@ Public Class Wnd_MainSub_DataMent
                     End If
                     fbd.Dispose()
                 Catch ex As Exception
+                    Call SX_Msgbox(ex.Message, vbExclamation, APPNAME)
                 End Try
             Case 6
                 If Cfg.ClientEditon = 0 Then
