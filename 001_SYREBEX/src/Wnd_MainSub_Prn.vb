@@ -158,15 +158,15 @@ Public Class Wnd_MainSub_Prn
 
             Me.Cursor = System.Windows.Forms.Cursors.Default
 
-            ' KeyPreview is set last, so the function keys only work once every earlier step has
-            ' run without an exception.
             Me.KeyPreview = True
 
             Cfg.YesNo = -1
 
         Catch ex As Exception
 
-            ' An exception leaves the wait cursor in place and KeyPreview unset.
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+            Me.KeyPreview = True
+            Cfg.YesNo = -1
             Exit Sub
 
         Finally
@@ -192,21 +192,25 @@ Public Class Wnd_MainSub_Prn
             Case 1  '一般帳票
                 frmPub = New Wnd_OutputPrnSetting_Pub
                 Call frmPub.ShowDialog()
+                Call frmPub.Dispose()
             Case 2  'タックシール
                 ' Labels and postcards need level 1 or higher, so the keys match the hidden
                 ' buttons at level 0.
                 If KariMode > 0 Then
                     frmSeal = New Wnd_OutputPrnSetting_Seal
                     Call frmSeal.ShowDialog()
+                    Call frmSeal.Dispose()
                 End If
             Case 3  'ハガキ宛名
                 If KariMode > 0 Then
                     frmHagaki = New Wnd_OutputPrnSetting_Hagaki
                     Call frmHagaki.ShowDialog()
+                    Call frmHagaki.Dispose()
                 End If
             Case 4  'カルテ頭書き
                 frmKarte = New Wnd_OutputPrnSetting_Karte
                 Call frmKarte.ShowDialog()
+                Call frmKarte.Dispose()
             Case 5  'バーコード
                 ' Barcode, receipt printer and cash drawer need level 3.
                 If KariMode > 2 Then
@@ -214,19 +218,23 @@ Public Class Wnd_MainSub_Prn
                     ' The barcode dialog is placed from this window's top and left, passed in that
                     ' order.
                     Call frmBar.ShowDialog(Me, Me.Top, Me.Left)
+                    Call frmBar.Dispose()
                 End If
             Case 6  '予約
                 frmRev = New Wnd_OutputPrnSetting_Rev
                 Call frmRev.ShowDialog()
+                Call frmRev.Dispose()
             Case 7  'レシートプリンタ
                 If KariMode > 2 Then
                     frmRes1 = New Wnd_OutputPrnSetting_Res1
                     Call frmRes1.ShowDialog()
+                    Call frmRes1.Dispose()
                 End If
             Case 8  'キャッシュドロア
                 If KariMode > 2 Then
                     frmCash = New Wnd_OutputPrnSetting_Cash
                     Call frmCash.ShowDialog()
+                    Call frmCash.Dispose()
                 End If
             Case 9
                 ' CTI_ChkProcess is checked again because it may have changed since Load.
