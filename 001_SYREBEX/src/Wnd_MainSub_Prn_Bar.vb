@@ -97,7 +97,9 @@ Public Class Wnd_MainSub_Prn_Bar
             Cfg.YesNo = -1
 
         Catch ex As Exception
-
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+            Me.KeyPreview = True
+            Cfg.YesNo = -1
         End Try
 
     End Sub
@@ -115,15 +117,19 @@ Public Class Wnd_MainSub_Prn_Bar
             Case 1  ' F1:顧客バーコードの印刷
                 frmSub1 = New Wnd_OutputPrnSetting_Bar1
                 frmSub1.ShowDialog(Me, "")
+                frmSub1.Dispose()
             Case 2  ' F2:技術バーコードの印刷
                 frmSub2 = New Wnd_OutputPrnSetting_Bar2
                 frmSub2.ShowDialog(Me, "")
+                frmSub2.Dispose()
             Case 3  ' F3:スタッフバーコードの印刷
                 frmSub3 = New Wnd_OutputPrnSetting_Bar3
                 frmSub3.ShowDialog(Me, "")
+                frmSub3.Dispose()
             Case 4  ' F4:バーコードスキャナの設定とテスト
                 frmSub4 = New Wnd_OutputPrnSetting_Bar4
                 frmSub4.ShowDialog()
+                frmSub4.Dispose()
 
             Case 99 '終了
                 Call Me.Close()
