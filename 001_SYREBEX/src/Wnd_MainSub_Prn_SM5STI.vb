@@ -143,13 +143,15 @@ Public Class Wnd_MainSub_Prn_SM5STI
             '-----------------------------------------------------------------------
             Button99.Visible = True
             Me.Cursor = Cursors.Default
-            ' This is set last in the Try. An exception above leaves the wait cursor and no key
-            ' preview, and the empty Catch hides it.
+            ' This is set last in the Try. An exception above is hidden, and the Catch sets the
+            ' cursor, key preview and Cfg.YesNo the same way.
             Me.KeyPreview = True
             Cfg.YesNo = -1
             '-----------------------------------------------------------------------
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            Me.KeyPreview = True
+            Cfg.YesNo = -1
         End Try
     End Sub
 
@@ -173,6 +175,7 @@ Public Class Wnd_MainSub_Prn_SM5STI
             Case 1
                 wndSYREBEX_CONFIG_Print_Setting_PubForm1 = New Wnd_OutputPrnSetting_Pub()
                 wndSYREBEX_CONFIG_Print_Setting_PubForm1.ShowDialog()
+                wndSYREBEX_CONFIG_Print_Setting_PubForm1.Dispose()
             Case 2
                 ' Function keys reach here even when the button is hidden, so the edition check is
                 ' repeated. The thresholds (>0 here, >2 for 5, 7 and 8) must stay in step with the
@@ -180,34 +183,41 @@ Public Class Wnd_MainSub_Prn_SM5STI
                 If KariMode > 0 Then
                     wndSYREBEX_CONFIG_Print_Setting_SealForm1 = New Wnd_OutputPrnSetting_Seal()
                     wndSYREBEX_CONFIG_Print_Setting_SealForm1.ShowDialog()
+                    wndSYREBEX_CONFIG_Print_Setting_SealForm1.Dispose()
                 End If
             Case 3
                 If KariMode > 0 Then
                     wndSYREBEX_CONFIG_Print_Setting_HagakiForm1 = New Wnd_OutputPrnSetting_Hagaki()
                     wndSYREBEX_CONFIG_Print_Setting_HagakiForm1.ShowDialog()
+                    wndSYREBEX_CONFIG_Print_Setting_HagakiForm1.Dispose()
                 End If
             Case 4
                 wndSYREBEX_CONFIG_Print_Setting_KarteForm1 = New Wnd_OutputPrnSetting_Karte()
                 wndSYREBEX_CONFIG_Print_Setting_KarteForm1.ShowDialog()
+                wndSYREBEX_CONFIG_Print_Setting_KarteForm1.Dispose()
             Case 5
                 If KariMode > 2 Then
                     wndSYREBEX_CONFIG_Print_Setting_BarcodeForm1 = New Wnd_MainSub_Prn_Bar()
                     ' Passes this menu's Top and Left so the barcode dialog can place itself
                     ' relative to it.
                     wndSYREBEX_CONFIG_Print_Setting_BarcodeForm1.ShowDialog(Me, Me.Top, Me.Left)
+                    wndSYREBEX_CONFIG_Print_Setting_BarcodeForm1.Dispose()
                 End If
             Case 6
                 wndSYREBEX_CONFIG_Print_Setting_RevForm1 = New Wnd_OutputPrnSetting_Rev()
                 wndSYREBEX_CONFIG_Print_Setting_RevForm1.ShowDialog()
+                wndSYREBEX_CONFIG_Print_Setting_RevForm1.Dispose()
             Case 7
                 If KariMode > 2 Then
                     wndSYREBEX_CONFIG_Print_Setting_ResForm1 = New Wnd_OutputPrnSetting_Res1()
                     wndSYREBEX_CONFIG_Print_Setting_ResForm1.ShowDialog()
+                    wndSYREBEX_CONFIG_Print_Setting_ResForm1.Dispose()
                 End If
             Case 8
                 If KariMode > 2 Then
                     wndSYREBEX_CONFIG_Print_Setting_CashForm1 = New Wnd_OutputPrnSetting_Cash()
                     wndSYREBEX_CONFIG_Print_Setting_CashForm1.ShowDialog()
+                    wndSYREBEX_CONFIG_Print_Setting_CashForm1.Dispose()
                 End If
             Case 9
                 ' The check runs again because the process state may have changed since Load set
@@ -221,6 +231,7 @@ Public Class Wnd_MainSub_Prn_SM5STI
             Case 10
                 _SYREBEX_CONFIG_Print_Setting_CTICidForm = New Wnd_SystemNJCCTISetting()
                 _SYREBEX_CONFIG_Print_Setting_CTICidForm.ShowDialog()
+                _SYREBEX_CONFIG_Print_Setting_CTICidForm.Dispose()
             Case 99 : Me.Close()
         End Select
     End Sub
