@@ -133,6 +133,7 @@ Public Class Wnd_Main_PrnTest
                     ' The scanned digits also reach the focused text box, so its text is put back
                     ' to what it held when it got focus.
                     Label10.Text = BarScanBuffer
+                    e.Handled = True
                     '入力された項目を前(内容)に戻す
                     TextBox(St).Text = TxtBeforeStr
 
@@ -485,6 +486,7 @@ Public Class Wnd_Main_PrnTest
             Dim Form As New Wnd_OutputPrnSetting_Cash
 
             Form.ShowDialog()
+            Form.Dispose()
         End If
     End Sub
 
@@ -536,6 +538,7 @@ Public Class Wnd_Main_PrnTest
             Dim Form As New Wnd_OutputPrnSetting_Res1
 
             Form.ShowDialog()
+            Form.Dispose()
         End If
     End Sub
 
@@ -544,6 +547,7 @@ Public Class Wnd_Main_PrnTest
             Dim Form As New Wnd_OutputPrnSetting_Bar4
 
             Form.ShowDialog()
+            Form.Dispose()
         End If
     End Sub
 
@@ -564,14 +568,17 @@ Public Class Wnd_Main_PrnTest
                 Dim g As System.Drawing.Graphics = Me.CreateGraphics
 
                 Call RSP_TestPrn(PrintDocument1, SerialPort1, g, 0)
+                g.Dispose()
             Case 3
                 Dim g As System.Drawing.Graphics = Me.CreateGraphics
 
                 Call RSP_TestPrn(PrintDocument1, SerialPort1, g, 0)
+                g.Dispose()
             Case 4
                 Dim g As System.Drawing.Graphics = Me.CreateGraphics
 
                 Call RSP_TestPrn(PrintDocument1, SerialPort1, g, 0)
+                g.Dispose()
         End Select
     End Sub
 
