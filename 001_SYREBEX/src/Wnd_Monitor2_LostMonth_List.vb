@@ -230,10 +230,9 @@ ERR_:
 
             ListView1.Columns.Add("月度", Cfg.Monitor2LostMonthCLMSize(1), HorizontalAlignment.Right)
             ListView1.Columns.Add("売上金額", Cfg.Monitor2LostMonthCLMSize(2), HorizontalAlignment.Right)
-            ' Both lost-customer columns, like the sales column, open at the width saved in slot
-            ' 2.
-            ListView1.Columns.Add("失客人数", Cfg.Monitor2LostMonthCLMSize(2), HorizontalAlignment.Right)
-            ListView1.Columns.Add("失客金額", Cfg.Monitor2LostMonthCLMSize(2), HorizontalAlignment.Right)
+            ' Each lost-customer column opens at the width saved in its own slot.
+            ListView1.Columns.Add("失客人数", Cfg.Monitor2LostMonthCLMSize(3), HorizontalAlignment.Right)
+            ListView1.Columns.Add("失客金額", Cfg.Monitor2LostMonthCLMSize(4), HorizontalAlignment.Right)
 
             Button1.Text = ""       '印刷へ
             Button1.Visible = False '印刷へ
@@ -622,6 +621,7 @@ ERR_:
 #If DEBUG Then
             Stop
 #End If
+            If rsT IsNot Nothing Then rsT.Close()
             Call SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
         End Try
         ' This runs even after an error or a stop, so the list shows whatever totals were
@@ -801,6 +801,15 @@ ERR_:
                 Call SX_Msgbox("デスクトップに[" & GetShortFileName(FILENAME) & "]を作成しました" & vbCr & "(中止しました)", 4, APPNAME)
             End If
         Catch ex As Exception
+            If xlAppl IsNot Nothing Then
+                Try
+                    xlAppl.DisplayAlerts = False
+                    xlAppl.Quit()
+                    Call MRComObject(xlAppl)
+                    System.GC.Collect()
+                Catch
+                End Try
+            End If
             Call SX_Msgbox(ex.Message, 4, APPNAME)
         End Try
     End Sub
