@@ -753,6 +753,7 @@ ERR_TRAP:
             SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
 
         End If
+        If Reader IsNot Nothing Then Reader.Close()
         Call DataView()
         Panel1.Visible = False
         Me.Refresh()
@@ -801,11 +802,10 @@ ERR_TRAP:
     ''' Exports and printing read the same indexes, so add or move columns in all of them together.
     ''' </summary>
     Private Sub DataView()
-        ' The Int16 counters limit the rows this loop can index to 32767.
-        Dim ii As Int16
-        Dim iI_Max As Int16
+        Dim ii As Integer
+        Dim iI_Max As Integer
         Dim cnt As Integer
-        Dim iRow As Int16
+        Dim iRow As Integer
         Dim SA As Double
         cnt = 0
         SA = 0
@@ -915,6 +915,7 @@ ERR_TRAP:
         DataBase = ""
         ' The path is on the desktop and is named after the window title.
         DataBase = GetWriteFileName(DesktopFolder, Me.Text, "xls") 'パスをたす
+        Dim ExcelApp As Object = Nothing
 
         Try
             Label5.Text = "出力中・・・"
@@ -932,6 +933,7 @@ ERR_TRAP:
 
             Dim iEXCEL As Object
             iEXCEL = CreateObject("Excel.Application")
+            ExcelApp = iEXCEL
 
             Dim iExBook As Object
             Dim iWorkBook As Object
@@ -1021,6 +1023,7 @@ ERR_TRAP:
             MRComObject(iExBook)
             iEXCEL.Quit()
             MRComObject(iEXCEL)
+            ExcelApp = Nothing
             Try
                 System.GC.Collect()
             Catch
@@ -1039,6 +1042,15 @@ ERR_TRAP:
             End If
         Catch ex As Exception
 
+            If ExcelApp IsNot Nothing Then
+                Try
+                    ExcelApp.DisplayAlerts = False
+                    ExcelApp.Quit()
+                    MRComObject(ExcelApp)
+                    System.GC.Collect()
+                Catch
+                End Try
+            End If
             SX_Msgbox(ex.Message, 4, APPNAME)
 
         End Try
@@ -1106,7 +1118,7 @@ ERR_TRAP:
                         strfld = ""
                         For ii = 1 To ListView1.Columns.Count - 1
                             If strfld.Length > 0 Then strfld = strfld & ","
-                            strfld = strfld & """" & .SubItems(ii).Text & """"
+                            strfld = strfld & """" & CSVOutPutCC(.SubItems(ii).Text).Replace("""", """""") & """"
                         Next
 
                         sw.WriteLine(strfld)
