@@ -509,7 +509,7 @@ Public Class Wnd_Monitor2_New_List
     Private Sub DataGet()
         Dim i As Integer
         Dim cm As Data.OleDb.OleDbCommand
-        Dim dr As Data.OleDb.OleDbDataReader
+        Dim dr As Data.OleDb.OleDbDataReader = Nothing
         Dim TrustDate As String
 
         Dim KBN As Integer
@@ -720,6 +720,7 @@ Public Class Wnd_Monitor2_New_List
         Catch ex As Exception
             ' After an error, the rows read before it are still shown.
             Call SX_Msgbox("エラーが発生しました" + Chr(13) + Err.Description, 8, APPNAME)
+            If dr IsNot Nothing Then dr.Close()
         End Try
         Call DataView()
         Panel1.Visible = False
@@ -733,9 +734,8 @@ Public Class Wnd_Monitor2_New_List
         End If
     End Sub
     Private Sub DataView()
-        ' Short counters limit the list to 32,767 customer rows.
-        Dim i As Short
-        Dim c As Short
+        Dim i As Integer
+        Dim c As Integer
         Dim SINCOUNT As Integer = 0
         Dim SINSum As Double = 0
         Try
@@ -808,6 +808,7 @@ Public Class Wnd_Monitor2_New_List
         Dim WritePathFileName As String = ""
 
         WritePathFileName = GetWriteFileName(DesktopFolder, Me.Text, "xls")
+        Dim objApp As Object = Nothing
 
         Try
             Label5.Text = "出力中・・・"
@@ -823,7 +824,6 @@ Public Class Wnd_Monitor2_New_List
 
             ExcelOutPutCreateFile(WritePathFileName)
 
-            Dim objApp
             Dim objExcel
             Dim objBooks
             Dim objBook
@@ -923,6 +923,7 @@ Public Class Wnd_Monitor2_New_List
             Call MRComObject(objExcel)
             objApp.Quit()
             Call MRComObject(objApp)
+            objApp = Nothing
 
             Try
                 GC.Collect()
@@ -940,6 +941,15 @@ Public Class Wnd_Monitor2_New_List
             Exit Sub
 
         Catch ex As Exception
+            If objApp IsNot Nothing Then
+                Try
+                    objApp.DisplayAlerts = False
+                    objApp.Quit()
+                    Call MRComObject(objApp)
+                    GC.Collect()
+                Catch
+                End Try
+            End If
             Call SX_Msgbox(ex.Message, 4, APPNAME)
         End Try
     End Sub
@@ -1001,7 +1011,7 @@ Public Class Wnd_Monitor2_New_List
                             If Value.Length > 0 Then
                                 Value = Value + ","
                             End If
-                            Value = Value + Chr(34) + .SubItems(j).Text + Chr(34)
+                            Value = Value + Chr(34) + CSVOutPutCC(.SubItems(j).Text).Replace(Chr(34), Chr(34) + Chr(34)) + Chr(34)
                         Next j
                         objStreamW.WriteLine(Value)
                     End With
