@@ -22,6 +22,7 @@ Public Class Wnd_Monitor2_RepeatStaff
     Private TxtStart As Integer
     Private TxtEnd As Integer
     Private TxtBeforeStr As String
+    Private FocusIndex As Integer
     ''' <summary>
     ''' Indexed by field number (1 to 6). Holds each box's designer colour so LostFocus can undo the
     ''' focus highlight.
@@ -489,8 +490,9 @@ Public Class Wnd_Monitor2_RepeatStaff
 
             ' The restore text is captured only when arriving from another field. Refocusing the
             ' same field keeps the original value for Escape.
-            If St <> KeyIndex Then
+            If FocusIndex <> KeyIndex Then
                 TxtBeforeStr = TextBox(KeyIndex).Text
+                FocusIndex = KeyIndex
             End If
             ' RGB builds a Win32 colour value, which FromWin32 turns into the highlight colour.
             TextBox(KeyIndex).BackColor = ColorTranslator.FromWin32(RGB(240, 208, 240))
