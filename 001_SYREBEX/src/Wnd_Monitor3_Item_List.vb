@@ -509,8 +509,8 @@ Public Class Wnd_Monitor3_Item_List
 
 
     Private Sub DataGet()
-        Dim cm1, cm2 As OleDbCommand
-        Dim MainRs As OleDbDataReader
+        Dim cm1 As OleDbCommand = Nothing, cm2 As OleDbCommand = Nothing
+        Dim MainRs As OleDbDataReader = Nothing
         Dim Count As Integer        '検索件数
         Dim S1 As Integer
         Dim S2 As Integer
@@ -690,10 +690,10 @@ Public Class Wnd_Monitor3_Item_List
                                                 .SortIndex1 = "1" & (-.Kingaku).ToString("00000000") & .ID
                                             End If
                                         Case Else
-                                            If .Kingaku >= 0 Then
+                                            If .Kensu >= 0 Then
                                                 ' In quantity order the same layout is built from
-                                                ' Kensu, but the "0"/"1" prefix still follows the
-                                                ' sign of the amount.
+                                                ' Kensu, and the "0"/"1" prefix follows the
+                                                ' sign of Kensu.
                                                 .SortIndex1 = "0" & (99999999 - .Kensu).ToString("00000000") & .ID
                                             Else
                                                 .SortIndex1 = "1" & (-.Kensu).ToString("00000000") & .ID
@@ -717,6 +717,10 @@ Public Class Wnd_Monitor3_Item_List
             End If
         Catch ex As Exception
             Call SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
+        Finally
+            If MainRs IsNot Nothing Then MainRs.Close()
+            If cm1 IsNot Nothing Then cm1.Dispose()
+            If cm2 IsNot Nothing Then cm2.Dispose()
         End Try
         If DSize > 1 Then
             'データソーティング
@@ -875,6 +879,7 @@ Public Class Wnd_Monitor3_Item_List
 
         Dim SRR As Integer
         Dim SCC As Integer
+        Dim xlA As Object = Nothing
 
         wks = ""
         wks = GetWriteFileName(DesktopFolder(), Me.Text, "xls")
@@ -896,7 +901,7 @@ Public Class Wnd_Monitor3_Item_List
             ' The file is created first and then opened, so Save below writes back to that same
             ' path.
             Call ExcelOutPutCreateFile(wks)
-            Dim xlA As Object = CreateObject("Excel.Application")
+            xlA = CreateObject("Excel.Application")
             Dim xlB As Object = xlA.Application
             Dim xlC As Object = xlA.Workbooks
             Dim xlD As Object = xlC.Open(wks)
@@ -979,6 +984,7 @@ Public Class Wnd_Monitor3_Item_List
 
             xlA.Quit()                                            'エクセルを閉じる
             Call MRComObject(xlA)
+            xlA = Nothing
             Try
                 GC.Collect()
             Catch ex As Exception
@@ -995,6 +1001,17 @@ Public Class Wnd_Monitor3_Item_List
 
 
         Catch ex As Exception
+            If xlA IsNot Nothing Then
+                Try
+                    xlA.DisplayAlerts = False
+                    xlA.Quit()
+                    Call MRComObject(xlA)
+                    xlA = Nothing
+                    GC.Collect()
+                Catch ex2 As Exception
+
+                End Try
+            End If
             Call SX_Msgbox(ex.Message, 4, APPNAME)
         End Try
     End Sub
@@ -1060,7 +1077,7 @@ Public Class Wnd_Monitor3_Item_List
                         StrWk = ""
                         For clm = 1 To ListView1.Columns.Count - 1
                             If StrWk.Length > 0 Then StrWk = StrWk & ","
-                            StrWk = StrWk & """" & .SubItems(clm).Text & """"
+                            StrWk = StrWk & """" & CSVOutPutCC(.SubItems(clm).Text).Replace("""", """""") & """"
                         Next clm
 
                         Call sw.WriteLine(StrWk)
