@@ -557,7 +557,7 @@ Public Class Wnd_Monitor3_Tks_List
 
     Private Sub DataGet()
         Dim cmd As OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
         Dim idx As Integer
         Dim Cnt As Integer
         Dim I As Integer
@@ -733,7 +733,7 @@ Public Class Wnd_Monitor3_Tks_List
                                     .SortIndex1 = "1" & (0 - .Kingaku).ToString("00000000") & .ID
                                 End If
                             Else
-                                If .Kingaku >= 0 Then
+                                If .Kaisu >= 0 Then
                                     .SortIndex1 = "0" & (99999999 - .Kaisu).ToString("00000000") & .ID
                                 Else
                                     .SortIndex1 = "1" & (0 - .Kaisu).ToString("00000000") & .ID
@@ -754,6 +754,8 @@ Public Class Wnd_Monitor3_Tks_List
 
         Catch ex As Exception
             SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
         End Try
 
         If DSize > 1 Then
@@ -810,8 +812,8 @@ Public Class Wnd_Monitor3_Tks_List
 #Region "データ画面表示"
 
     Private Sub DataView()
-        Dim I As Short
-        Dim LIndex As Short
+        Dim I As Integer
+        Dim LIndex As Integer
         Dim DCnt As Integer
         Dim TKingaku As Double
         Dim TKaisu As Integer
@@ -837,7 +839,7 @@ Public Class Wnd_Monitor3_Tks_List
                         ListView1.Items(LIndex).SubItems.Add(.Kaisu.ToString & "回")
                         ListView1.Items(LIndex).SubItems.Add(SetNumStringTxt(.Kingaku.ToString))
                         ListView1.Items(LIndex).SubItems.Add(.ID)
-                        LIndex = CShort(LIndex + 1)
+                        LIndex = CInt(LIndex + 1)
 
                         DCnt = DCnt + 1
                         TKingaku = TKingaku + Val(GetNumStr(CStr(.Kingaku)))
@@ -855,7 +857,7 @@ Public Class Wnd_Monitor3_Tks_List
                 Me.Label4.Text = DCnt.ToString & "件"
 
                 ListView1.Items.Add("", LIndex)
-                LIndex = CShort(LIndex + 1)
+                LIndex = CInt(LIndex + 1)
 
                 ListView1.Items.Add("", LIndex)
                 ListView1.Items(LIndex).SubItems.Add("**")
@@ -866,7 +868,7 @@ Public Class Wnd_Monitor3_Tks_List
                 ListView1.Items(LIndex).SubItems.Add(TKaisu.ToString & "回")
                 ListView1.Items(LIndex).SubItems.Add(SetNumStringTxt(TKingaku.ToString))
                 ListView1.Items(LIndex).SubItems.Add("")
-                LIndex = CShort(LIndex + 1)
+                LIndex = CInt(LIndex + 1)
 
                 ListView1.Items.Add("", LIndex)
                 ListView1.Items(LIndex).SubItems.Add("**")
@@ -895,13 +897,13 @@ Public Class Wnd_Monitor3_Tks_List
 
 #Region "基本処理"
     Private Sub ExcelOutput()
-        Dim XA As Object
+        Dim XA As Object = Nothing
         Dim Book As Object
         Dim Sheets As Object
         Dim Sheet As Object
         Dim Cells As Object
         Dim bk As Object
-        Dim ws As Object
+        Dim ws As Object = Nothing
         Dim I As Integer
         Dim J As Integer
         Dim LColumn As Integer
@@ -998,6 +1000,7 @@ Public Class Wnd_Monitor3_Tks_List
             MRComObject(bk)
             XA.Quit()
             MRComObject(XA)
+            XA = Nothing
 
             Try
                 System.GC.Collect()
@@ -1015,6 +1018,19 @@ Public Class Wnd_Monitor3_Tks_List
 
 
         Catch ex As Exception
+            If XA IsNot Nothing Then
+                Try
+                    If ws IsNot Nothing Then ws.Close(False)
+                Catch
+                End Try
+                Try
+                    XA.Quit()
+                Catch
+                End Try
+                MRComObject(XA)
+                XA = Nothing
+                System.GC.Collect()
+            End If
             SX_Msgbox(ex.Message, 4, APPNAME)
         End Try
 
@@ -1076,7 +1092,7 @@ Public Class Wnd_Monitor3_Tks_List
                         Str = ""
                         For J = 1 To CInt(ListView1.Columns.Count - 1)
                             If Str.Length > 0 Then Str = Str & ","
-                            Str = Str & Chr(34) & .SubItems(J).Text & Chr(34)
+                            Str = Str & Chr(34) & CSVOutPutCC(.SubItems(J).Text).Replace("""", """""") & Chr(34)
                         Next J
                         St.WriteLine(Str)
                     End With
