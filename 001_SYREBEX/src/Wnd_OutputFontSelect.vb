@@ -30,7 +30,7 @@ Public Class Wnd_OutputFontSelect
     Public Overloads Function ShowDialog(ByVal Owner As System.Windows.Forms.IWin32Window, _
                                          ByVal p2 As String) As Object
         DefaultSelect = p2
-        Return ShowDialog()
+        Return ShowDialog(Owner)
 
     End Function
 
@@ -242,6 +242,7 @@ Public Class Wnd_OutputFontSelect
                     If J <= PB1.Maximum Then
                         PB1.Value = J
                     End If
+                    J += 1
                     ListBox1.Items.Add(f.Name)
                     ' Exact, case-sensitive match against the name passed to ShowDialog; if
                     ' nothing matches, no item is selected.
@@ -256,6 +257,8 @@ Public Class Wnd_OutputFontSelect
 
             Panel1.Visible = False
         Catch ex As Exception
+        Finally
+            ins.Dispose()
         End Try
     End Sub
 
