@@ -23,7 +23,7 @@ Public Class Wnd_OutputPortSelect
     ''' </summary>
     Public Function ShowDialog(ByVal Owner As System.Windows.Forms.IWin32Window, ByVal p2 As String) As Object
         DefaultSelect = p2
-        Return MyBase.ShowDialog()
+        Return MyBase.ShowDialog(Owner)
     End Function
 
 #End Region
@@ -205,6 +205,7 @@ Public Class Wnd_OutputPortSelect
             For Each myprop In l_Array
                 ListBox1.Items.Add(myprop)
             Next
+            If Not String.IsNullOrEmpty(DefaultSelect) Then ListBox1.SelectedIndex = ListBox1.Items.IndexOf(DefaultSelect)
 
             EditFlag = 0
             ListBox1.Focus()
