@@ -22,7 +22,7 @@ Public Class Wnd_OutputPrnSelect
     ''' </summary>
     Public Overloads Function ShowDialog(Owner As System.Windows.Forms.IWin32Window, ByVal p2 As String)
         DefaultSelect = p2
-        Return ShowDialog()
+        Return ShowDialog(Owner)
     End Function
     Private Sub Wnd_OutputPrnSelect_KeyDown(ByVal sender As Object,
                            ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -237,6 +237,7 @@ Public Class Wnd_OutputPrnSelect
             ' The overlay is hidden even when no printers exist, which leaves an empty list.
             Panel1.Visible = False
         Catch ex As Exception
+            Panel1.Visible = False
         End Try
     End Sub
 
