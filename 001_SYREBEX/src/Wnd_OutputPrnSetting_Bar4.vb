@@ -17,6 +17,7 @@ Public Class Wnd_OutputPrnSetting_Bar4
     Private TxtBeforeStr As String                 'フォーカス取得時の文字列
     Private wkBackColor(30) As Color               'フォーカス取得時にBackColorを保存
     Private BarScanBuffer As String = ""
+    Private TxtBeforeIndex As Integer = 0          'TxtBeforeStrを取得した入力項目
 
 
     '-------------------------------------------------------------------------------
@@ -191,6 +192,7 @@ Public Class Wnd_OutputPrnSetting_Bar4
                 ' buffer, and any other key clears it. At 13 digits the code is read and the
                 ' buffer is cleared, so a 14th digit starts a new code.
                 If BarScanBuffer.Length >= 13 Then
+                    e.Handled = True
                     Label10.Text = BarScanBuffer
                     ' The scanned digits also reach the focused one-character box, so its text is
                     ' put back to the value it had when it took focus.
@@ -410,11 +412,9 @@ Public Class Wnd_OutputPrnSetting_Bar4
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             Case 2
-                ' Closing runs the same checks and save as F7 first. DialogResult is then always
-                ' left as Cancel, even when the values were saved.
+                ' Closing runs the same checks and save as F7 first. A passing check closes the
+                ' window with OK there, and a failing one keeps it open.
                 Call FunctionMenu(1)
-                Me.DialogResult = Windows.Forms.DialogResult.Cancel
-                Me.Close()
 
         End Select
 
@@ -444,8 +444,9 @@ Public Class Wnd_OutputPrnSetting_Bar4
 
             ' The value to restore on Escape is captured only when focus comes from a different
             ' box. Refocusing the same box keeps the earlier value.
-            If St <> Index Then
+            If TxtBeforeIndex <> Index Then
                 TxtBeforeStr = TextBox(Index).Text
+                TxtBeforeIndex = Index
             End If
 
             TextBox(Index).BackColor = ColorTranslator.FromWin32(RGB(240, 208, 240)) 'MePinColor
