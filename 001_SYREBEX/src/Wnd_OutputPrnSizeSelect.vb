@@ -44,7 +44,7 @@ Public Class Wnd_OutputPrnSizeSelect
         SetPrn = PrnGetEnabledPrinter(p1)
         ' ページサイズをデフォルト化
         DefaultSelect = PrnGetEnabledHagakiSize(p1, p2)
-        Return Me.ShowDialog()
+        Return Me.ShowDialog(Owner)
     End Function
 
     Private Sub Wnd_OutputPrnSizeSelect_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -254,14 +254,14 @@ Public Class Wnd_OutputPrnSizeSelect
             ' txtに設定された後にEditFlagの初期化が必要
             EditFlag = 0
 
-            ' Reached only when no exception occurred. On failure the panel stays visible over a
-            ' list that may be partly filled.
+            ' Reached only when no exception occurred. On failure the handler below hides the panel
+            ' and the list may be partly filled.
             ListBox1.Focus()
             'ProgressBarの削除
             Panel1.Visible = False
 
         Catch ex As Exception
-
+            Panel1.Visible = False
         End Try
 
     End Sub
