@@ -84,7 +84,9 @@ Public Class Wnd_OutputSel2
             ' -1 means cancelled; only the print and preview choices set 0.
             Cfg.YesNo = -1
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            Me.KeyPreview = True
+            Cfg.YesNo = -1
         End Try
 
     End Sub
@@ -94,7 +96,6 @@ Public Class Wnd_OutputSel2
         ' ---------------------------------------------------------------------------------------
 
         Dim Prt As Wnd_OutputPrnSetting_Pub
-        Prt = New Wnd_OutputPrnSetting_Pub
 
         Select Case (Index)
             Case 1              ' F1:
@@ -120,7 +121,12 @@ Public Class Wnd_OutputSel2
             ' unchanged, so a print choice can follow.
             Case 4              ' F3:
 
-                Call Prt.ShowDialog()
+                Prt = New Wnd_OutputPrnSetting_Pub
+                Try
+                    Call Prt.ShowDialog()
+                Finally
+                    Prt.Dispose()
+                End Try
         End Select
 
     End Sub
