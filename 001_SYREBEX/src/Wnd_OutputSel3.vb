@@ -82,6 +82,9 @@ Public Class Wnd_OutputSel3
             ' choice sets it to 0.
             Cfg.YesNo = -1
         Catch ex As Exception
+            Cursor = Cursors.Default
+            KeyPreview = True
+            Cfg.YesNo = -1
         End Try
 
 
@@ -127,6 +130,7 @@ Public Class Wnd_OutputSel3
 
 
         End Select
+        Wnd.Dispose()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
