@@ -626,7 +626,9 @@ Public Class Wnd_POS_Change_In
                 CObject(Index).Width = nx2
                 CObject(Index).Height = ny2
                 Try
+                    Dim oldFont As Font = CObject(Index).font
                     CObject(Index).font = wFont 'フォント変更
+                    If oldFont IsNot CFont(Index) Then oldFont.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -649,7 +651,10 @@ Public Class Wnd_POS_Change_In
                     path.AddArc(New Rectangle(0, CObject(Index).Height - radius, _
                                       radius, radius), 90, 90)
                     path.CloseFigure()
+                    Dim oldRegion As Region = CObject(Index).Region
                     CObject(Index).Region = New Region(path)
+                    path.Dispose()
+                    If oldRegion IsNot Nothing Then oldRegion.Dispose()
                 End If
 
             Catch ex As Exception
