@@ -630,11 +630,15 @@ Public Class Wnd_POS_Change_Out
                 ' This is a separate Try, so a failed font assignment still lets the Button region
                 ' below be rebuilt. Only the name and scaled size carry over to the new font; the
                 ' style is not passed.
+                Dim oldFont As Font = Nothing
                 Try
+                    oldFont = CObject(i).Font
                     CObject(i).font = CuFont
                 Catch ex As Exception
-
+                    CuFont.Dispose()
+                    oldFont = Nothing
                 End Try
+                If oldFont IsNot Nothing AndAlso Array.IndexOf(CFont, oldFont) < 0 Then oldFont.Dispose()
 
                 If TypeOf CObject(i) Is Button Then
 
@@ -652,7 +656,10 @@ Public Class Wnd_POS_Change_Out
                     ' The rounded shape is rebuilt on every paint because the button size changes
                     ' with the scale. The path uses the button's own coordinates with 20px corner
                     ' arcs.
+                    Dim oldRegion As Region = CObject(i).Region
                     CObject(i).Region = New Region(bpath)
+                    bpath.Dispose()
+                    If oldRegion IsNot Nothing Then oldRegion.Dispose()
                 End If
             Catch ex As Exception
 
