@@ -727,6 +727,17 @@ Public Class Wnd_POS_ItemSearch
 
     End Sub
 
+    Private Sub Wnd_POS_ItemSearch_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+
+        Try
+            DbReader.Close()
+        Catch ex As Exception
+
+        End Try
+        DBEnabled = -1
+
+    End Sub
+
     Private DrawnSize As Size                           '前回配置したときの画面の大きさ
 
     Private Sub DrawControlsForm()
@@ -738,6 +749,8 @@ Public Class Wnd_POS_ItemSearch
 
         '変更されたら記録する
         Dim _fn As Font
+        Dim _oldFn As Font
+        Dim _oldRgn As Region
 
         Dim w1 As Single
         Dim h1 As Single
@@ -768,7 +781,13 @@ Public Class Wnd_POS_ItemSearch
                 CObject(i).Width() = _w
                 CObject(i).Height() = _h
                 Try
+                    _oldFn = CObject(i).Font
                     CObject(i).font() = _fn
+                    If CObject(i).Font Is _fn Then
+                        If _oldFn IsNot CFont(i) Then _oldFn.Dispose()
+                    Else
+                        _fn.Dispose()
+                    End If
                 Catch ex As Exception
                 End Try
 
@@ -788,7 +807,10 @@ Public Class Wnd_POS_ItemSearch
                     pth.AddLine(CObject(i).Width - rate, CObject(i).Height, rate, CObject(i).Height)
                     pth.AddArc(New Rectangle(0, CObject(i).Height - rate, rate, rate), 90, 90)
                     pth.CloseFigure()
+                    _oldRgn = CObject(i).Region
                     CObject(i).Region = New Region(pth)
+                    pth.Dispose()
+                    If _oldRgn IsNot Nothing Then _oldRgn.Dispose()
 
                 End If
             Catch ex As Exception
@@ -805,6 +827,7 @@ Public Class Wnd_POS_ItemSearch
 
         ' The dialog closes only when Item_ChkEnabled accepts the code; otherwise it stays open.
         ' The caller reads the index and code from Cfg.WinStr(1) and Cfg.WinStr(2).
+        If n >= ItemReadDataSize Then Exit Sub
         If Item_ChkEnabled(Me.ItemData(n).Code) Then
 
             'Index
