@@ -11,9 +11,9 @@ Partial Public Class Wnd_POS_Regi
 
     '品物情報を取得
     Private Sub GetSyohin(ByVal Code As String, ByVal N As Integer)
+        Dim Dr As OleDbDataReader = Nothing    '//データリーダー
         Try
             Dim Cm As OleDbCommand   '//コマンド
-            Dim Dr As OleDbDataReader    '//データリーダー
             Cm = Db.CreateCommand
             Cm.CommandText = "SELECT * FROM [Item] WHERE [Code]=?"
             ' A Nothing code is sent as an empty string.
@@ -136,6 +136,29 @@ Partial Public Class Wnd_POS_Regi
             Exit Sub
         Catch ex As Exception
             Stop
+            Try
+                With ND(N)
+                    .ItemCode = ""
+                    .ItemClass1Code = ""
+                    .ItemClass2Code = ""
+                    .Flag = ""
+                    .ZeiKubun = ""        '//売り税区分
+                    .PKubun = ""           '//Ｐ区分
+                    .P = ""    '//付与率
+                    .WariMode = ""    '//割引・割増モード
+                    .WariPar = ""    '//割引・割増率
+                    .P1 = ""      '//単価１
+                    .P2 = ""      '//単価２
+                    .ItemName = ""       '//品名
+                    .Suryo = ""   '//数量
+                    .Unit = ""    '//単位
+                    .Tanka = ""    '//単価
+                    .Kingaku = ""  '//金額
+                End With
+            Catch
+            End Try
+        Finally
+            If Dr IsNot Nothing Then Dr.Close()
         End Try
 
         Exit Sub
@@ -149,7 +172,7 @@ Partial Public Class Wnd_POS_Regi
     Private Function ResheetRegi(ByVal ID As String) As Integer
 
         Dim Cm As OleDbCommand
-        Dim Tran As OleDbTransaction
+        Dim Tran As OleDbTransaction = Nothing
         Dim ret As Integer = 0
 
         Dim WPos As New Wnd_POS_Regi2
@@ -211,6 +234,12 @@ Partial Public Class Wnd_POS_Regi
             Tran.Commit()
         Catch ex As Exception
             Stop
+            If Tran IsNot Nothing Then
+                Try
+                    Tran.Rollback()
+                Catch
+                End Try
+            End If
         End Try
         ' This sits outside the Try, so it runs whether or not the update throws.
         MDBWriteWaitEnd()
@@ -317,8 +346,11 @@ Partial Public Class Wnd_POS_Regi
                 CObject(i).Width = x2
                 CObject(i).Height = y2
                 Try
+                    Dim OldF As Font = CObject(i).Font
                     CObject(i).font = F1
+                    If OldF IsNot CFont(i) AndAlso OldF IsNot F1 Then OldF.Dispose()
                 Catch ex As Exception
+                    F1.Dispose()
 
                 End Try
                 ' Buttons are clipped to a rounded rectangle whose corner arcs sit in 20-pixel
@@ -340,7 +372,10 @@ Partial Public Class Wnd_POS_Regi
 
                     Pth.AddArc(New Rectangle(0, CObject(i).Height - CVal, CVal, CVal), 90, 90)
                     Pth.CloseFigure()
+                    Dim OldR As Region = CObject(i).Region
                     CObject(i).Region = New Region(Pth)
+                    Pth.Dispose()
+                    If OldR IsNot Nothing Then OldR.Dispose()
                 End If
             Catch ex As Exception
 
