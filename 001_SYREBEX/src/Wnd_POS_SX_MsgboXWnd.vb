@@ -109,7 +109,7 @@ Public Class Wnd_POS_SX_MsgboXWnd
 
             ' Example: labels at x=114 with a widest line of 300 give 514, which is raised to the
             ' minimum of 550.
-            Me.Width = 100 + Lbl(0).Left + MaxW
+            Me.Width = 100 + If(NoMarking = 0, 54, 114) + MaxW
             If Me.Width < 550 Then
                 Me.Width = 550
             End If
@@ -157,7 +157,7 @@ Public Class Wnd_POS_SX_MsgboXWnd
                 Case Else
                     'ボタン、３個
                     Button1.Text = "はい"
-                    Button1.Left = (Me.Width / 4) - Button1.Width
+                    Button1.Left = (Me.Width - Button1.Width * 3) / 4
                     Button1.Visible = True
 
                     Button2.Text = "いいえ"
@@ -165,7 +165,7 @@ Public Class Wnd_POS_SX_MsgboXWnd
                     Button2.Visible = True
 
                     Button3.Text = "ｷｬﾝｾﾙ"
-                    Button3.Left = (Me.Width / 4) * 3
+                    Button3.Left = Me.Width - Button1.Left - Button3.Width
                     Button3.Visible = True
 
             End Select
