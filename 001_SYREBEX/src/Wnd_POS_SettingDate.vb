@@ -424,9 +424,9 @@ Public Class Wnd_POS_SettingDate
                                 '再度日付へ戻して秒数カウントへ移行
                                 Try
                                     Dim t As New DateTime
-                                    ' With Nothing as the provider, the current culture's rules
-                                    ' apply to the format, including its date separator for "/".
-                                    t = DateTime.ParseExact(gdate & " " & gtime, "yyyy/MM/dd HH:mm:ss", Nothing)
+                                    ' The invariant culture is used so "/" and ":" in the format
+                                    ' match the built string literally on any system culture.
+                                    t = DateTime.ParseExact(gdate & " " & gtime, "yyyy/MM/dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
                                     Dim ds As TimeSpan
                                     ds = t.Subtract(Now())
                                     ' Stores the gap from the computer clock in whole seconds,
@@ -466,10 +466,11 @@ Public Class Wnd_POS_SettingDate
                 End If
             Case 99
                 If EditFlag <> 0 Then
-                    ' A reply of 64 commits via FunctionMenu(10). The Close below runs whatever
-                    ' the reply or the validation result.
+                    ' A reply of 64 commits via FunctionMenu(10), which closes only when the
+                    ' entry is valid. The Close below runs for any other reply.
                     If POSSX_Msgbox("変更されています。設定しますか？", 17, SYREBEX.APPNAME) = 64 Then
                         Call FunctionMenu(10)
+                        Exit Sub
                     End If
                 End If
                 Me.Close()
@@ -642,7 +643,9 @@ Public Class Wnd_POS_SettingDate
                 Try
                     ' Kept in its own Try so a font failure does not skip the button rounding
                     ' below.
+                    Dim oldFont As Font = CObject(Index).font
                     CObject(Index).font = f
+                    If oldFont IsNot CFont(Index) Then oldFont.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -661,7 +664,10 @@ Public Class Wnd_POS_SettingDate
                     gp.CloseFigure()
                     ' The region clips each button to a rectangle with 20-pixel rounded corners.
                     ' It is rebuilt on every paint because the size may have changed.
+                    Dim oldRegion As Region = CObject(Index).Region
                     CObject(Index).Region = New Region(gp)
+                    gp.Dispose()
+                    If oldRegion IsNot Nothing Then oldRegion.Dispose()
                 End If
             Catch ex As Exception
 
