@@ -51,8 +51,8 @@ Public Class Wnd_POS_StaffSearch
     Private StaffReadDataSize As Long               ' 読込み済みポインター
     Private StaffDataSize As Long                   ' データー件数
     ''' <summary>
-    ''' The reader stays open between DBOpen and later DBRead calls until it is exhausted or
-    ''' reopened.
+    ''' The reader stays open between DBOpen and later DBRead calls until it is exhausted,
+    ''' reopened or the form closes.
     ''' </summary>
     Private DbReader As System.Data.OleDb.OleDbDataReader   'Read=True,ReadNext=False
     ''' <summary>
@@ -628,7 +628,9 @@ Public Class Wnd_POS_StaffSearch
                 CObject(Idx).Width = G2
                 CObject(Idx).Height = G4
                 Try
+                    Dim OldFont As Font = CObject(Idx).Font
                     CObject(Idx).font = wkFont
+                    If OldFont IsNot CFont(Idx) Then OldFont.Dispose()
                 Catch
                 End Try
                 If TypeOf CObject(Idx) Is Button Then
@@ -650,7 +652,10 @@ Public Class Wnd_POS_StaffSearch
                     Gpath.AddArc(New Rectangle(0, CObject(Idx).Height - Radius, Radius, Radius), 90, 90)
                     Gpath.CloseFigure()
                     ' The Region clips both drawing and mouse hits to the rounded outline.
+                    Dim OldRegion As Region = CObject(Idx).Region
                     CObject(Idx).Region = New Region(Gpath)
+                    Gpath.Dispose()
+                    If OldRegion IsNot Nothing Then OldRegion.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -669,6 +674,7 @@ Public Class Wnd_POS_StaffSearch
     ''' Results go back through Cfg.WinStr(1) and Cfg.WinStr(2).
     ''' </summary>
     Private Sub SelFunc(ByVal n As Integer)
+        If n >= StaffReadDataSize Then Exit Sub
         If Bas_200MDB.Staff_ChkEnabled(StaffData(n).Code) Then
             Cfg.WinStr(1) = Bas_200MDB.Staff_GetIndex(StaffData(n).Code)
             Cfg.WinStr(2) = StaffData(n).Code
@@ -739,5 +745,12 @@ Public Class Wnd_POS_StaffSearch
 
     Private Sub CodeLbl8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CodeLbl8.Click
         SelFunc(7)
+    End Sub
+
+    Private Sub Wnd_POS_StaffSearch_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Try
+            DbReader.Close()
+        Catch ex As Exception
+        End Try
     End Sub
 End Class
