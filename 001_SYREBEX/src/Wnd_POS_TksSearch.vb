@@ -626,7 +626,9 @@ Public Class Wnd_POS_TksSearch
                 CObject(Cnt).Width = Newx2
                 CObject(Cnt).Height = Newy2
                 Try
+                    Dim OldFont As Font = CObject(Cnt).Font
                     CObject(Cnt).font = WkFont
+                    If OldFont IsNot Nothing AndAlso OldFont IsNot CFont(Cnt) Then OldFont.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -658,7 +660,10 @@ Public Class Wnd_POS_TksSearch
                     pathGrph.CloseFigure()
 
                     ' フォームにPathGraphicsで角丸にした部分の領域をコントロールの領域とする
+                    Dim OldRegion As Region = CObject(Cnt).Region
                     CObject(Cnt).Region = New Region(pathGrph)
+                    pathGrph.Dispose()
+                    If OldRegion IsNot Nothing Then OldRegion.Dispose()
 
                 End If
             Catch ex As Exception
@@ -743,5 +748,12 @@ Public Class Wnd_POS_TksSearch
 
     Private Sub CodeLbl8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CodeLbl8.Click
         SelFunc(7)
+    End Sub
+
+    Private Sub Wnd_POS_TksSearch_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Try
+            DbReader.Close()
+        Catch ex As Exception
+        End Try
     End Sub
 End Class
