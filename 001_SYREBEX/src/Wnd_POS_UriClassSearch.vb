@@ -33,6 +33,7 @@ Public Class Wnd_POS_UriClassSearch
     Private CObject() As Object
     Private Cx1() As Integer, Cx2() As Integer, Cy1() As Integer, Cy2() As Integer
     Private CFont() As System.Drawing.Font
+    Private DFont() As System.Drawing.Font, DRegion() As Region
     Private ObjectSize As Integer
 
     Private Color_A As Color = Color.White
@@ -394,6 +395,7 @@ Public Class Wnd_POS_UriClassSearch
             ObjectSize = Me.Controls.Count
             ReDim CObject(ObjectSize)
             ReDim Cx1(ObjectSize), Cx2(ObjectSize), Cy1(ObjectSize), Cy2(ObjectSize), CFont(ObjectSize)
+            ReDim DFont(ObjectSize), DRegion(ObjectSize)
             CountIndex = 0
 
             Try
@@ -472,6 +474,14 @@ Public Class Wnd_POS_UriClassSearch
 
         Catch ex As Exception
             Stop
+        End Try
+    End Sub
+
+    Private Sub Wnd_POS_UriClassSearch_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Try
+            DbReader.Close()
+            DBEnabled = -1
+        Catch ex As Exception
         End Try
     End Sub
 
@@ -681,7 +691,10 @@ Public Class Wnd_POS_UriClassSearch
                 CObject(i).Height = wy2
                 Try
                     CObject(i).font = wf
+                    If DFont(i) IsNot Nothing Then DFont(i).Dispose()
+                    DFont(i) = wf
                 Catch ex As Exception
+                    wf.Dispose()
                 End Try
 
                 If TypeOf CObject(i) Is Button Then
@@ -700,6 +713,9 @@ Public Class Wnd_POS_UriClassSearch
                     path.AddArc(New Rectangle(0, CObject(i).Height - ROUNDNESS, ROUNDNESS, ROUNDNESS), 90, 90)
                     path.CloseFigure()
                     CObject(i).Region = New Region(path)
+                    path.Dispose()
+                    If DRegion(i) IsNot Nothing Then DRegion(i).Dispose()
+                    DRegion(i) = CObject(i).Region
 
                 End If
             Catch ex As Exception
