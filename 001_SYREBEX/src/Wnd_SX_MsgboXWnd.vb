@@ -105,7 +105,7 @@ Public Class Wnd_SX_MsgboXWnd
 
             ' Width is 100 plus the label indent (54, or 114 with the icon) plus the widest line,
             ' with a minimum of 555. An indent of 114 and a widest line of 400 give 614.
-            MaxLen = 100 + Lbl(0).Left + MaxW
+            MaxLen = 100 + If(imageLeftPos, 38 * 3, 18 * 3) + MaxW
             Me.Width = CType(MaxLen, Integer)
             If Me.Width < (185 * 3) Then Me.Width = 185 * 3
 
