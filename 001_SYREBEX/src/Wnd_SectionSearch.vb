@@ -117,7 +117,7 @@ Public Class Wnd_SectionSearch
         If SectionDataSize > DATALINEMAX Then
             VScroll1.Minimum = 0
             ' Maximum is the last row index. Example: 40 rows gives Maximum 39. Dragging the bar
-            ' stops at 25 (39 - 15 + 1), but keys and the wheel set Value directly up to 39.
+            ' stops at 25 (39 - 15 + 1), but PageDown and the wheel set Value directly up to 39.
             VScroll1.Maximum = SectionDataSize - 1
             VScroll1.SmallChange = 1
             VScroll1.LargeChange = DATALINEMAX
@@ -303,7 +303,7 @@ Public Class Wnd_SectionSearch
                     If SSt < DATALINEMAX - 1 Then
                         SSt = SSt + 1
                         DataView()
-                    ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum Then
+                    ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                         Pt = Pt + 1
                         VScroll1.Value = Pt
                         TextBox(St).Focus()
@@ -332,11 +332,13 @@ Public Class Wnd_SectionSearch
                 TextBox(St).Focus()
 
             Case Keys.PageDown
-                Pt = Pt + DATALINEMAX
-                ' Pt can reach the last row, so the last page may show a single row followed by
-                ' blanks.
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible Then
+                    Pt = Pt + DATALINEMAX
+                    ' Pt can reach the last row, so the last page may show a single row followed by
+                    ' blanks.
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt
+                End If
                 TextBox(St).Focus()
             Case Keys.F1
                 FunctionMenu(97)
@@ -576,6 +578,7 @@ Public Class Wnd_SectionSearch
                 TextBox(St).Focus()
 
         End Select
+        tFrm.Dispose()
 
 
     End Sub
