@@ -6,6 +6,7 @@ Public Class Wnd_StaffSearch
     Private DBEnabled As Integer
 
     Private St As Integer                           'テキストボックスのカレント位置（添字）
+    Private GotFocusSt As Integer
     Private SSt As Integer                          'リストビューのカレント位置（添字）
     Private Pt As Integer                           'リストビューのキャレット位置（添字）
     Private EditFlag As Integer                     '編集されているか？（0:されていないとき、0以外:されているとき）
@@ -138,8 +139,8 @@ Public Class Wnd_StaffSearch
             If StaffDataSize > DATALINEMAX Then
                 .VScroll1.Minimum = 0
                 ' User scrolling stops Value at Maximum - LargeChange + 1. For example, 40 rows
-                ' gives Maximum 39 and a last top row of 25, showing rows 25..39. The Down and
-                ' PageDown keys set Value directly and can go up to Maximum.
+                ' gives Maximum 39 and a last top row of 25, showing rows 25..39. The PageDown key
+                ' sets Value directly and can go up to Maximum.
                 .VScroll1.Maximum = StaffDataSize - 1
                 .VScroll1.SmallChange = 1
                 .VScroll1.LargeChange = DATALINEMAX
@@ -337,7 +338,7 @@ Public Class Wnd_StaffSearch
                         SSt = SSt + 1                   'リストビュー上でのカーソル移動
                         Call DataView()
                     Else
-                        If VScroll1.Visible = True And VScroll1.Value < VScroll1.Maximum Then
+                        If VScroll1.Visible = True And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                             Pt = Pt + 1
                             VScroll1.Value = Pt
                             TextBox(St).Focus()
@@ -370,10 +371,12 @@ Public Class Wnd_StaffSearch
 
             Case Keys.PageDown                          '1つ次のページ
 
-                Pt = Pt + DATALINEMAX
-                ' Clamped to Maximum, so the last page can show a single row.
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible = True Then
+                    Pt = Pt + DATALINEMAX
+                    ' Clamped to Maximum, so the last page can show a single row.
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt
+                End If
                 TextBox(St).Focus()
 
             Case Keys.F1                                'F1キー
@@ -715,6 +718,7 @@ Public Class Wnd_StaffSearch
                 Call DataView()
                 TextBox(St).Focus()
         End Select
+        tokui.Dispose()
     End Sub
 
     Private Function ToIndex(ByVal Code As String)
@@ -780,13 +784,14 @@ Public Class Wnd_StaffSearch
             TextBox(Index).TabStop = True
 
             '前回と同じインデックスのテキストボックスに移っているときは変更前の値を更新しない
-            If St <> Index Then
+            If GotFocusSt <> Index Then
                 TxtBeforeStr = TextBox(Index).Text
                 wkBackColor = TextBox(Index).BackColor
             End If
             TextBox(Index).BackColor = ColorTranslator.FromWin32(RGB(240, 208, 240))
             TextBox(Index).SelectAll()
             St = Index
+            GotFocusSt = Index
         Catch ex As Exception
 
         End Try
