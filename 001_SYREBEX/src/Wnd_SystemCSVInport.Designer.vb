@@ -98,7 +98,7 @@ Partial Class Wnd_SystemCSVInport
         Me.TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.TextBox1.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.TextBox1.Location = New System.Drawing.Point(82, 39)
-        Me.TextBox1.MaxLength = 10
+        Me.TextBox1.MaxLength = 32767
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(738, 23)
         Me.TextBox1.TabIndex = 0
