@@ -469,7 +469,7 @@ Public Class Wnd_SystemCSVInport
             Me.ListView1.View = Windows.Forms.View.Details
             Me.ListView1.Font = New Font(Cfg.PrnGothicFontName, 11.0!)
 
-            For f1 = 0 To FDataFieldSize - 1
+            For f1 = 0 To CCSize - 1
                 ListView1.Columns.Add(CCStr(f1), 100, HorizontalAlignment.Left)
             Next
 
@@ -480,7 +480,7 @@ Public Class Wnd_SystemCSVInport
             For mp = Fx To 100
                 If mp < FDataSize Then
 
-                    For f1 = 0 To FDataFieldSize - 1
+                    For f1 = 0 To CCSize - 1
                         ' Each column is a customer field; an unmapped field shows blank.
                         If CCNum(f1) = 0 Then
                             Bf = ""
@@ -875,7 +875,7 @@ Public Class Wnd_SystemCSVInport
                         rd1 = command.ExecuteReader()
                         P2 = 0
 
-                        While rd1.Read()
+                        While P2 <= FData.GetUpperBound(1) AndAlso rd1.Read()
                             Q1 += 1
                             ' Maximum is FDataSize-1 and Q1 is raised before use, so the guard
                             ' drops the last tick. With 3 rows, the bar gets 1, then 2, and then
@@ -909,6 +909,7 @@ Public Class Wnd_SystemCSVInport
                             P2 += 1
                         End While
                         rd1.Close()
+                        FDataSize = P2
                         InportMode = 1
 
                     End If
@@ -1226,9 +1227,11 @@ Public Class Wnd_SystemCSVInport
                     ' therefore be committed before the next row asks for an index, or two rows
                     ' would get the same one.
                     TKSIndex = GetNewIndex()
+                    Dim traTks As OleDbTransaction = Nothing
                     Try
                         Dim command As OleDbCommand = Db.CreateCommand
                         Dim tra As OleDbTransaction = Db.BeginTransaction()
+                        traTks = tra
 
                         command.Transaction = tra
                         ' CODEINDEX and VIEWINDEX store Val of the code padded to 8 digits. "123"
@@ -1344,14 +1347,17 @@ Public Class Wnd_SystemCSVInport
                         tra.Commit()
 
                     Catch ex As Exception
-
+                        If traTks IsNot Nothing Then traTks.Rollback()
+                        Continue For
                     End Try
 
                     ' TksMemo2 gets at most one entry per customer, always at sequence 00000000.
+                    Dim traMemo2 As OleDbTransaction = Nothing
                     Try
                         If StrZ2.Length > 0 Then
                             Dim command As OleDbCommand = Db.CreateCommand
                             Dim tra As OleDbTransaction = Db.BeginTransaction()
+                            traMemo2 = tra
 
                             command.Transaction = tra
                             command.CommandText = "INSERT INTO" & " [TksMemo2]([Index],[TksCode],[Str])" & " VALUES " & "('" & TKSIndex & "00000000" & "',?,?)"
@@ -1362,15 +1368,18 @@ Public Class Wnd_SystemCSVInport
                         End If
 
                     Catch ex As Exception
+                        If traMemo2 IsNot Nothing Then traMemo2.Rollback()
                     End Try
                     ' MemoNo only advances after an insert succeeds, so skipped empty memos leave
                     ' no gap. With only Memo(1) filled, it gets sequence 00000000.
                     MemoNo = 0
 
                     If Memo(0).Length > 0 Then
+                        Dim traMemo1 As OleDbTransaction = Nothing
                         Try
                             Dim command As OleDbCommand = Db.CreateCommand
                             Dim tra As OleDbTransaction = Db.BeginTransaction()
+                            traMemo1 = tra
 
                             command.Transaction = tra
                             command.CommandText = "INSERT INTO" & " [TksMemo1]([Index],[TksCode],[Str])" & " VALUES " & "('" & TKSIndex & MemoNo.ToString("00000000") & "',?,?)"
@@ -1381,13 +1390,16 @@ Public Class Wnd_SystemCSVInport
                             MemoNo += 1
 
                         Catch ex As Exception
+                            If traMemo1 IsNot Nothing Then traMemo1.Rollback()
                         End Try
                     End If
 
                     If Memo(1).Length > 0 Then
+                        Dim traMemo1 As OleDbTransaction = Nothing
                         Try
                             Dim command As OleDbCommand = Db.CreateCommand
                             Dim tra As OleDbTransaction = Db.BeginTransaction()
+                            traMemo1 = tra
 
                             command.Transaction = tra
                             command.CommandText = "INSERT INTO" & " [TksMemo1]([Index],[TksCode],[Str])" & " VALUES " & "('" & TKSIndex & MemoNo.ToString("00000000") & "',?,?)"
@@ -1398,14 +1410,17 @@ Public Class Wnd_SystemCSVInport
                             MemoNo += 1
 
                         Catch ex As Exception
+                            If traMemo1 IsNot Nothing Then traMemo1.Rollback()
                         End Try
                     End If
 
                     If Memo(2).Length > 0 Then
+                        Dim traMemo1 As OleDbTransaction = Nothing
                         Try
 
                             Dim command As OleDbCommand = Db.CreateCommand
                             Dim tra As OleDbTransaction = Db.BeginTransaction()
+                            traMemo1 = tra
 
                             command.Transaction = tra
                             command.CommandText = "INSERT INTO" & " [TksMemo1]([Index],[TksCode],[Str])" & " VALUES " & "('" & TKSIndex & MemoNo.ToString("00000000") & "',?,?)"
@@ -1416,6 +1431,7 @@ Public Class Wnd_SystemCSVInport
                             MemoNo += 1
 
                         Catch ex As Exception
+                            If traMemo1 IsNot Nothing Then traMemo1.Rollback()
                         End Try
                     End If
 
@@ -1481,14 +1497,14 @@ Public Class Wnd_SystemCSVInport
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         If Key_Shift = 1 Then
             CCPointer += 10
-            ' The pointer is clamped to the last row index, FDataSize-1.
-            If CCPointer > FDataSize - 1 Then CCPointer = FDataSize - 1
+            ' The pointer is clamped so the sample row CCPointer+Fx stays at most FDataSize-1.
+            If CCPointer > FDataSize - 1 - Fx Then CCPointer = FDataSize - 1 - Fx
 
         ElseIf Key_Alt = 1 Or Key_Ctrl = 1 Then
-            CCPointer = FDataSize - 1
+            CCPointer = FDataSize - 1 - Fx
         Else
             CCPointer += 1
-            If CCPointer > FDataSize - 1 Then CCPointer = FDataSize - 1
+            If CCPointer > FDataSize - 1 - Fx Then CCPointer = FDataSize - 1 - Fx
         End If
         SetDB()
         ReadLV1()
