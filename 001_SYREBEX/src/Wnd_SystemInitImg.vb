@@ -231,7 +231,7 @@ Public Class Wnd_SystemInitImg
                     Dim rtn As Integer
                     rtn = SX_Msgbox("変更されています。保存(設定)しますか？", 17, APPNAME)
                     ' Only the answer 64 saves. Any other answer discards the scratch edits.
-                    If rtn = 64 Then FunctionMenu(1)
+                    If rtn = 64 Then FunctionMenu(1) : Return
                 End If
                 DialogResult = Windows.Forms.DialogResult.Cancel
                 Close()
