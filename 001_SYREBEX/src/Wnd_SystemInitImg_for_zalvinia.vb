@@ -210,6 +210,7 @@ Public Class Wnd_SystemInitImg_for_zalvinia
                 If (EditFlag) Then
                     If (SX_Msgbox("変更されています。保存(設定)しますか？", 17, APPNAME) = 64) Then
                         FunctionMenu(1)
+                        Exit Sub
                     End If
                 End If
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
