@@ -90,6 +90,9 @@ Public Class Wnd_SystemLank
             End While
             JDBReader.Close()
         Catch ex As Exception
+            Result = -1
+        Finally
+            If JDBReader IsNot Nothing Then JDBReader.Close()
         End Try
         If Result = 0 Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
