@@ -211,7 +211,10 @@ Public Class Wnd_SystemSendMail
                     Loop
                 End If
                 ' St changes only when the target is visible, so focus stays put otherwise.
-                If TextBox(CIndex).Visible Then St = CIndex
+                If TextBox(CIndex).Visible Then
+                    If St <> CIndex Then TxtBeforeStr = TextBox(CIndex).Text
+                    St = CIndex
+                End If
             Case 1      'UP
                 If CIndex = 8 Then
                     If Val(TextBox(5).Text) = 1 Then        '1:認証あり
@@ -231,7 +234,10 @@ Public Class Wnd_SystemSendMail
                         If TextBox(CIndex).Visible Then Exit Do
                     Loop
                 End If
-                If TextBox(CIndex).Visible Then St = CIndex
+                If TextBox(CIndex).Visible Then
+                    If St <> CIndex Then TxtBeforeStr = TextBox(CIndex).Text
+                    St = CIndex
+                End If
         End Select
     End Sub
     Private Sub RefarenceInput(ByVal Index As Integer)
@@ -708,6 +714,9 @@ Public Class Wnd_SystemSendMail
     End Sub
     Private Sub Sign1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Sign1.KeyDown
         Wnd_SystemSendMail_KeyDown(sender, e)
+    End Sub
+    Private Sub Sign1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Sign1.KeyUp
+        Wnd_SystemSendMail_KeyUp(sender, e)
     End Sub
     Private Sub Sign1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Sign1.KeyPress
         If e.KeyChar = ChrW(27) Then e.Handled = True
