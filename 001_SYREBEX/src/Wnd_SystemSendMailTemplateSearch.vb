@@ -642,6 +642,7 @@ Public Class Wnd_SystemSendMailTemplateSearch
                 TextBox(St).Focus()
 
         End Select
+        Form.Dispose()
     End Sub
 
     '--------------------------------------------------------------------------------
