@@ -214,17 +214,18 @@ Partial Public Class Wnd_Tks
             If SetNew = -1 Then
                 Dim Cmd = Db.CreateCommand()
                 Cmd.CommandText = "SELECT * FROM " & TABLENAME & " ORDER BY [Index] DESC"
-                Dim DrT As OleDb.OleDbDataReader = Cmd.ExecuteReader()
+                Using DrT As OleDb.OleDbDataReader = Cmd.ExecuteReader()
                 If DrT.Read = True Then
                     Data_Set(SRtrim(DrT("Index")))
                 End If
                 DrT.Close()
+                End Using
                 Exit Try
             End If
 
             Dim Cmd1 = Db.CreateCommand()
             Cmd1.CommandText = "SELECT * FROM " & TABLENAME & " ORDER BY [Index] DESC"
-            Dim Dr1 As OleDb.OleDbDataReader = Cmd1.ExecuteReader()
+            Using Dr1 As OleDb.OleDbDataReader = Cmd1.ExecuteReader()
 
             While Dr1.Read = True
                 If LoopCt = 0 Then
@@ -243,8 +244,9 @@ Partial Public Class Wnd_Tks
                 SX_Msgbox("これ以上前のレコードはありません", 8, MSGBOXAPPNAME)
             End If
             Dr1.Close()
+            End Using
         Catch ex As Exception
-            Stop
+            SX_Msgbox(ex.Message, 8, MSGBOXAPPNAME)
         End Try
         ' Whatever the outcome, focus returns to the first-entry box.
         St = TxtInitialize
@@ -272,7 +274,7 @@ Partial Public Class Wnd_Tks
 
             Dim Cmd1 = Db.CreateCommand()
             Cmd1.CommandText = "SELECT * FROM " & TABLENAME & " ORDER BY [Index] DESC"
-            Dim Dr1 As OleDb.OleDbDataReader = Cmd1.ExecuteReader()
+            Using Dr1 As OleDb.OleDbDataReader = Cmd1.ExecuteReader()
             While Dr1.Read = True
                 If NmKey = 0 Then
                     If ws2_Str.Length = 0 Then
@@ -292,6 +294,7 @@ Partial Public Class Wnd_Tks
                 End If
             End While
             Dr1.Close()
+            End Using
             ' This covers a match on the last row read, where the loop ends before the branch
             ' above can run. With rows 5..1 and IndexCode 1, record 2 is loaded. On an empty table
             ' ws2_Str stays empty and a blank record is shown.
@@ -313,11 +316,12 @@ Partial Public Class Wnd_Tks
             ' Top is the lowest Index and Bottom is the highest. On an empty table nothing is
             ' loaded.
             Cmd1.CommandText = "SELECT * FROM " & TABLENAME & " ORDER BY [Index]"
-            Dim Dr1 As OleDb.OleDbDataReader = Cmd1.ExecuteReader()
+            Using Dr1 As OleDb.OleDbDataReader = Cmd1.ExecuteReader()
             If Dr1.Read = True Then
                 Data_Set(SRtrim(Dr1("Index")))
             End If
             Dr1.Close()
+            End Using
         Catch ex As Exception
         End Try
         St = TxtInitialize
@@ -327,11 +331,12 @@ Partial Public Class Wnd_Tks
         Try
             Dim Cmd1 = Db.CreateCommand()
             Cmd1.CommandText = "SELECT * FROM " & TABLENAME & " ORDER BY [Index] DESC"
-            Dim Dr1 As OleDb.OleDbDataReader = Cmd1.ExecuteReader()
+            Using Dr1 As OleDb.OleDbDataReader = Cmd1.ExecuteReader()
             If Dr1.Read = True Then
                 Data_Set(SRtrim(Dr1("Index")))
             End If
             Dr1.Close()
+            End Using
         Catch ex As Exception
         End Try
         St = TxtInitialize
