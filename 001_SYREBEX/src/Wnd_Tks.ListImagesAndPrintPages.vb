@@ -339,6 +339,7 @@ Partial Public Class Wnd_Tks
                                     InvokeCounter2 = 0
                                     BackgroundWorker2.RunWorkerAsync()
                                 End If
+                                Rd.Close()
                             Catch ex As Exception
                             End Try
 
@@ -416,6 +417,9 @@ Partial Public Class Wnd_Tks
             Catch ex As Exception
             End Try
         End If
+        Lb1.Invalidate()
+        Lb2.Invalidate()
+        Lb3.Invalidate()
 
     End Sub
 
