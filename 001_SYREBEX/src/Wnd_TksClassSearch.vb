@@ -39,6 +39,7 @@ Partial Public Class Wnd_TksClassSearch
     Dim TxtEnd As Integer
 
     Dim TxtBeforeStr As String
+    Dim TxtBeforeNo As Integer
     Dim wkBackColor As Color
 
     Private DataViewMode As Integer
@@ -149,6 +150,7 @@ Partial Public Class Wnd_TksClassSearch
             Next
 
         Catch ex
+            SX_Msgbox(ex.Message, 8, APPNAME)
             Debugger.Break()
 
         End Try
@@ -801,7 +803,8 @@ Partial Public Class Wnd_TksClassSearch
             TextBox(Index).TabStop = True
             ' The pre-edit text is captured only when focus comes from another box. Re-focusing
             ' the same box after arrow keys keeps the value Escape restores.
-            If St <> Index Then
+            If TxtBeforeNo <> Index Then
+                TxtBeforeNo = Index
                 TxtBeforeStr = TextBox(Index).Text
                 wkBackColor = TextBox(Index).BackColor
             End If
