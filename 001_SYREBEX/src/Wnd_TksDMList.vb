@@ -94,9 +94,9 @@ Public Class Wnd_TksDMList
                     TextBox(St).Focus()
 
                 Else
-                    ' From box TxtEnd onward, Enter asks to run the extraction instead of moving
-                    ' on.
-                    If St >= TxtEnd Then
+                    ' On box TxtEnd, the last in the order, Enter asks to run the extraction
+                    ' instead of moving on. Box 31 comes between 23 and 24.
+                    If St = TxtEnd Then
                         FunctionMenu(1)
                     Else
                         RefarenceCursorMove(0)
@@ -224,6 +224,7 @@ Public Class Wnd_TksDMList
                     Loop While TextBox(Index).Visible = False
                 End If
                 If TextBox(Index).Visible = True Then
+                    If Index <> St Then TxtBeforeStr = TextBox(Index).Text
                     St = Index
                 End If
             Case 1
@@ -238,6 +239,7 @@ Public Class Wnd_TksDMList
                     Loop While TextBox(Index).Visible = False
                 End If
                 If TextBox(Index).Visible = True Then
+                    If Index <> St Then TxtBeforeStr = TextBox(Index).Text
                     St = Index
                 End If
         End Select
