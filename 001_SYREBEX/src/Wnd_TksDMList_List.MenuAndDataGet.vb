@@ -232,6 +232,7 @@ Partial Public Class Wnd_TksDMList_List
         Dim j As Integer
         Dim SQL As String
         Dim Prm As List(Of String)
+        Dim ErrCnt As Integer = 0
         Try
             PB2.Minimum = 0
             PB2.Maximum = ListView1.SelectedItems.Count - 1
@@ -255,6 +256,7 @@ Partial Public Class Wnd_TksDMList_List
                 ' other option is chosen.
                 Code = Tks_GetAveWorkTime(Code2)
                 Try
+                    Tr = Nothing
                     Prm = New List(Of String)
                     ' Every SET clause ends in a comma, and the fixed EDITCL/EDITDateTime clause
                     ' at the end closes the list, so the optional clauses may be added or skipped
@@ -325,7 +327,12 @@ Partial Public Class Wnd_TksDMList_List
                     Tr.Commit()
                     '表示中のデータも変更
                 Catch ex As Exception
-
+                    Try
+                        If Tr IsNot Nothing Then Tr.Rollback()
+                    Catch
+                    End Try
+                    ErrCnt = ErrCnt + 1
+                    Continue For
                 End Try
                 ' Only the first entry with this Code is updated.
                 For j = 0 To DSize - 1
@@ -375,7 +382,11 @@ Partial Public Class Wnd_TksDMList_List
         Panel2.Visible = False
         '再表示
         Call DataView()
-        Call SX_Msgbox("変更しました", 4, APPNAME)
+        If ErrCnt = 0 Then
+            Call SX_Msgbox("変更しました", 4, APPNAME)
+        Else
+            Call SX_Msgbox(ErrCnt.ToString & "件の変更でエラーが発生しました", 8, APPNAME)
+        End If
     End Sub
 
     Private Sub MemSize()
@@ -513,6 +524,7 @@ Partial Public Class Wnd_TksDMList_List
                 Re.Close()
             End If
         Catch ex As Exception
+            If Re IsNot Nothing Then Re.Close()
             ' Rows loaded before the error are still sorted and displayed below.
             Call SX_Msgbox("エラーが発生しました" & vbCr & VB.Err.Description, 8, APPNAME)
         End Try
@@ -661,6 +673,7 @@ Partial Public Class Wnd_TksDMList_List
                         End If
                         Re.Close()
                     Catch ex As Exception
+                        If Re IsNot Nothing Then Re.Close()
 
                     End Try
                     UpGradeNum = UpGradeNum + 1
