@@ -220,7 +220,24 @@ Partial Public Class Wnd_TksDMList_List
                         End Try
                         System.Windows.Forms.Application.DoEvents()
                     Catch ex As Exception
-
+                        Try
+                            If WB IsNot Nothing Then WB.Close(False)
+                        Catch
+                        End Try
+                        Try
+                            If Cn IsNot Nothing Then Cn.Quit()
+                        Catch
+                        End Try
+                        MRComObject(WS)
+                        MRComObject(WSH)
+                        MRComObject(WSS)
+                        MRComObject(WB)
+                        MRComObject(WBS)
+                        MRComObject(mBook)
+                        MRComObject(Cn)
+                        GC.Collect()
+                        Panel2.Visible = False
+                        Throw
                     End Try
                     Panel2.Visible = False
                     ' A nonzero flag means the user stopped the export early. The file still
