@@ -32,6 +32,7 @@ Partial Public Class Wnd_TksDMList_List
                 Exit Sub
         End Select
 
+        Dim fcsv As IO.StreamWriter = Nothing
         Try
             Dim TMPCODE As String
             Dim TMPSUS As String
@@ -52,7 +53,7 @@ Partial Public Class Wnd_TksDMList_List
             Application.DoEvents()
 
             'ファイルを書き込みモードで開く
-            Dim fcsv As New IO.StreamWriter(fnam, True, System.Text.Encoding.Default)
+            fcsv = New IO.StreamWriter(fnam, True, System.Text.Encoding.Default)
             Try
                 PB2.Minimum = 0
                 ' Maximum is one less than the record count, so the bar is full one record early.
@@ -99,7 +100,7 @@ Partial Public Class Wnd_TksDMList_List
                     ' through CSVOutPutCC so each customer stays on one line.
                     wrstr = """" & .Code _
                         & """,""" & .KarteNo _
-                        & """,""" & .Name _
+                        & """,""" & Replace(.Name, """", """""") _
                         & """,""" & .Kana _
                         & """,""" & .Keisyo _
                         & """,""" & .Sex _
@@ -135,9 +136,9 @@ Partial Public Class Wnd_TksDMList_List
                         & """,""" & .Point _
                         & """,""" & .MotiveCode _
                         & """,""" & TksMotive_GetName(.MotiveCode) _
-                        & """,""" & .MotiveMemo _
-                        & """,""" & CSVOutPutCC(.Bikou) _
-                        & """,""" & CSVOutPutCC(.FamilyBikou) _
+                        & """,""" & Replace(CSVOutPutCC(.MotiveMemo), """", """""") _
+                        & """,""" & Replace(CSVOutPutCC(.Bikou), """", """""") _
+                        & """,""" & Replace(CSVOutPutCC(.FamilyBikou), """", """""") _
                         & """"
 
                 End With
@@ -164,6 +165,12 @@ Partial Public Class Wnd_TksDMList_List
                 SX_Msgbox("デスクトップに[" & GetShortFileName(fnam) & "]を作成しました" & vbCr & "(中止しました)", 4, APPNAME)
             End If
         Catch ex As Exception
+            ' Close flushes the buffer, so it fails again after a failed write.
+            Try
+                If fcsv IsNot Nothing Then fcsv.Close()
+            Catch
+            End Try
+            Panel2.Visible = False
             SX_Msgbox("CSV作成エラー" & vbCr & ex.Message, 8, APPNAME)
         End Try
     End Sub
