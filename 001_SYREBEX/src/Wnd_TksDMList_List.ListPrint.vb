@@ -70,6 +70,7 @@ Partial Public Class Wnd_TksDMList_List
 
             Call SX_Msgbox("印刷しました", 4, APPNAME)
         End If
+        wp.Dispose()
     End Sub
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         '主に e.Graphics へ印刷イメージを描画する
@@ -91,9 +92,8 @@ Partial Public Class Wnd_TksDMList_List
         e.HasMorePages = False
 
         c = 0
-        ' Each pass draws one record row. HasMorePages is set on every pass from whether records
-        ' remain, so the value left when the loop ends tells the framework whether to call this
-        ' handler again.
+        ' Each pass draws one record row. HasMorePages is set after the loop from whether records
+        ' remain, which tells the framework whether to call this handler again.
         Do While N < PrnGetValueLineMax(Cfg.PrnPublicLineMax, 60)
             If PrnLine < PrnMax Then
                 e.HasMorePages = True
@@ -200,6 +200,7 @@ Partial Public Class Wnd_TksDMList_List
 
             N = N + 1
         Loop
+        e.HasMorePages = PrnLine < PrnMax
         pn.Dispose()
         f.Dispose()
         fmin.Dispose()
@@ -264,6 +265,7 @@ Partial Public Class Wnd_TksDMList_List
 
             Call SX_Msgbox("印刷しました", 4, APPNAME)
         End If
+        wp.Dispose()
     End Sub
     Private Sub PrintDocument4_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument4.PrintPage
         '主に e.Graphics へ印刷イメージを描画する
@@ -362,6 +364,7 @@ Partial Public Class Wnd_TksDMList_List
 
             N = N + 4
         Loop
+        e.HasMorePages = PrnLine < PrnMax
         pn.Dispose()
         f.Dispose()
         fmin.Dispose()
