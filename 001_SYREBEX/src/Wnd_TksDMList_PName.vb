@@ -318,6 +318,7 @@ Public Class Wnd_TksDMList_PName
                 Dim subForm As Wnd_OutputPrnSetting_Pub = New Wnd_OutputPrnSetting_Pub
                 ' The settings dialog is modal. Afterwards this dialog stays open.
                 subForm.ShowDialog()
+                subForm.Dispose()
 
         End Select
     End Sub
