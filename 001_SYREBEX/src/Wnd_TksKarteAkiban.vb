@@ -13,6 +13,7 @@ Public Class Wnd_TksKarteAkiban
     Private TxtEnd As Int32
 
     Private TxtBeforeStr As String
+    Private TxtFocusIndex As Int32
 
     Private wkBackColor(30) As System.Drawing.Color
 
@@ -342,9 +343,10 @@ Public Class Wnd_TksKarteAkiban
             TextBox(Index).TabStop = True
             ' Captured only when focus arrives from another box, so Escape restores the text as it
             ' was on entering this field.
-            If St <> Index Then
+            If TxtFocusIndex <> Index Then
                 TxtBeforeStr = TextBox(Index).Text
             End If
+            TxtFocusIndex = Index
 
             TextBox(Index).BackColor = ColorTranslator.FromWin32(RGB(240, 208, 240)) 'テーマカラー
 
