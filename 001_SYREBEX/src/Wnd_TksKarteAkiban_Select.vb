@@ -223,10 +223,10 @@ Public Class Wnd_TksKarteAkiban_Select
             ListView1.MultiSelect = False
 
             Call Data_Init_Font_Size()
-            ' Both columns start with the width stored at index 0.
+            ' Each column starts with the width stored at its own index.
             ListView1.Columns.Add("", Cfg.TksKarteWndCLMSize(0), HorizontalAlignment.Left)
 
-            ListView1.Columns.Add("空き番号", Cfg.TksKarteWndCLMSize(0), HorizontalAlignment.Right)
+            ListView1.Columns.Add("空き番号", Cfg.TksKarteWndCLMSize(1), HorizontalAlignment.Right)
         Catch ex As Exception
 
         End Try
@@ -287,6 +287,7 @@ Public Class Wnd_TksKarteAkiban_Select
 
 
         End Select
+        Wp.Dispose()
     End Sub
 
     Private Sub Wnd_TksKarteAkiban_Select_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
@@ -614,6 +615,7 @@ Public Class Wnd_TksKarteAkiban_Select
             Next ii
 
         Next i
+        e.HasMorePages = PrnLine < PrnMax
         Myp.Dispose()
         F.Dispose()
         F2.Dispose()
