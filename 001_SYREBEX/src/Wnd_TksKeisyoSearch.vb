@@ -111,8 +111,8 @@ Public Class Wnd_TksKeisyoSearch
         If TksKeisyoDataSize > DATALINEMAX Then
             VScroll1.Minimum = 0                    '最小値
             ' With LargeChange 15 a drag stops at Maximum - 14, keeping the last page full: 40
-            ' rows give Maximum 39 and a drag limit of 25 (rows 26 to 40). Keys and the wheel set
-            ' Value directly and can reach 39.
+            ' rows give Maximum 39 and a drag limit of 25 (rows 26 to 40). PageDown and the wheel
+            ' set Value directly and can reach 39.
             VScroll1.Maximum = TksKeisyoDataSize - 1           '最大値
             VScroll1.SmallChange = 1                '動く時の移動量
             VScroll1.LargeChange = DATALINEMAX      'ページ移動時の移動量
@@ -287,7 +287,7 @@ Public Class Wnd_TksKeisyoSearch
                             SSt += 1
                             DataView()
                         Else
-                            If VScroll1.Visible And VScroll1.Value < VScroll1.Maximum Then
+                            If VScroll1.Visible And VScroll1.Value < TksKeisyoDataSize - DATALINEMAX Then
                                 Pt += 1
                                 VScroll1.Value = Pt
                                 TextBox(St).Focus()
@@ -320,9 +320,11 @@ Public Class Wnd_TksKeisyoSearch
                 VScroll1.Value = Pt
                 TextBox(St).Focus()
             Case Keys.Next                  'PageDown
-                Pt += DATALINEMAX
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible Then
+                    Pt += DATALINEMAX
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt
+                End If
                 TextBox(St).Focus()
             Case Keys.F1                    'F1
                 FunctionMenu(97)
@@ -544,6 +546,7 @@ Public Class Wnd_TksKeisyoSearch
                 DataView()
                 TextBox(St).Focus()
         End Select
+        frmObj.Dispose()
     End Sub
     Private Function ToIndex(ByVal Code As String)
         Dim DbCmd_Select As System.Data.OleDb.OleDbCommand
