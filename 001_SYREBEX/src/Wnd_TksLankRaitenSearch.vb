@@ -143,7 +143,8 @@ Public Class Wnd_TksLankRaitenSearch : Inherits System.Windows.Forms.Form
             Call Data_Init()
             Me.ActiveControl = DTxt
         Catch ex As Exception
-            Stop
+            Cursor = Cursors.Default
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
 
