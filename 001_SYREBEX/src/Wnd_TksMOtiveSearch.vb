@@ -48,6 +48,7 @@ Public Class Wnd_TksMOtiveSearch
     '===========================================================
     Dim NewAddMode As Integer
     Dim _p3 As String
+    Dim GotFocusIndex As Integer
 
     ''' <summary>
     ''' p2 = 1 enables adding new records. p3 is the initial phonetic search text, placed in
@@ -134,15 +135,15 @@ Public Class Wnd_TksMOtiveSearch
             Next CallNo
 
         Catch ex As Exception
-            Stop
+            TksMotiveDataSize = 0
         End Try
         ' Each search restarts at the top row with the first line selected.
         Pt = 0
         If TksMotiveDataSize > DATALINEMAX Then
             VScroll1.Minimum = 0
             ' Maximum is the count minus one and LargeChange is a page, so dragging stops at count
-            ' − 15. Example: 40 rows → Maximum 39, the thumb reaches 25, showing rows 25..39. Keys
-            ' and the wheel clamp only to Maximum.
+            ' − 15. Example: 40 rows → Maximum 39, the thumb reaches 25, showing rows 25..39.
+            ' PageDown and the wheel clamp only to Maximum.
             VScroll1.Maximum = TksMotiveDataSize - 1
 
             VScroll1.SmallChange = 1
@@ -313,7 +314,7 @@ Public Class Wnd_TksMOtiveSearch
                 ElseIf SSt < DATALINEMAX - 1 Then
                     SSt = SSt + 1
                     DataView()
-                ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum Then
+                ElseIf VScroll1.Visible And VScroll1.Value < TksMotiveDataSize - DATALINEMAX Then
                     Pt = Pt + 1
                     VScroll1.Value = Pt
                     TextBox(St).Focus()
@@ -343,12 +344,14 @@ Public Class Wnd_TksMOtiveSearch
                 VScroll1.Value = Pt
                 TextBox(St).Focus()
             Case Windows.Forms.Keys.PageDown   '   Key.KeyCode
-                Pt = Pt + DATALINEMAX
-                ' Pt may reach Maximum, leaving only the last row on the page.
-                If Pt > VScroll1.Maximum Then
-                    Pt = VScroll1.Maximum
+                If VScroll1.Visible Then
+                    Pt = Pt + DATALINEMAX
+                    ' Pt may reach Maximum, leaving only the last row on the page.
+                    If Pt > VScroll1.Maximum Then
+                        Pt = VScroll1.Maximum
+                    End If
+                    VScroll1.Value = Pt
                 End If
-                VScroll1.Value = Pt
                 TextBox(St).Focus()
             Case Windows.Forms.Keys.F1   '   Key.KeyCode
                 FunctionMenu(97)
@@ -604,7 +607,7 @@ Public Class Wnd_TksMOtiveSearch
 
     Private Sub FunctionMenu(ByVal Index As Integer)
         Dim CallNo As Integer
-        Dim WND As New Wnd_TksMotive
+        Dim WND As Wnd_TksMotive
         Select Case Index
             Case 1
                 '=============================================================================
@@ -628,6 +631,7 @@ Public Class Wnd_TksMOtiveSearch
                 '=============================================================================
                 '新規追加
                 If NewAddMode = 1 Then
+                    WND = New Wnd_TksMotive
                     If WND.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                         ' Only the Index is looked up here. Cfg.WinStr(2) is read as it stands
                         ' after the add form closes.
@@ -639,6 +643,7 @@ Public Class Wnd_TksMOtiveSearch
                         DBOpen() 'データベースの読み直し
                         DataView()
                     End If
+                    WND.Dispose()
                 End If
 
             Case 97
@@ -716,10 +721,11 @@ Public Class Wnd_TksMOtiveSearch
             ' TxtBeforeStr is captured only when focus comes from the other box. The many
             ' TextBox(St).Focus() calls that refocus the same box keep the text that Escape
             ' restores.
-            If St <> index Then
+            If GotFocusIndex <> index Then
                 TxtBeforeStr = TextBox(index).Text
                 wkBackColor = TextBox(index).BackColor
             End If
+            GotFocusIndex = index
             TextBox(index).BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(240, 208, 240))
             TextBox(index).SelectAll()
             St = index
