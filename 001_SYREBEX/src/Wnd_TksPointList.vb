@@ -11,9 +11,9 @@ Public Class Wnd_TksPointList
     '---------------------------------------------------------------------
     Public Overloads Function ShowDialog(ByVal Owner As IWin32Window) As DialogResult
 
-        ' The Owner argument is not passed on. The result is OK only after both values pass the
-        ' check in FunctionMenu and are stored in Cfg, and Cancel otherwise.
-        Return MyBase.ShowDialog()
+        ' The result is OK only after both values pass the check in FunctionMenu and are stored
+        ' in Cfg, and Cancel otherwise.
+        Return MyBase.ShowDialog(Owner)
 
     End Function
 
@@ -433,6 +433,7 @@ Public Class Wnd_TksPointList
     Dim TxtStart As Integer
     Dim TxtEnd As Integer
     Dim TxtBeforeStr As String              ''変更中のテキストボックスの状態(変更前の文字列)
+    Dim TxtBeforeIndex As Integer
 
     Private Sub TextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         '---------------------------------------------------------------------
@@ -457,11 +458,12 @@ Public Class Wnd_TksPointList
             TextBox(WI).TabStop = True '2004.03.15
 
             Select Case WI
-                ' The text is saved only when focus arrives from another box. Refocusing the same
-                ' box, as the navigation keys do, keeps the saved text.
-                Case St                                ''変更中の行と異なる行を指定した場合
+                ' The text is saved only when focus arrives at a box other than the one it was
+                ' last saved for. Refocusing the same box keeps the saved text.
+                Case TxtBeforeIndex                    ''変更中の行と異なる行を指定した場合
                 Case Else
                     TxtBeforeStr = TextBox(WI).Text    ''変更中のテキストボックスの状態を退避
+                    TxtBeforeIndex = WI
             End Select
             TextBox(WI).BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(240, 208, 240))
             TextBox(WI).SelectAll()
@@ -501,8 +503,7 @@ Public Class Wnd_TksPointList
     End Sub
 
     Private Sub SexLbl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SexLbl1.Click
-        ' St is set before Focus so TextBox(St) targets box 1. GotFocus then sees the same index
-        ' and keeps the earlier TxtBeforeStr.
+        ' St is set before Focus so TextBox(St) targets box 1.
         St = 1
         TextBox(St).Text = "1"
         TextBox(St).Focus()
