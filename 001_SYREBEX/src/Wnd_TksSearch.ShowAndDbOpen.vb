@@ -86,7 +86,7 @@ Partial Public Class Wnd_TksSearch
             Next
 
         Catch ex As Exception
-            Debugger.Break()
+            Call SX_Msgbox(ex.Message, 8, APPNAME)
         End Try
 
 
