@@ -285,7 +285,7 @@ Partial Public Class Wnd_TksSearch
                     SSt = SSt + 1
                     DataView()
                 ElseIf VScroll1.Visible Then
-                    If VScroll1.Value < VScroll1.Maximum Then
+                    If VScroll1.Value < TksDataSize - DATALINEMAX Then
                         Pt = Pt + 1
                         VScroll1.Value = Pt
                         TextBox(St).Focus()
@@ -331,10 +331,12 @@ Partial Public Class Wnd_TksSearch
                 TextBox(St).Focus()
                 Exit Select
             Case Keys.PageDown
-                Pt = Pt + DATALINEMAX
-                ' Clamped to the scroll bar's Maximum, since a larger Value would throw.
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible Then
+                    Pt = Pt + DATALINEMAX
+                    ' Clamped to the scroll bar's Maximum, since a larger Value would throw.
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt
+                End If
                 TextBox(St).Focus()
                 Exit Select
             Case Keys.F1
@@ -480,6 +482,7 @@ Partial Public Class Wnd_TksSearch
                     If Wnd.ShowDialog(Me, 1, "") = System.Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    Wnd.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 3, 6, 7
