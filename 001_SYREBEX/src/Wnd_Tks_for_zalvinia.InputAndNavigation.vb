@@ -207,7 +207,8 @@ Partial Public Class Wnd_Tks_for_zalvinia
 
 
         Catch ex As System.Exception
-            Debugger.Break()
+            If rd IsNot Nothing AndAlso Not rd.IsClosed Then rd.Close()
+            Call SX_Msgbox(ex.Message, 8, MSGBOXAPPNAME)
         End Try
         ' Every move returns focus to the initial box.
         St = TxtInitialize
@@ -281,6 +282,8 @@ Partial Public Class Wnd_Tks_for_zalvinia
             End If
 
         Catch ex As System.Exception
+            If rd IsNot Nothing AndAlso Not rd.IsClosed Then rd.Close()
+            Call SX_Msgbox(ex.Message, 8, MSGBOXAPPNAME)
         End Try
         St = TxtInitialize
         TextBox(St).Focus()
