@@ -40,6 +40,7 @@ Public Class Wnd_UriClassSearch
     Private TxtStart As Integer
     Private TxtEnd As Integer
     Private TxtBeforeStr As String
+    Private GotFocusIndex As Integer
     Private wkBackColor As System.Drawing.Color
 
     ' Wnd_UriClassSearchデータ系
@@ -351,7 +352,7 @@ Public Class Wnd_UriClassSearch
                             SSt = SSt + 1
                             DataView()
                         Else
-                            If VScroll1.Visible And VScroll1.Value < VScroll1.Maximum Then
+                            If VScroll1.Visible And VScroll1.Value < UriClassDataSize - DATALINEMAX Then
                                 Pt = Pt + 1
                                 VScroll1.Value = Pt : TextBox(St).Focus()
                             End If
@@ -379,9 +380,11 @@ Public Class Wnd_UriClassSearch
                 If Pt < 0 Then Pt = 0
                 VScroll1.Value = Pt : TextBox(St).Focus()
             Case Keys.PageDown
-                Pt = Pt + DATALINEMAX
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt : TextBox(St).Focus()
+                If VScroll1.Visible Then
+                    Pt = Pt + DATALINEMAX
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt : TextBox(St).Focus()
+                End If
             Case Keys.F1
                 ' クリア
                 FunctionMenu(97)
@@ -638,7 +641,7 @@ Public Class Wnd_UriClassSearch
     End Sub
 
     Private Sub FunctionMenu(ByVal Index As Integer)
-        Dim WND As New Wnd_UriClass
+        Dim WND As Wnd_UriClass
         Dim i As Integer
 
         Select Case Index
@@ -659,6 +662,7 @@ Public Class Wnd_UriClassSearch
             Case 3
                 ' 新規作成
                 If NewAddMode = 1 Then
+                    WND = New Wnd_UriClass
                     ' Only NewAddMode 1 opens the entry screen. On OK this relies on Cfg.WinStr(2)
                     ' holding the code; on any other result the list is read again.
                     If WND.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
@@ -668,6 +672,7 @@ Public Class Wnd_UriClassSearch
                     Else
                         DBOpen() : DataView()
                     End If
+                    WND.Dispose()
                 End If
                 '-------------------------------------------------
 
@@ -757,13 +762,14 @@ Public Class Wnd_UriClassSearch
             TextBox(index).TabStop = True
 
             ' Color
-            If St <> index Then
+            If GotFocusIndex <> index Then
                 ' The text and colour are saved only when a different box is entered. Refocusing
                 ' the same box keeps the text that Escape restores and does not store the
                 ' highlight colour as the original.
                 TxtBeforeStr = TextBox(index).Text
                 wkBackColor = TextBox(index).BackColor
             End If
+            GotFocusIndex = index
             TextBox(index).BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(240, 208, 240))
 
             TextBox(index).SelectAll()
