@@ -23,6 +23,7 @@ Public Class Wnd_UriMonitor
     Private TxtStart As Integer                 ' 1項目目の位置
     Private TxtEnd As Integer                   ' 最終項目の位置
     Private TxtBeforeStr As String              ' カーソル移動前の文字列
+    Private TxtBeforeIndex As Integer           ' TxtBeforeStrの項目
 
     ''' <summary>
     ''' Holds each box's designer background colour, saved in Load before any box takes focus, so
@@ -55,7 +56,7 @@ Public Class Wnd_UriMonitor
         ' _p.
         _m = m
 
-        Return MyBase.ShowDialog()
+        Return MyBase.ShowDialog(Owner)
 
     End Function
     Private _p(30) As String                  ' プロパティ用領域
@@ -105,9 +106,9 @@ Public Class Wnd_UriMonitor
                     RefarenceCursorMove(1)
                     TextBox(St).Focus()
                 Else
-                    ' Enter starts the totalling only from the last box. From any earlier box it
-                    ' advances the cursor instead.
-                    If St >= TxtEnd Then
+                    ' Enter starts the totalling only from the last visible box. From any earlier box
+                    ' it advances the cursor instead.
+                    If St >= TxtEnd OrElse (St = TxtEnd - 1 AndAlso TextBox(TxtEnd).Visible = False) Then
                         FunctionMenu(1)
                     Else
                         RefarenceCursorMove(0)
@@ -276,6 +277,7 @@ Public Class Wnd_UriMonitor
                         TextBox(Index).Text = Cfg.WinStr(2)
 
                     End If
+                    f.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 3
@@ -284,6 +286,7 @@ Public Class Wnd_UriMonitor
                     If f.ShowDialog(CType(Me, System.Windows.Forms.IWin32Window), 1) = System.Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    f.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 4
@@ -292,6 +295,7 @@ Public Class Wnd_UriMonitor
                     If f.ShowDialog(CType(Me, System.Windows.Forms.IWin32Window), 1, "") = System.Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    f.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 6
@@ -301,6 +305,7 @@ Public Class Wnd_UriMonitor
                                     CType(Me, System.Windows.Forms.IWin32Window), 1, "") = System.Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    f.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 7
@@ -309,6 +314,7 @@ Public Class Wnd_UriMonitor
                     If f.ShowDialog(CType(Me, System.Windows.Forms.IWin32Window), 1, "", "") = System.Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    f.Dispose()
                     TextBox(Index).SelectAll()
                 ' Sales type has no lookup dialog. It is chosen by typing or by clicking its
                 ' labels.
@@ -524,8 +530,7 @@ Public Class Wnd_UriMonitor
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ' St is set before Focus, so GotFocus sees no change of box and keeps the Escape restore
-        ' text. The lookup then writes into this box.
+        ' St is set before Focus, so the lookup writes into this box.
         St = 1 : TextBox(St).Focus() : RefarenceInput(St)
     End Sub
 
@@ -869,16 +874,16 @@ Public Class Wnd_UriMonitor
             End Select
 
             ' Escape restores the text captured when the cursor arrived from another box.
-            ' Re-focusing the same box, as the label clicks do, keeps the earlier capture.
-            If St <> Index Then
+            ' Re-focusing the same box keeps the earlier capture.
+            If TxtBeforeIndex <> Index Then
                 TxtBeforeStr = TextBox(Index).Text
+                TxtBeforeIndex = Index
             End If
             ' 背景色を変える
             TextBox(Index).BackColor = ColorTranslator.FromWin32(RGB(240, 208, 240))
 
             ' 選択
             TextBox(Index).SelectAll()
-            ' Updated last, so the comparison above still sees the previous box.
             St = Index                          ' 現在位置を保存する
 
         Catch ex As Exception
@@ -915,8 +920,7 @@ Public Class Wnd_UriMonitor
 
 
     Private Sub SexLbl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SexLbl1.Click
-        ' St is set first so GotFocus does not overwrite the Escape restore text. Setting Text
-        ' before Focus updates the highlight through TextBox_Change.
+        ' Setting Text before Focus updates the highlight through TextBox_Change.
         St = 11 : TextBox(St).Text = "1" : TextBox(St).Focus()
     End Sub
 
