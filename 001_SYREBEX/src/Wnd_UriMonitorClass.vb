@@ -4,6 +4,7 @@ Public Class Wnd_UriMonitorClass
     Private Key_Shift As Integer, Key_Alt As Integer, Key_Ctrl As Integer
     Private TxtInitialize As Integer, TxtStart As Integer, TxtEnd As Integer
     Private TxtBeforeStr As String
+    Private TxtLastIndex As Integer
     Private wkBackColor(30) As Color
     Dim _p(30) As String, _m As Integer
 
@@ -17,7 +18,7 @@ Public Class Wnd_UriMonitorClass
             _p(i) = p(i)
         Next
         _m = m
-        Return Me.ShowDialog()
+        Return Me.ShowDialog(Owner)
     End Function
 
     '''<summary>
@@ -215,6 +216,7 @@ Public Class Wnd_UriMonitorClass
                     If CInt(w_CalenderWnd.ShowDialog(Me, Me.Left + 130, Me.Top + 63)) <> 0 Then
                         TextBox(index).Text = Cfg.WinStr(2)
                     End If
+                    w_CalenderWnd.Dispose()
                     TextBox(index).SelectAll()
 
                 Case 3  '部門
@@ -222,6 +224,7 @@ Public Class Wnd_UriMonitorClass
                     If w_SectionSearchWnd.ShowDialog(Me, 1) = DialogResult.OK Then
                         TextBox(index).Text = Cfg.WinStr(2)
                     End If
+                    w_SectionSearchWnd.Dispose()
                     TextBox(index).SelectAll()
 
                 Case 4  'スタッフ
@@ -229,6 +232,7 @@ Public Class Wnd_UriMonitorClass
                     If w_StaffSearchWnd.ShowDialog(Me, 1, "") = DialogResult.OK Then
                         TextBox(index).Text = Cfg.WinStr(2)
                     End If
+                    w_StaffSearchWnd.Dispose()
                     TextBox(index).SelectAll()
 
                 ' Payment type, gender and the age boxes have no lookup dialog.
@@ -239,6 +243,7 @@ Public Class Wnd_UriMonitorClass
                     If w_TksSearchWnd.ShowDialog(Me, 1, "", "") = DialogResult.OK Then
                         TextBox(index).Text = Cfg.WinStr(2)
                     End If
+                    w_TksSearchWnd.Dispose()
                     TextBox(index).SelectAll()
 
                 Case 8, 9   'なし
@@ -331,7 +336,10 @@ Public Class Wnd_UriMonitorClass
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Diagnostics.Debugger.Break()
+            If Diagnostics.Debugger.IsAttached Then Diagnostics.Debugger.Break()
+            Me.Cursor = Cursors.Default
+            KeyPreview = True
+            Me.ActiveControl = TextBox(TxtInitialize)
         End Try
     End Sub
 
@@ -394,7 +402,7 @@ Public Class Wnd_UriMonitorClass
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ' St is set before Focus, so GotFocus treats this box as already current.
+        ' St is set before Focus, so RefarenceInput opens the lookup for this box.
         St = 1
         TextBox(St).Focus()
         RefarenceInput(St)
@@ -510,10 +518,10 @@ Public Class Wnd_UriMonitorClass
             TextBox(Index).TabStop = True
 
             Select Case Index
-                ' TxtBeforeStr is refreshed only when focus arrives at a box other than St.
-                ' Callers that set St before Focus, such as the lookup buttons, keep the text
-                ' saved earlier for Escape.
-                Case St
+                ' TxtBeforeStr is refreshed only when focus arrives at a box other than the one
+                ' that last lost focus. Focus returning from a lookup button or dialog keeps the
+                ' text saved earlier for Escape.
+                Case TxtLastIndex
                 Case Else
                     TxtBeforeStr = TextBox(Index).Text
             End Select
@@ -713,6 +721,7 @@ Public Class Wnd_UriMonitorClass
         s2 = ""
         TextBox(Index).BackColor = wkBackColor(Index)
         TextBox(Index).TabStop = False
+        TxtLastIndex = Index
 
 
         Select Case Index
