@@ -17,6 +17,7 @@ Public Class Wnd_UriMonitorDay
     Private TxtStart As Integer             'ＴextBoxインデックスの始まり
     Private TxtEnd As Integer               'ＴextBoxインデックスの終わり
     Private TxtBeforeStr As String
+    Private TxtBeforeIndex As Integer
 
     ''' <summary>
     ''' Sized to match _p, indexes 0 to 30; only 1 to 13 are used.
@@ -34,7 +35,7 @@ Public Class Wnd_UriMonitorDay
             _p(i) = p(i)
         Next
         _m = m
-        Return MyBase.ShowDialog()
+        Return MyBase.ShowDialog([Owner])
     End Function
 
     '------------------------------
@@ -221,6 +222,7 @@ Public Class Wnd_UriMonitorDay
                     If ResultFlag <> 0 Then
                         TextBox(Index).Text = Bas_000Main.Cfg.WinStr(2) '取得値セット＠ＤＢ
                     End If
+                    Form.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 3
@@ -228,6 +230,7 @@ Public Class Wnd_UriMonitorDay
                     If Form.ShowDialog(Me, 1) = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Bas_000Main.Cfg.WinStr(2) '取得値セット＠ＤＢ
                     End If
+                    Form.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 4
@@ -236,6 +239,7 @@ Public Class Wnd_UriMonitorDay
                     If Form.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Bas_000Main.Cfg.WinStr(2) '取得値セット＠ＤＢ
                     End If
+                    Form.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 6
@@ -243,6 +247,7 @@ Public Class Wnd_UriMonitorDay
                     If Form.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Bas_000Main.Cfg.WinStr(2) '取得値セット＠ＤＢ
                     End If
+                    Form.Dispose()
                     TextBox(Index).SelectAll()
 
                 Case 7
@@ -250,6 +255,7 @@ Public Class Wnd_UriMonitorDay
                     If Form.ShowDialog(Me, 1, "", "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Bas_000Main.Cfg.WinStr(2) '取得値セット＠ＤＢ
                     End If
+                    Form.Dispose()
                     TextBox(Index).SelectAll()
             End Select
         Catch ex As Exception
@@ -417,8 +423,7 @@ Public Class Wnd_UriMonitorDay
     End Sub
 
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
-        ' St is set before Focus, so GotFocus keeps TxtBeforeStr and the lookup targets this
-        ' field.
+        ' St is set before Focus, so the lookup targets this field.
         St = 1
         TextBox(St).Focus()
         RefarenceInput(St)
@@ -575,12 +580,13 @@ Public Class Wnd_UriMonitorDay
             TextBox(Index).TabStop = True
 
             Select Case Index
-                ' When the box gaining focus is already St, TxtBeforeStr is kept. Esc then still
-                ' restores the text from before the user first entered the box, even after a
-                ' lookup or label click refocuses it.
-                Case St
+                ' When the box gaining focus is the one TxtBeforeStr was saved for, it is kept. Esc
+                ' then still restores the text from before the user first entered the box, even
+                ' after a lookup or label click refocuses it.
+                Case TxtBeforeIndex
                 Case Else
                     TxtBeforeStr = TextBox(Index).Text
+                    TxtBeforeIndex = Index
             End Select
             ' RGB gives a Win32 colour value, which FromWin32 converts into the focus highlight.
             TextBox(Index).BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(240, 208, 240))
@@ -630,8 +636,7 @@ Public Class Wnd_UriMonitorDay
     End Sub
 
     Private Sub Label16_Click(sender As System.Object, e As System.EventArgs) Handles Label16.Click
-        ' Setting the text fires TextBox_Change, which updates the highlight. Because St is set
-        ' first, GotFocus keeps the earlier TxtBeforeStr.
+        ' Setting the text fires TextBox_Change, which updates the highlight.
         St = 5
         TextBox(St).Text = "1"
         TextBox(St).Focus()
