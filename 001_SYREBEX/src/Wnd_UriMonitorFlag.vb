@@ -9,6 +9,7 @@ Public Class Wnd_UriMonitorFlag
     Dim TxtStart As Integer                     'テキスト開始インデックス
     Dim TxtEnd As Integer                           'テキスト終了インデックス
     Dim TxtBeforeStr As String                      '変更前テキスト値
+    Dim TxtBeforeIndex As Integer                   '変更前テキスト値のインデックス
     Dim wkBackColor(30) As Color                    'ユーザー定義背景色
 
     Dim _p(30) As String                        '初期値
@@ -30,7 +31,7 @@ Public Class Wnd_UriMonitorFlag
         Next
         ' 0 fills the defaults in Data_Init. Any other value loads _p(1) to _p(12) into the boxes.
         _m = m
-        ShowDialog = MyBase.ShowDialog()
+        ShowDialog = MyBase.ShowDialog(Owner)
     End Function
     ''' <summary>
     ''' フォームのKEY DOWNイベント
@@ -218,6 +219,7 @@ Public Class Wnd_UriMonitorFlag
                         ' only when the picker reports a selection.
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    FmVw.Dispose()
                     TextBox(Index).SelectAll()
                 Case 3
                     Dim FmVw As Wnd_SectionSearch
@@ -225,6 +227,7 @@ Public Class Wnd_UriMonitorFlag
                     If FmVw.ShowDialog(Me, 1) = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    FmVw.Dispose()
                     TextBox(Index).SelectAll()
                 Case 4
                     Dim FmVw As Wnd_StaffSearch
@@ -232,6 +235,7 @@ Public Class Wnd_UriMonitorFlag
                     If FmVw.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    FmVw.Dispose()
                     TextBox(Index).SelectAll()
                 Case 6
                     Dim FmVw As Wnd_UriClassSearch
@@ -239,6 +243,7 @@ Public Class Wnd_UriMonitorFlag
                     If FmVw.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    FmVw.Dispose()
                     TextBox(Index).SelectAll()
                 Case 7
                     Dim FmVw As Wnd_TksSearch
@@ -246,6 +251,7 @@ Public Class Wnd_UriMonitorFlag
                     If FmVw.ShowDialog(Me, 1, "", "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    FmVw.Dispose()
                     TextBox(Index).SelectAll()
             End Select
         Catch ex As System.Exception
@@ -426,8 +432,8 @@ Public Class Wnd_UriMonitorFlag
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ' St is set before Focus, so GotFocus sees the same index and leaves TxtBeforeStr
-        ' unchanged.
+        ' St is set before Focus. GotFocus saves TxtBeforeStr only when this box is newly
+        ' entered.
         St = 1
         TextBox(St).Focus()
         Call RefarenceInput(St)
@@ -581,20 +587,20 @@ Public Class Wnd_UriMonitorFlag
         Try
             TextBox(index).TabIndex = 0
             TextBox(index).TabStop = True
-            ' Leaving St unchanged here keeps TxtBeforeStr at the value from when the box was
-            ' first entered. Focus can come back to the same box after a popup, and Escape still
-            ' restores the original text.
+            ' TxtBeforeStr keeps the value from when the box was first entered. Focus can come
+            ' back to the same box after a popup, and Escape still restores the original text.
             Select Case index
-                Case St
+                Case TxtBeforeIndex
                 Case Else
                     TxtBeforeStr = TextBox(index).Text
+                    TxtBeforeIndex = index
             End Select
             ' RGB returns a Win32 COLORREF with red in the low byte, so it must go through
             ' FromWin32 rather than Color.FromArgb.
             TextBox(index).BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(240, 208, 240))
             TextBox(index).SelectAll()
 
-            ' St is updated last, after TxtBeforeStr was compared against the old St.
+            ' St is updated last.
             St = index
 
         Catch ex As System.Exception
