@@ -16,6 +16,7 @@ Public Class Wnd_UriMonitorMonth
     Private TxtStart As Integer   'TEXTBOX開始カーソル位置
     Private TxtEnd As Integer         'TEXTBOX終了カーソル位置
     Private TxtBeforeStr As String    'TEXTBOX変更前文字列
+    Private TxtBeforeIndex As Integer
     Dim wkBackColor(30) As System.Drawing.Color
 
     Dim _p(30) As String
@@ -31,7 +32,7 @@ Public Class Wnd_UriMonitorMonth
 
         _m = m
 
-        Return MyBase.ShowDialog()
+        Return MyBase.ShowDialog(Owner)
     End Function
 
 
@@ -267,30 +268,35 @@ Public Class Wnd_UriMonitorMonth
                     If Wnd_Calender.ShowDialog(Me, Me.Left + 130, Me.Top + 63) Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    Wnd_Calender.Dispose()
                     TextBox(Index).SelectAll()
                 Case 3      '部門
                     Wnd_SectionSearch = New Wnd_SectionSearch
                     If Wnd_SectionSearch.ShowDialog(Me, 1) = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    Wnd_SectionSearch.Dispose()
                     TextBox(Index).SelectAll()
                 Case 4      'スタッフ
                     Wnd_StaffSearch = New Wnd_StaffSearch
                     If Wnd_StaffSearch.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    Wnd_StaffSearch.Dispose()
                     TextBox(Index).SelectAll()
                 Case 6      '売上分類
                     Wnd_UriClassSearch = New Wnd_UriClassSearch
                     If Wnd_UriClassSearch.ShowDialog(Me, 1, "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    Wnd_UriClassSearch.Dispose()
                     TextBox(Index).SelectAll()
                 Case 7      '顧客
                     Wnd_TksSearch = New Wnd_TksSearch
                     If Wnd_TksSearch.ShowDialog(Me, 1, "", "") = Windows.Forms.DialogResult.OK Then
                         TextBox(Index).Text = Cfg.WinStr(2)
                     End If
+                    Wnd_TksSearch.Dispose()
                     TextBox(Index).SelectAll()
                 ' The sales type is chosen by typing 1 to 4 or by clicking its labels, so there is
                 ' no picker here.
@@ -690,11 +696,12 @@ Public Class Wnd_UriMonitorMonth
                 ' TxtBeforeStr is only captured when focus arrives from a different box. Focus
                 ' that comes back to the same box after a picker keeps the earlier text for Escape
                 ' to restore.
-                Case St
+                Case TxtBeforeIndex
 
                 Case Else
 
                     TxtBeforeStr = TextBox(wkTxtIndex).Text
+                    TxtBeforeIndex = wkTxtIndex
             End Select
 
             ' RGB returns a Win32 COLORREF value, so it has to be converted with FromWin32 rather
@@ -759,8 +766,6 @@ Public Class Wnd_UriMonitorMonth
 
 
     Private Sub Label16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label16.Click
-        ' St is set before Focus, so GotFocus sees the same box and does not overwrite
-        ' TxtBeforeStr.
         St = 5
         TextBox(St).Text = "1"
         TextBox(St).Focus()
