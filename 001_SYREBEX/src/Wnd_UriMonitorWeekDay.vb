@@ -23,6 +23,7 @@ Public Class Wnd_UriMonitorWeekDay
     Dim TxtEnd As Integer
 
     Dim TxtBeforeStr As String
+    Dim TxtBeforeIndex As Integer
 
     Dim wkBackColor(30) As Color
 
@@ -50,7 +51,7 @@ Public Class Wnd_UriMonitorWeekDay
         ' the copied array.
         _m = m
 
-        Return MyBase.ShowDialog()
+        Return MyBase.ShowDialog(Owner)
 
     End Function
     '=========================================================
@@ -474,8 +475,7 @@ Public Class Wnd_UriMonitorWeekDay
     End Sub
 
     ''' <summary>
-    ''' St is set before Focus, so the lookup fills this box and GotFocus keeps the existing undo
-    ''' text.
+    ''' St is set before Focus, so the lookup fills this box.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         St = 1
@@ -646,15 +646,15 @@ Public Class Wnd_UriMonitorWeekDay
             TextBox(txt).TabStop = True
 
             Select Case txt
-                Case St
+                Case TxtBeforeIndex
 
                 Case Else
 
-                    ' The undo text for Esc is captured only when focus arrives from a different
-                    ' box. Callers that set St before calling Focus, such as the lookup buttons
-                    ' and option labels, keep the earlier snapshot.
-                    If txt <> St Then
+                    ' The undo text for Esc is captured only when the saved text belongs to a
+                    ' different box, so focus returning to the same box keeps the snapshot.
+                    If txt <> TxtBeforeIndex Then
                         TxtBeforeStr = TextBox(txt).Text
+                        TxtBeforeIndex = txt
                     End If
 
             End Select
@@ -716,8 +716,7 @@ Public Class Wnd_UriMonitorWeekDay
 
     '20130809
     Private Sub Label16_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label16.Click
-        ' St is set before Focus, so GotFocus does not replace the Esc undo text. Setting Text
-        ' raises TextBox_Change, which moves the highlight.
+        ' St is set before Focus. Setting Text raises TextBox_Change, which moves the highlight.
         St = 5
         TextBox(St).Text = "1"
         TextBox(St).Focus()
