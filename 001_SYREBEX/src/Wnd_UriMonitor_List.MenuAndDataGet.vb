@@ -429,7 +429,7 @@ Partial Public Class Wnd_UriMonitor_List
         Dim i As Integer
         Dim fcmd1 As OleDb.OleDbCommand
         Dim fcmd2 As OleDb.OleDbCommand
-        Dim fie As OleDb.OleDbDataReader
+        Dim fie As OleDb.OleDbDataReader = Nothing
         Dim SRCRecord As Integer
         Dim wstr As String
         Dim wst As String
@@ -590,6 +590,8 @@ Partial Public Class Wnd_UriMonitor_List
             ' After an error, execution falls through to DataView and shows the DSize rows read
             ' before the failure.
             Call SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
+        Finally
+            If fie IsNot Nothing Then fie.Close()
         End Try
         ' Runs after success, error or cancel alike.
         Call DataView()
