@@ -20,7 +20,8 @@ Partial Public Class Wnd_UriMonitor_List
 
     Private Sub ExcelOutput()
         Dim FileName As String
-        Dim wbk As Object
+        Dim wbk As Object = Nothing
+        Dim aXls As Object = Nothing
 
         FileName = ""
         Select Case Mode
@@ -56,7 +57,6 @@ Partial Public Class Wnd_UriMonitor_List
 
             Call ExcelOutPutCreateFile(FileName)
 
-            Dim aXls As Object
             aXls = CreateObject("Excel.Application")
             Dim exCell As Object
             Dim exApp As Object
@@ -125,7 +125,7 @@ Partial Public Class Wnd_UriMonitor_List
                     If BunsekiStop <> 0 Then Exit For
                 Next k
             Catch ex As Exception
-
+                Throw
             End Try
 
             ' Alerts are off only around Save so Excel does not stop the export with a prompt.
@@ -140,11 +140,13 @@ Partial Public Class Wnd_UriMonitor_List
             Call MRComObject(sht)
             wbk.Close(False)
             Call MRComObject(wbk)
+            wbk = Nothing
             Call MRComObject(fls)
             Call MRComObject(exApp)
 
             aXls.Quit()
             Call MRComObject(aXls)
+            aXls = Nothing
             Try
                 System.GC.Collect()
             Catch ex As Exception
@@ -162,13 +164,27 @@ Partial Public Class Wnd_UriMonitor_List
                 SX_Msgbox("デスクトップに[" & GetShortFileName(FileName) & "]を作成しました" & vbCr & "(中止しました)", 4, APPNAME)
             End If
         Catch ex As Exception
+            If wbk IsNot Nothing Then
+                Try
+                    wbk.Close(False)
+                Catch
+                End Try
+                Call MRComObject(wbk)
+            End If
+            If aXls IsNot Nothing Then
+                Try
+                    aXls.Quit()
+                Catch
+                End Try
+                Call MRComObject(aXls)
+            End If
             Call SX_Msgbox(ex.Message, 4, APPNAME)
         End Try
 
     End Sub
 
     Private Sub CSVOutput()
-        Dim StrStream As StreamWriter
+        Dim StrStream As StreamWriter = Nothing
         Dim FileName As String
         FileName = ""
         Select Case Mode
@@ -242,7 +258,7 @@ Partial Public Class Wnd_UriMonitor_List
                             If Buff.Length > 0 Then
                                 Buff = Buff & ","
                             End If
-                            Buff = Buff & """" & .SubItems(i).Text & """"
+                            Buff = Buff & """" & CSVOutPutCC(.SubItems(i).Text).Replace("""", """""") & """"
                         Next i
                         StrStream.WriteLine(Buff)
                     End With
@@ -261,6 +277,12 @@ Partial Public Class Wnd_UriMonitor_List
                 SX_Msgbox("デスクトップに[" & GetShortFileName(FileName) & "]を作成しました" & vbCr & "(中止しました)", 4, APPNAME)
             End If
         Catch ex As Exception
+            If StrStream IsNot Nothing Then
+                Try
+                    StrStream.Close()
+                Catch
+                End Try
+            End If
             Call SX_Msgbox("CSV作成エラー" & vbCr & ex.Message, 8, APPNAME)
             Exit Sub
         End Try
