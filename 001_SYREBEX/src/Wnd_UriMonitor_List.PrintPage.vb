@@ -152,6 +152,8 @@ PrintModeA:
                 Y += 1
             Loop
 
+            e.HasMorePages = (PrnLine < PrnMax)
+
         End With
 
         GoTo PrintEND
