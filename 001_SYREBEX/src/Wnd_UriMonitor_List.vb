@@ -265,7 +265,9 @@ Partial Public Class Wnd_UriMonitor_List
 
 
         Catch ex As Exception
-
+            Cursor = Cursors.Default
+            Timer1.Interval = 10
+            Timer1.Enabled = True
         End Try
     End Sub
 
@@ -284,7 +286,7 @@ Partial Public Class Wnd_UriMonitor_List
     ''' </summary>
     Private Sub Data_Init()
         Dim cm As OleDbCommand
-        Dim dr As OleDbDataReader
+        Dim dr As OleDbDataReader = Nothing
         Dim J As Integer
         Dim ID As Integer
         Dim Wk As String
@@ -672,6 +674,7 @@ Partial Public Class Wnd_UriMonitor_List
 
 
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
         End Try
 
 
