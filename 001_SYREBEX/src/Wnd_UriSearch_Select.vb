@@ -371,6 +371,7 @@ Public Class Wnd_UriSearch_Select
                 For i = 0 To 30
                     mstr(i) = Cfg.UriSearchStr(i)
                 Next
+                frm.Dispose()
             Case 7
         End Select
     End Sub
@@ -536,6 +537,7 @@ Public Class Wnd_UriSearch_Select
                     MCmd.Parameters.AddWithValue("?", p)
                 Next
                 rd = MCmd.ExecuteReader
+                Try
 
                 Dim YesNo2 As Integer
 
@@ -595,7 +597,9 @@ Public Class Wnd_UriSearch_Select
                     ' a stopped load still shows the slips read so far.
                     If BunsekiStop <> 0 Then Exit Do
                 Loop
+                Finally
                 rd.Close()
+                End Try
             End If
 
         Catch ex As Exception
