@@ -338,7 +338,7 @@ Public Class Wnd_Uri_Regi
                 ' The saved colour is indexed by box number and restored on LostFocus. wkBackColor
                 ' allows indexes 0 to 30.
                 wkBackColor(i) = Me.TextBox(i).BackColor
-                Me.TextBox(i).Text = ""
+                If VB.Val(Kubun) <> 1 And VB.Val(Kubun) <> 3 Then Me.TextBox(i).Text = ""
                 TextBox_ChangeSub(i)
             Next
 
@@ -365,8 +365,8 @@ Public Class Wnd_Uri_Regi
     End Sub
 
     ''' <summary>
-    ''' Runs after TextBox1 is cleared in Load. That clearing fires TextChanged and sets EditFlag to
-    ''' -1, so this resets it to 0.
+    ''' Runs after Load clears TextBox1 (for Kubun other than 1 and 3). That clearing fires
+    ''' TextChanged and sets EditFlag to -1, so this resets it to 0.
     ''' </summary>
     Private Sub Data_Init()
 
@@ -645,14 +645,17 @@ Public Class Wnd_Uri_Regi
                         Dim g As System.Drawing.Graphics
                         g = Me.CreateGraphics
                         RSP_MainPrn(Me.PrintDocument1, Me.SerialPort1, g, 0, ID, 0, U1, U2, U3, Label9.Text, Label10.Text, Label11.Text, Label12.Text)
+                        g.Dispose()
                     Case 3
                         Dim g As System.Drawing.Graphics
                         g = Me.CreateGraphics
                         RSP_MainPrn(Me.PrintDocument1, Me.SerialPort1, g, 0, ID, 0, U1, U2, U3, Label9.Text, Label10.Text, Label11.Text, Label12.Text)
+                        g.Dispose()
                     Case 4
                         Dim g As System.Drawing.Graphics
                         g = Me.CreateGraphics
                         RSP_MainPrn(Me.PrintDocument1, Me.SerialPort1, g, 0, ID, 0, U1, U2, U3, Label9.Text, Label10.Text, Label11.Text, Label12.Text)
+                        g.Dispose()
                 End Select
             End If
 
