@@ -101,12 +101,14 @@ Public Class Wnd_ZipCodeDBCreate
             End With
             '   テーブル添付
             cat.Tables.Append(tbl)
+            cat.ActiveConnection.Close()
 
             'オブジェクトの破棄
             tbl = Nothing
             cat = Nothing
             ZP_Create = 0
         Catch ex As Exception
+            ZP_Create = -1
         Finally
         End Try
     End Function
@@ -243,6 +245,9 @@ Public Class Wnd_ZipCodeDBCreate
                             cn3.Close()
                             cn3.Dispose()
                         Catch ex As Exception
+                            If dataReader IsNot Nothing Then dataReader.Close()
+                            cn3.Close()
+                            cn3.Dispose()
                             SX_Msgbox(msg & "(DBｵｰﾌﾟﾝ)", 8, APPNAME)
                         End Try
                     Else
@@ -256,6 +261,9 @@ Public Class Wnd_ZipCodeDBCreate
                 cn.Close()
                 cn.Dispose()
             Catch ex As Exception
+                cn.Close()
+                cn.Dispose()
+                SX_Msgbox(msg, 8, APPNAME)
             End Try
 
         End If
