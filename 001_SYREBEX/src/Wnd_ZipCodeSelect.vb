@@ -50,7 +50,7 @@ Public Class Wnd_ZipCodeSelect
                 If St < 14 Then                 ' 選択出来る行が存在する場合
                     St += 1                     ' 選択行更新
                 Else
-                    If Pt < VScrollBar1.Maximum Then    ' 移動可能行が存在する場合
+                    If VScrollBar1.Visible = True AndAlso Pt < VScrollBar1.Maximum Then    ' 移動可能行が存在する場合
                         Pt += 1                         ' 移動行更新
                         VScrollBar1.Value = Pt
                     End If
