@@ -75,4 +75,14 @@ Public Class MailTests
             Assert.Equal("2/1/0", SRtrim(R("Status")) & "/" & SRtrim(R("Result")) & "/" & SRtrim(R("Count")))
         End Using
     End Sub
+
+    ' POP before SMTP の確認：受け手が何も返さずに切ると、待ち続けずに失敗で返る
+    <Fact>
+    Public Sub PopCheckFailsWhenServerCloses()
+        Dim L As New TcpListener(IPAddress.Loopback, 0) : L.Start()
+        Dim Server = Threading.Tasks.Task.Run(Sub() L.AcceptTcpClient().Close())
+        Dim Chk = Threading.Tasks.Task.Run(Function() ReceiveTest("127.0.0.1", CType(L.LocalEndpoint, IPEndPoint).Port, "shop", "pass"))
+        Assert.True(Chk.Wait(10000)) : L.Stop()
+        Assert.False(Chk.Result)
+    End Sub
 End Class
