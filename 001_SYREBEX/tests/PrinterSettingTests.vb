@@ -190,6 +190,23 @@ Public Class PrinterSettingTests
         Assert.False(PrintTests.Ink(B, 0, 95, 594, 841))                   '２段目も空き
     End Sub
 
+    ' バーコードスキャナの設定：範囲外の値のまま閉じても画面は残って直せる。↓で移った欄の Esc はその欄の値に戻す。
+    <Fact>
+    Public Sub ScannerSettingKeepsBoxes()
+        NewDb()
+        Dim W As Form = Open(New Wnd_OutputPrnSetting_Bar4, "TextBox2", "3")
+        Run(W, "FunctionMenu", 2)
+        Assert.Contains("売上伝票での使用区分は 1または2 で設定してください。", Msgs)
+        Assert.True(W.Visible)
+
+        W.Controls("TextBox1").Focus()
+        Application.DoEvents()
+        Run(W, "Wnd_OutputPrnSetting_Bar4_KeyDown", W, New KeyEventArgs(Keys.Down))
+        Application.DoEvents()
+        Run(W, "Wnd_OutputPrnSetting_Bar4_KeyDown", W, New KeyEventArgs(Keys.Escape))
+        Assert.Equal("3", W.Controls("TextBox2").Text)
+    End Sub
+
     ' 起動時の装置テスト：キャッシュドロアの設定（COM2）でドロアを開くコマンドがそのポートに書かれ（ポートはテストの
     ' 記録用の代わり。装置テストの F1 と同じ引数で CashDrawerOpen を呼ぶ）、レシートプリンタの設定（接続 4：IP）で試し印刷が
     ' この機械の受け口に届く。
