@@ -203,9 +203,11 @@ Public Class ReportTests
         ' 担当者別再来店率
         R = FromMain(5, 5, {"1", "2026/11/01", "2", "2026/12/31", "5", "1", "6", "2026/12/31"})
         Assert.StartsWith("2026年11月|1/2|50.00(%)|1/1|100.00(%)|2/3|66.67(%)", R(1))
-        ' 月別失客：20 日来ないと失客 → 11 月に鈴木、12 月に山田
+        ' 月別失客：20 日来ないと失客 → 11 月に鈴木、12 月に山田。失客人数・失客金額の列は覚えた幅で開く
+        Cfg.Monitor2LostMonthCLMSize(3) = 77 : Cfg.Monitor2LostMonthCLMSize(4) = 88
         R = FromMain(5, 6, {"1", "2026/11/01", "2", "2026/12/31", "5", "20"})
         Assert.Equal({"2026年11月|9,000|1人|2,000", "2026年12月|1,000|1人|2,667"}, R.Skip(1).Take(2))
+        Assert.Equal({77, 88}, {Cfg.Monitor2LostMonthCLMSize(3), Cfg.Monitor2LostMonthCLMSize(4)})
         Assert.Empty(Msgs)
     End Sub
 
@@ -240,6 +242,12 @@ Public Class ReportTests
         Run(L, "FunctionMenu", 4)
         Assert.Equal({"1|1|"}, Rows(L).Where(Function(X) X.Length > 0 AndAlso Char.IsDigit(X(0))).Select(Function(X) X.Substring(0, 4)))
         L.Close()
+        ' 返品で合計が負の顧客・商品も回数（数量）順に並ぶ：高橋 カラー -2 を２回（２回来店、カラーは４行）
+        Slip("2026/12/02", "3", "1", "2", "-2")
+        Slip("2026/12/03", "3", "1", "2", "-2")
+        P = P.Concat({"10", "2"}).ToArray()
+        Assert.Equal("山田,高橋", Col(FromMain(7, 1, P), 3))
+        Assert.Equal("カラー,カット", Col(FromMain(7, 2, P), 2))
     End Sub
 
     ' 条件画面の検査（期間の逆・無効なコード・範囲外）と絞り込み（性別・年齢・担当）
@@ -287,6 +295,7 @@ Public Class ReportTests
         NewDb()
         Slips()
         Cfg.PrnPublic = "PDF"
+        Sql("UPDATE [Tks] SET [Name]=? WHERE [Code]='3'", "高""橋" & vbCrLf & "様")
         Cond(New Wnd_Monitor2_Lost, "2", "20", "8", "2026/12/10")
         Dim L As New Wnd_Monitor2_Lost_List
         L.PrintDocument1.PrintController = New Printing.PreviewPrintController    '印刷は紙（PDF）に出さない
@@ -323,6 +332,7 @@ Public Class ReportTests
         Assert.Equal(4, Lines.Length)
         Assert.StartsWith("""最終来店"",""未来店"",""最終担当"",""コード""", Lines(0))
         Assert.StartsWith("""2026/11/02"",""38日"",""田中(2)"",""2""", Lines(1))
+        Assert.Contains(",""高""""橋、様"",", Lines(2))                  '改行は「、」、" は "" にする
         ' 顧客リスト/ＤＭへ：一覧の顧客コードを渡して顧客リストが開く
         Out(5)
         Assert.Equal(2, TKSDMLISTDATASize)
