@@ -83,13 +83,14 @@ Public Class MsgboxTests
         Wnd.Dispose()
     End Sub
 
-    ' POS のメッセージボックスも最初のボタンで 64、2番目で 128
+    ' POS のメッセージボックスも最初のボタンで 64、2番目で 128（文言が空でも）
     <Fact>
     Public Sub PosBoxAnswers64And128()
-        Using Presser As New BoxPresser("Button1", "Button2")
+        Using Presser As New BoxPresser("Button1", "Button2", "Button2")
             Assert.Equal(64, POSSX_Msgbox("このﾃﾞｰﾀを削除しますか？", 17, APPNAME))
             Assert.Equal(128, POSSX_Msgbox("このﾃﾞｰﾀを削除しますか？", 17, APPNAME))
-            Assert.Equal({2, 2}, Presser.Shown.ToArray)
+            Assert.Equal(128, POSSX_Msgbox("", 17, APPNAME))
+            Assert.Equal({2, 2, 2}, Presser.Shown.ToArray)
         End Using
     End Sub
 

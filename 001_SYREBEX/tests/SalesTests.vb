@@ -130,10 +130,16 @@ Public Class SalesTests
         Assert.Equal("1", Box(W2, "TextBox1").Text)
         Assert.Equal("カット", Box(W2, "TextBox13").Text)
 
-        ' 数量を2にして登録（精算は閉じるだけ）→ 合計とポイントが変わる
+        ' 数量を2、区分を3にして登録（精算は閉じるだけ）→ 合計とポイントが変わる。精算画面の預りは合計、釣銭は空
         Box(W2, "TextBox14").Text = "2"
-        Dialogs.Enqueue(Function(F) Run(F, "FunctionMenu", 2) Is Nothing)
+        Box(W2, "TextBox6").Text = "3"
+        Dim Shown As String = ""
+        Dialogs.Enqueue(Function(F)
+                            Shown = Box(F, "TextBox1").Text & "/" & Box(F, "RefTxt2").Text
+                            Return Run(F, "FunctionMenu", 2) Is Nothing
+                        End Function)
         Run(W2, "FunctionMenu", 7)
+        Assert.Equal("2,700/", Shown)
         Assert.Equal("2,700", Sql("SELECT [Total] FROM [Uri_Main] WHERE [Index]=?", ID))
         Assert.Equal("22", Sql("SELECT [Point] FROM [Tks] WHERE [Code]='1'"))
 
