@@ -248,6 +248,27 @@ Public Class SalesTests
         Dialogs.Enqueue(Pick)
         Run(W, "RefButton_Click", W.Controls.Find("Button19", True)(0), EventArgs.Empty)
         Assert.Equal("1", Box(W, "TextBox7").Text)
+
+        ' POS の担当選択：9人を出してから 1 で絞ると、空いた2行目を押しても前の検索の担当は選ばれない
+        For N As Integer = 2 To 9
+            Sql("INSERT INTO [Staff]([Index],[Code],[Name],[SectionCode]) VALUES (?,?,?,'1')", N.ToString("00000000"), N.ToString, "担当" & N)
+        Next
+        Dim P As New Wnd_POS_Regi
+        P.Show(0, 0, 600, 800, 1, Color.Black)
+        Application.DoEvents()
+        Dim Lines As String = ""
+        Dialogs.Enqueue(Function(F)
+                            Box(F, "TextBox1").Text = "1"
+                            Run(F, "FunctionMenu", 90)
+                            Lines = Box(F, "CodeLbl1").Text & "/" & Box(F, "CodeLbl2").Text
+                            Run(F, "SelFunc", 1)
+                            If F.Visible Then Run(F, "FunctionMenu", 99)
+                            Return True
+                        End Function)
+        Run(P, "RefarenceInput", 2)
+        Assert.Equal("1/", Lines)
+        Assert.Equal("", Box(P, "TextBox2").Text)
+        P.Close()
     End Sub
 
     ' POS：バーコード（2＋商品コード8桁）で明細を入れて F7 → [Uri_Main] Pos=2 → 精算：2000 円預かって釣銭 900、ドロアを開くコマンドは
