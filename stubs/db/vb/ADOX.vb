@@ -56,6 +56,11 @@ Namespace Global.ADOX
         Public Sub let_ActiveConnection(ByVal pVal As Object)
             Path = New JetConnStr(CStr(pVal)).Source
         End Sub
+
+        ''' <summary>
+        ''' カタログの接続。このスタブは表を書くたびに開いて閉じるので、Close で閉じるものはない。
+        ''' </summary>
+        Public ReadOnly Property ActiveConnection As New ADODB.Connection
     End Class
 
     Public Class Tables
