@@ -134,6 +134,7 @@ Partial Public Class Wnd_TksDMList_List
             DbReader.Close()
 
         Catch ex As Exception
+            If DbReader IsNot Nothing Then DbReader.Close()
             SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
         End Try
 
