@@ -178,6 +178,23 @@ Public Class CustomerTests
     <Fact>
     Public Sub ListShowsCustomersAndBulkChange()
         NewDb()
+        ' 抽出条件の画面：Enter で技術分類(23)→技術小分類(31)→技術(24)と進み、Esc は移った欄を入ったときの値に戻す
+        Cfg.ItemClass1SearchCodeMode = 1
+        Cfg.ItemClass2SearchCodeMode = 1
+        Dim C As New Wnd_TksDMList
+        C.Show()
+        Application.DoEvents()
+        Box(C, "TextBox23").Text = "A"
+        Box(C, "TextBox31").Text = "B"
+        Run(C, "TextBox_GotFocus", Box(C, "TextBox23"), EventArgs.Empty)
+        Run(C, "Wnd_TksDMList_KeyDown", C, New KeyEventArgs(Keys.Enter))
+        Box(C, "TextBox31").Text = "C"
+        Run(C, "Wnd_TksDMList_KeyDown", C, New KeyEventArgs(Keys.Escape))
+        Assert.Equal("B", Box(C, "TextBox31").Text)
+        Run(C, "Wnd_TksDMList_KeyDown", C, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(24, C.GetType().GetField("St", NP).GetValue(C))
+        C.Close()
+
         For I As Integer = 1 To 2
             Sql("INSERT INTO [Tks] ([Index],[Code],[Name],[Resign],[Sex],[DMResign],[CODEINDEX]) VALUES (?,?,?,?,?,?,?)",
                 I.ToString("00000000"), I.ToString, "客" & I, "1", "1", "1", I.ToString("00000000"))
@@ -213,8 +230,8 @@ Public Class CustomerTests
     <Fact>
     Public Sub ListOutputsCsvAndExcelToDesktop()
         NewDb()
-        Sql("INSERT INTO [Tks] ([Index],[Code],[Name],[Addr1],[Resign],[DMResign],[CODEINDEX]) VALUES (?,?,?,?,?,?,?)",
-            "00000001", "1", "山田 花子", "東京都千代田区1-1", "1", "1", "00000001")
+        Sql("INSERT INTO [Tks] ([Index],[Code],[Name],[Addr1],[Resign],[DMResign],[CODEINDEX],[MotiveMemo]) VALUES (?,?,?,?,?,?,?,?)",
+            "00000001", "1", "山田 花子", "東京都千代田区1-1", "1", "1", "00000001", "紹介" & vbCrLf & """友人""")
         For I As Integer = 0 To 100
             Cfg.TksDMListStr(I) = ""
         Next
@@ -238,6 +255,23 @@ Public Class CustomerTests
                        End Sub
             Run(L, "FunctionMenu", 3)
         Next
+
+        ' 印刷 F1:一覧（4 行＝1 件）と F2:住所録（8 行＝1 件）：1 件でページが埋まっても白紙のページを足さない
+        For Each Kind As Integer In {1, 2}
+            Cfg.PrnPublicLineMax = If(Kind = 1, 4, 8)
+            Dim Pc As New Printing.PreviewPrintController
+            L.PrintDocument1.PrintController = Pc
+            L.PrintDocument4.PrintController = Pc
+            OnDialog = Sub(F As Form)
+                           OnDialog = Sub(G As Form)
+                                          Box(G, "TextBox1").Text = "t"
+                                          Run(G, "FunctionMenu", 1)
+                                      End Sub
+                           Run(F, "FunctionMenu", CShort(Kind))
+                       End Sub
+            Run(L, "FunctionMenu", 3)
+            Assert.Single(Pc.GetPreviewPageInfo())
+        Next
         L.Close()
 
         Dim Csv As String = Path.Combine(DesktopFolder(), Name & ".csv")
@@ -246,6 +280,7 @@ Public Class CustomerTests
         Assert.Equal(2, Lines.Length)
         Assert.StartsWith("""1"","""",""山田 花子"",", Lines(1))
         Assert.Contains("""東京都千代田区1-1""", Lines(1))
+        Assert.EndsWith("""紹介、""""友人"""""","""",""""", Lines(1))  '動機メモの改行は「、」、" は "" に
         Using S As Stream = File.OpenRead(Xls), B As New ClosedXML.Excel.XLWorkbook(S)
             Assert.Equal("山田 花子", B.Worksheet(1).Cell(2, 3).GetString())
             Assert.Equal("東京都千代田区1-1", B.Worksheet(1).Cell(2, 8).GetString())
