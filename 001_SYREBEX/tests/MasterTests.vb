@@ -200,5 +200,47 @@ Public Class MasterTests
         Assert.Equal("1", Box(W, "TextBox2").Text)
         Assert.Equal("2", Box(W, "TextBox4").Text)
         W.Close()
+
+        ' 開いていた商品が別の端末で消されていても、次（12）は一つ後の商品を出す
+        W = Open(GetType(Wnd_Item), 1, Item_GetIndex("101"))
+        Sql("DELETE FROM [Item] WHERE [Code]='101'")
+        Run(W, "FunctionMenu", 12)
+        Assert.Equal("102", Box(W, "TextBox1").Text)
+        W.Close()
+    End Sub
+
+    ' 検索画面：一画面（15 行）以下で PageDown、15 行を超えて↓を押し続けても、選んだ行で決定できる
+    <Fact>
+    Public Sub PickerRowKeptAfterPageDownAndDown()
+        Dim Pickers(,) As Object = {
+            {GetType(Wnd_StaffSearch), "Staff"},
+            {GetType(Wnd_SectionSearch), "Section"},
+            {GetType(Wnd_ItemClass1Search), "ItemClass1"},
+            {GetType(Wnd_ItemClass2Search), "ItemClass2"},
+            {GetType(Wnd_ItemUnitSearch), "Unit"},
+            {GetType(Wnd_ItemSearch), "Item"}}
+        NewDb()
+        For K As Integer = 0 To Pickers.GetLength(0) - 1
+            Dim T As Type = Pickers(K, 0)
+            For Each Rows As Integer In {1, 20}
+                For N As Integer = CInt(Sql("SELECT COUNT(*) FROM [" & Pickers(K, 1) & "]")) + 1 To Rows
+                    Sql("INSERT INTO [" & Pickers(K, 1) & "]([Index],[Code],[Name],[CODEINDEX]) VALUES (?,?,?,?)", N.ToString("00000000"), N.ToString, "名" & N, N.ToString("00000000"))
+                Next
+                If T Is GetType(Wnd_StaffSearch) Then Sql("UPDATE [Staff] SET [Resign]='1'")
+                Dim Key As Keys = If(Rows = 1, Keys.PageDown, Keys.Down)
+                Dialogs.Enqueue(Sub(S As Form)
+                                    Run(S, "Timer1_Tick", Nothing, EventArgs.Empty)     '一覧を読む
+                                    Box(S, "TextBox1").Focus()
+                                    For P As Integer = 1 To 25
+                                        Run(S, T.Name & "_KeyDown", S, New KeyEventArgs(Key))
+                                    Next
+                                    Run(S, "FunctionMenu", 1)
+                                    If S.DialogResult <> DialogResult.OK Then Run(S, "FunctionMenu", 2)
+                                End Sub)
+                Cfg.WinStr(1) = ""
+                Assert.Equal(DialogResult.OK, ShowPicker(T))
+                Assert.Equal(Sql("SELECT [Index] FROM [" & Pickers(K, 1) & "] WHERE [Code]=?", Cfg.WinStr(2)), Cfg.WinStr(1))
+            Next
+        Next
     End Sub
 End Class
