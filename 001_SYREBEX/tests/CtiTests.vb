@@ -76,4 +76,25 @@ Public Class CtiTests
         End Try
     End Sub
 
+    ' 着信が一画面に収まる（スクロールバーなし）ときに PageDown を押しても、一覧の行は消えない
+    <Fact>
+    Public Sub CallListKeepsRowsOnPageDown()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        Try
+            CTI_Read()
+            CTI_WriteStr("TEL20312345678", Now.ToString("yyyyMMddHHmmss"))
+            Dim List As New Wnd_CTI
+            List.Show()
+            List.GetType().GetMethod("Wnd_CTI_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(List, {List, New KeyEventArgs(Keys.PageDown)})
+            Assert.Equal("0312345678", List.Controls("DTelLbl1").Text)
+        Finally
+            EndTest()
+            MDB_Close()
+        End Try
+    End Sub
+
 End Class
