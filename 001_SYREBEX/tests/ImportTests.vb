@@ -50,6 +50,9 @@ Public Class ImportTests
         For Each K As Integer() In {({1, 1}), ({3, 2}), ({9, 3})}        '顧客コード・顧客名・電話番号 ← 1・2・3 列目
             CType(W.Controls("ComboBox" & K(0)), ComboBox).SelectedIndex = K(1)
         Next
+        Dim LV = CType(W.Controls("ListView1"), ListView)                '見本は顧客の 21 項目を並べる（ファイルの列数ではない）
+        Assert.Equal({21, 21}, {LV.Columns.Count, LV.Items(0).SubItems.Count})
+        Assert.Equal("03-1234-5678", LV.Items(0).SubItems(8).Text)
         Run(W, "FunctionMenu", 1)
         OpenFile(W, Xls)                                                '割り当てはそのまま
         W.Controls("TextBox3").Text = "1"                               '追記
