@@ -57,12 +57,17 @@ Public Class ImportTests
         OpenFile(W, Xls)                                                '割り当てはそのまま
         W.Controls("TextBox3").Text = "1"                               '追記
         Run(W, "FunctionMenu", 1)
-        Assert.Equal({"顧客データを全て削除してから追記します", "2件読み込みました", "顧客データを追記して読込ます", "1件読み込みました"}, Msgs.ToArray())
+        ' 顧客コードの無い行は 1 行目だけが書ける（[Code] は重複できない）：2 行目は数えず、後の行も書く
+        Dim Csv2 As String = Cfg.DataPath & "tks2.csv"
+        File.WriteAllText(Csv2, ",小林,03-5555-0001" & vbCrLf & ",中村,03-5555-0002" & vbCrLf & "1004,高橋,03-5555-0004" & vbCrLf, Text.Encoding.GetEncoding(932))
+        OpenFile(W, Csv2)
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal({"顧客データを全て削除してから追記します", "2件読み込みました", "顧客データを追記して読込ます", "1件読み込みました", "顧客データを追記して読込ます", "2件読み込みました"}, Msgs.ToArray())
         Dim Cmd = Db.CreateCommand(), Got As New List(Of String)
         Cmd.CommandText = "SELECT [Code],[Name],[Tel],[Tel_Last4] FROM [Tks] ORDER BY [Code]"
         Using R = Cmd.ExecuteReader()
             Do While R.Read() : Got.Add(SRtrim(R("Code")) & "|" & SRtrim(R("Name")) & "|" & SRtrim(R("Tel")) & "|" & SRtrim(R("Tel_Last4"))) : Loop
         End Using
-        Assert.Equal({"1001|山田花子|03-1234-5678|5678", "1002|佐藤, 太郎|090-1111-2222|2222", "1003|鈴木一郎|045-222-3333|3333"}, Got.ToArray())
+        Assert.Equal({"|小林|03-5555-0001|0001", "1001|山田花子|03-1234-5678|5678", "1002|佐藤, 太郎|090-1111-2222|2222", "1003|鈴木一郎|045-222-3333|3333", "1004|高橋|03-5555-0004|0004"}, Got.ToArray())
     End Sub
 End Class
