@@ -177,6 +177,32 @@ Public Class ReportTests
         Assert.Empty(Msgs)
     End Sub
 
+    ' 売上モニタの一覧：CSV は値の「"」を二重にする。行がちょうど１頁を埋めると印刷は１頁
+    <Fact>
+    Public Sub SalesMonitorListCsvAndPrintPages()
+        NewDb()
+        Sql("UPDATE [Tks] SET [Name]=? WHERE [Code]='2'", "鈴木""S""")
+        Slips()
+        Cfg.PrnPublic = "PDF"
+        FromMain(3, 3, {"1", "2026/11/01", "2", "2026/11/30"})     '任意指定（伝票明細）
+        Dim U As New Wnd_UriMonitor_List
+        Dim N As Integer = Rows(U).Count
+        Directory.CreateDirectory(DesktopFolder())
+        Dim Csv As String = Path.Combine(DesktopFolder(), U.Text & ".csv")
+        File.Delete(Csv)
+        Run(U, "CSVOutput")
+        Dim Text As String = File.ReadAllText(Csv, System.Text.Encoding.Default)
+        File.Delete(Csv)
+        Assert.Contains(",""鈴木""""S"""""",", Text)
+        Cfg.PrnPublicLineMax = N + 3                               '見出し３行＋全行で１頁
+        U.PrintDocument1.PrintController = New Printing.PreviewPrintController
+        Dim Pages As Integer = 0
+        AddHandler U.PrintDocument1.PrintPage, Sub() Pages += 1
+        Run(U, "ListPrn", 0)
+        Assert.Equal(1, Pages)
+        U.Close()
+    End Sub
+
     ' F5 顧客分析：６つの一覧がそれぞれ正しい顧客（人数）を出す
     <Fact>
     Public Sub CustomerAnalysesListRightCustomers()
