@@ -101,6 +101,33 @@ Public Class CustomerTests
         Assert.Equal("佐藤", Sql("SELECT [Name] FROM [Tks] WHERE [Code]=?", "1"))
     End Sub
 
+    ' 検索画面で↓を押し続けても最後の頁で止まり、最後の行を選んで決定できる
+    <Fact>
+    Public Sub SearchDownStopsAtLastRow()
+        NewDb()
+        For I As Integer = 1 To 20
+            Sql("INSERT INTO [Motive]([Index],[Code],[Name],[Kana],[CODEINDEX]) VALUES (?,?,?,'ﾘﾕｳ',?)",
+                I.ToString("00000000"), I.ToString(), "理由" & I, I.ToString("0000000000"))
+        Next
+        Cfg.TksMotiveSearchCodeMode = 1
+        ' 一覧の読み込みは画面の Load の中（DoEvents あり）なので、読み終わるまでタイマーで待つ
+        OnDialog = Sub(F As Form)
+                       Dim T As New System.Windows.Forms.Timer With {.Interval = 50}
+                       AddHandler T.Tick, Sub()
+                                              If Box(F, "Panel1").Visible Then Return
+                                              T.Stop()
+                                              For I As Integer = 1 To 25
+                                                  Run(F, "Wnd_TksMOtiveSearch_KeyDown", F, New KeyEventArgs(Keys.Down))
+                                              Next
+                                              Run(F, "FunctionMenu", 1)
+                                              If F.Visible Then Run(F, "FunctionMenu", 2)
+                                          End Sub
+                       T.Start()
+                   End Sub
+        Assert.Equal(DialogResult.OK, New Wnd_TksMOtiveSearch().ShowDialog(Nothing, 0, ""))
+        Assert.Equal("20", Cfg.WinStr(2))
+    End Sub
+
     ' 名前が空、コードが他の顧客と同じなら登録しない
     <Fact>
     Public Sub SaveRefusesEmptyNameAndDuplicateCode()
