@@ -312,6 +312,17 @@ Public Class ReportTests
         Cond(New Wnd_Monitor2_Next, "1", "2026/01/01", "2", "2027/12/31", "4", "2")
         Assert.Empty(Rows(New Wnd_Monitor2_Next_List))
         Application.OpenForms.Cast(Of Form).Last().Close()
+        ' 売上モニタ（任意指定）：出力区分 2 で並び順の欄が隠れても、Enter で進めば最後の欄から集計する
+        Dim U As New Wnd_UriMonitor
+        U.Show()
+        Application.DoEvents()
+        Box(U, "TextBox1").Text = "2026/11/01"
+        Box(U, "TextBox2").Text = "2026/11/30"
+        Box(U, "TextBox11").Text = "2"
+        For N As Integer = 1 To 15
+            If U.Visible Then Run(U, "Wnd_UriMonitor_KeyDown", U, New KeyEventArgs(Keys.Enter))
+        Next
+        Assert.Equal(DialogResult.OK, U.DialogResult)
         Assert.Empty(Msgs)
     End Sub
 
