@@ -200,7 +200,7 @@ Module Bas_520JAN
             Next sp
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
         ' With the outer guards, 12 encoded digits give 3 + 42 + 5 + 42 + 3 = 95 modules.

@@ -1418,7 +1418,7 @@ Module Bas_900VB6ConvenienceModule
                         End If
                     Next
                 Catch ex As Exception
-                    Stop
+                    If System.Diagnostics.Debugger.IsAttached Then Stop
                 End Try
             End If
         Catch ex As Exception
@@ -1469,7 +1469,7 @@ Module Bas_900VB6ConvenienceModule
                     End If
                 Next
             Catch ex As Exception
-                Stop
+                If System.Diagnostics.Debugger.IsAttached Then Stop
             End Try
         End If
     End Sub

@@ -391,7 +391,7 @@ Partial Public Class Wnd_CTI
             Pt = VScroll1.Value
             DataView()
         Catch er As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

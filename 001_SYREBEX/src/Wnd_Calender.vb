@@ -287,7 +287,7 @@ Public Class Wnd_Calender
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            System.Diagnostics.Debugger.Break()
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         End Try
     End Sub
 
@@ -321,7 +321,7 @@ Public Class Wnd_Calender
             MonthCalendar1.SelectionEnd = MonthCalendar1.SelectionStart
 
         Catch ex As Exception
-            System.Diagnostics.Debugger.Break()
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         End Try
         ' Reset after the text is filled, because TextBox_Change is already attached and has just
         ' set EditFlag to -1.

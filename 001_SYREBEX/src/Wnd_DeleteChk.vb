@@ -109,7 +109,7 @@ Public Class Wnd_DeleteChk
             Me.KeyPreview = True
             Me.ActiveControl() = TextBox(TxtInitialize)
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub

@@ -197,9 +197,7 @@ Partial Public Class Wnd_Item
                 dr.Close()
             End If
         Catch ex As System.Exception
-            If System.Diagnostics.Debugger.IsAttached Then
-                System.Diagnostics.Debugger.Break()
-            End If
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         End Try
 
         ' After any record move, focus returns to the first input field.

@@ -130,7 +130,7 @@ Public Class Wnd_ItemClass1Search
             Next
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
         Pt = 0
@@ -522,7 +522,7 @@ Public Class Wnd_ItemClass1Search
             End If
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub Data_Init()
@@ -721,7 +721,7 @@ Public Class Wnd_ItemClass1Search
                     End If
             End Select
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub VScroll1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs)
@@ -729,7 +729,7 @@ Public Class Wnd_ItemClass1Search
             Pt = VScroll1.Value
             DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

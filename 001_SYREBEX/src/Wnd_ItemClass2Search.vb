@@ -127,7 +127,7 @@ Public Class Wnd_ItemClass2Search
                 Call DBRead()
             Next
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
         Pt = 0
@@ -587,7 +587,7 @@ Public Class Wnd_ItemClass2Search
                 Timer1.Enabled = True
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 
@@ -815,7 +815,7 @@ Public Class Wnd_ItemClass2Search
                     End If
             End Select
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     '********************************************************************************
@@ -827,7 +827,7 @@ Public Class Wnd_ItemClass2Search
             Pt = VScroll1.Value
             Call DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

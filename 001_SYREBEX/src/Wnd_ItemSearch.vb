@@ -149,7 +149,7 @@ Public Class Wnd_ItemSearch
                 DBRead()
             Next
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
         Pt = 0
         If ItemDataSize > DATALINEMAX Then
@@ -658,7 +658,7 @@ Public Class Wnd_ItemSearch
                 Timer1.Enabled = True
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     '   変数初期化
@@ -913,7 +913,7 @@ Public Class Wnd_ItemSearch
             End Select
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub
@@ -923,7 +923,7 @@ Public Class Wnd_ItemSearch
             Pt = VScroll1.Value
             DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick

@@ -92,7 +92,7 @@ Public Class Wnd_ItemUnitSearch
                 DBRead()                        'DBレコードの読込
             Next
         Catch objErr
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
         '
         Pt = 0
@@ -518,7 +518,7 @@ Public Class Wnd_ItemUnitSearch
                 Timer1.Enabled = True
             End If
         Catch objErr As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     '
@@ -720,7 +720,7 @@ Public Class Wnd_ItemUnitSearch
                     '特になし
             End Select
         Catch objErr As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     '
@@ -729,7 +729,7 @@ Public Class Wnd_ItemUnitSearch
             Pt = VScroll1.Value
             DataView()
         Catch objErr As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     '

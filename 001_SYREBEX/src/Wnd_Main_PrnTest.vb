@@ -272,7 +272,7 @@ Public Class Wnd_Main_PrnTest
             ' キーボードからの入力に対するテスト処理用変数定義(END)
             '
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -74,7 +74,7 @@ Public Class Wnd_Monitor2_New_List
             End If
             Exit Sub
         Catch ex As Exception
-            System.Diagnostics.Debugger.Break()
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         End Try
     End Sub
     Private Sub Wnd_Monitor2_New_List_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

@@ -331,7 +331,7 @@ Public Class Wnd_Monitor2_RepeatStaff
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -24,7 +24,7 @@ Public Class Wnd_Monitor2_RepeatStaff_List
                 Next
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub Wnd_Monitor2_RepeatStaff_List_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -659,7 +659,7 @@ Public Class Wnd_Monitor2_RepeatStaff_List
                 End With
             Next
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
             SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
         End Try
         Call DataView()

@@ -58,7 +58,7 @@ Public Class Wnd_Monitor2_Repeat_List
         Exit Sub
 
 ERR_TRAP:
-        Stop
+        If System.Diagnostics.Debugger.IsAttached Then Stop
 
     End Sub
     Private Sub Wnd_Monitor2_Repeat_List_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

@@ -68,7 +68,7 @@ Public Class Wnd_Monitor3_ItemClass_List
                 Next
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

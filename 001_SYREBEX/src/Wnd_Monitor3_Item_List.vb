@@ -70,7 +70,7 @@ Public Class Wnd_Monitor3_Item_List
                 Next
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
             Exit Sub
         End Try
     End Sub
@@ -219,7 +219,7 @@ Public Class Wnd_Monitor3_Item_List
             Timer1.Interval = 10
             Timer1.Enabled = True
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
             Exit Sub
         End Try
 

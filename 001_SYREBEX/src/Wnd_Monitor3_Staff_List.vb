@@ -72,7 +72,7 @@ Public Class Wnd_Monitor3_Staff_List
                 Next
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub

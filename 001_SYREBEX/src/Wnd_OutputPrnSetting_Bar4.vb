@@ -317,7 +317,7 @@ Public Class Wnd_OutputPrnSetting_Bar4
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            System.Diagnostics.Debugger.Break()
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         End Try
 
     End Sub

@@ -363,7 +363,7 @@ Public Class Wnd_POS
 
         Catch ex As Exception
 
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
 
         End Try
     End Sub

@@ -352,7 +352,7 @@ Public Class Wnd_POS_Change_In
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -376,7 +376,7 @@ Public Class Wnd_POS_Change_Out
             Me.KeyPreview = True
             Me.ActiveControl = TextBox(TxtInitialize)
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

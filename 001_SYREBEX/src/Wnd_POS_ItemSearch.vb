@@ -456,7 +456,7 @@ Public Class Wnd_POS_ItemSearch
                         index = index + 1
                     Next
                 Catch ex As Exception
-                    Stop
+                    If System.Diagnostics.Debugger.IsAttached Then Stop
                 End Try
                 'MY
 
@@ -517,7 +517,7 @@ Public Class Wnd_POS_ItemSearch
             Me.ActiveControl = Me.TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub
@@ -814,7 +814,7 @@ Public Class Wnd_POS_ItemSearch
 
                 End If
             Catch ex As Exception
-                Stop
+                If System.Diagnostics.Debugger.IsAttached Then Stop
             End Try
 
         Next

@@ -135,7 +135,7 @@ Partial Public Class Wnd_POS_Regi
             Dr.Close()
             Exit Sub
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
             Try
                 With ND(N)
                     .ItemCode = ""
@@ -233,7 +233,7 @@ Partial Public Class Wnd_POS_Regi
 
             Tran.Commit()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
             If Tran IsNot Nothing Then
                 Try
                     Tran.Rollback()

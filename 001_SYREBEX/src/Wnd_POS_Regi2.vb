@@ -416,7 +416,7 @@ Public Class Wnd_POS_Regi2
                     i = i + 1
                 Next
             Catch ex As Exception
-                Stop
+                If System.Diagnostics.Debugger.IsAttached Then Stop
             End Try
             ' ResizeRedraw makes every resize raise Paint, which is where DrawControlsForm
             ' rescales the controls.
@@ -459,7 +459,7 @@ Public Class Wnd_POS_Regi2
             Me.KeyPreview = True
             Me.ActiveControl = TextBox(TxtInitialize)
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
 

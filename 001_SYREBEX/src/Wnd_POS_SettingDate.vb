@@ -326,7 +326,7 @@ Public Class Wnd_POS_SettingDate
             '初期フォーカス
             ActiveControl = TextBox(TxtInitialize)
         Catch ex As Exception
-            Debugger.Break()
+            If Debugger.IsAttached Then Debugger.Break()
         End Try
     End Sub
 

@@ -387,7 +387,7 @@ Public Class Wnd_POS_StaffSearch
                     index = index + 1
                 Next
             Catch ex As Exception
-                Stop
+                If System.Diagnostics.Debugger.IsAttached Then Stop
             End Try
             'ボーダー無しでリサイズ可能 
             Me.SetStyle(ControlStyles.ResizeRedraw, True)
@@ -426,7 +426,7 @@ Public Class Wnd_POS_StaffSearch
             Me.KeyPreview = True
             Me.ActiveControl = TextBox(TxtInitialize)
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub

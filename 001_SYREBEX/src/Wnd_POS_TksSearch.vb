@@ -397,7 +397,7 @@ Public Class Wnd_POS_TksSearch
                     Cnt = Cnt + 1                               'オブジェクトポインター更新
                 Next Obj
             Catch ex As Exception
-                Stop
+                If System.Diagnostics.Debugger.IsAttached Then Stop
             End Try
 
             ' This makes a resize raise Paint, and Paint is what rescales the controls.
@@ -431,7 +431,7 @@ Public Class Wnd_POS_TksSearch
             KeyPreview = True                                   'キーイベント使用宣言
             ActiveControl = TextBox(TxtInitialize)
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

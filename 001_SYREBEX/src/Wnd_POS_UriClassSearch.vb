@@ -429,7 +429,7 @@ Public Class Wnd_POS_UriClassSearch
                     CountIndex = CountIndex + 1
                 Next
             Catch ex As Exception
-                Stop
+                If System.Diagnostics.Debugger.IsAttached Then Stop
             End Try
 
             Me.SetStyle(ControlStyles.ResizeRedraw, True)
@@ -473,7 +473,7 @@ Public Class Wnd_POS_UriClassSearch
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

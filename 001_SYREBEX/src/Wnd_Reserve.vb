@@ -132,7 +132,7 @@ Public Class Wnd_Reserve
                 Cfg.ReserveWndHeight = Height
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub Wnd_Reserve_GotFocus(sender As Object, e As EventArgs) Handles Me.GotFocus

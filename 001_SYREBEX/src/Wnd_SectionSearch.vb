@@ -110,7 +110,7 @@ Public Class Wnd_SectionSearch
             Next
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
         Pt = 0
@@ -508,7 +508,7 @@ Public Class Wnd_SectionSearch
                 Timer1.Enabled = True
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
 
@@ -710,7 +710,7 @@ Public Class Wnd_SectionSearch
 
             End Select
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     '
@@ -722,7 +722,7 @@ Public Class Wnd_SectionSearch
             Pt = VScroll1.Value
             DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub

@@ -129,7 +129,7 @@ Public Class Wnd_StaffSearch
                     Call DBRead()
                 Next
             Catch ex As Exception
-                Stop
+                If System.Diagnostics.Debugger.IsAttached Then Stop
             End Try
 
             ' The old position can lie past the end of the new result, so the page and the
@@ -608,7 +608,7 @@ Public Class Wnd_StaffSearch
             End If
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub
@@ -829,7 +829,7 @@ Public Class Wnd_StaffSearch
                     End If
             End Select
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 
@@ -838,7 +838,7 @@ Public Class Wnd_StaffSearch
             Pt = VScroll1.Value
             Call DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

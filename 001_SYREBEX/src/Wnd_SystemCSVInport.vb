@@ -308,7 +308,7 @@ Public Class Wnd_SystemCSVInport
             Timer1.Enabled = True
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 
@@ -754,7 +754,7 @@ Public Class Wnd_SystemCSVInport
             Next
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
         DataSet = 0

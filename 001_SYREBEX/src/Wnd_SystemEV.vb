@@ -601,7 +601,7 @@ Public Class Wnd_SystemEV
                                     End Select
                                     Cfg.DataPath = s1                                   '元に戻す。
                                 Catch exc As Exception
-                                    System.Diagnostics.Debugger.Break()
+                                    If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
                                 End Try
                             Else
                                 RTN = -1

@@ -110,7 +110,7 @@ Public Class Wnd_SystemInitImg_for_zalvinia
             ' Lets the form see function keys before the focused control does.
             Me.KeyPreview = True
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

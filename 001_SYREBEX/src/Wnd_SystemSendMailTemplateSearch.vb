@@ -109,7 +109,7 @@ Public Class Wnd_SystemSendMailTemplateSearch
             Next
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
         ' Pt is the zero-based record index shown in the top row.
@@ -566,7 +566,7 @@ Public Class Wnd_SystemSendMailTemplateSearch
             End If
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub
@@ -817,7 +817,7 @@ Public Class Wnd_SystemSendMailTemplateSearch
                     End If
             End Select
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub
@@ -831,7 +831,7 @@ Public Class Wnd_SystemSendMailTemplateSearch
             Pt = VScroll1.Value
             DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

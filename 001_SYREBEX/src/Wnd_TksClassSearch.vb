@@ -151,7 +151,7 @@ Partial Public Class Wnd_TksClassSearch
 
         Catch ex
             SX_Msgbox(ex.Message, 8, APPNAME)
-            Debugger.Break()
+            If Debugger.IsAttached Then Debugger.Break()
 
         End Try
 
@@ -612,7 +612,7 @@ Partial Public Class Wnd_TksClassSearch
             End If
 
         Catch ex
-            Debugger.Break()
+            If Debugger.IsAttached Then Debugger.Break()
         End Try
 
 
@@ -847,7 +847,7 @@ Partial Public Class Wnd_TksClassSearch
 
             End Select
         Catch ex
-            Debugger.Break()
+            If Debugger.IsAttached Then Debugger.Break()
         End Try
     End Sub
 
@@ -860,7 +860,7 @@ Partial Public Class Wnd_TksClassSearch
             DataView()
 
         Catch ex
-            Debugger.Break()
+            If Debugger.IsAttached Then Debugger.Break()
         End Try
 
     End Sub

@@ -232,7 +232,7 @@ Public Class Wnd_TksDMList_FName
 
         Catch ex As Exception
 
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub

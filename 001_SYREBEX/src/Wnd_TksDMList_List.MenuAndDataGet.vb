@@ -403,7 +403,7 @@ Partial Public Class Wnd_TksDMList_List
                 Next i
             End If
         Catch ex As Exception
-            System.Diagnostics.Debugger.Break()
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         End Try
     End Sub
 

@@ -240,7 +240,7 @@ Public Class Wnd_TksDMList_PName
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -56,7 +56,7 @@ Public Class Wnd_TksKarteAkiban_Select
                 Next i
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -101,7 +101,7 @@ Public Class Wnd_TksKeisyoSearch
             Next Icount
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
 
@@ -490,7 +490,7 @@ Public Class Wnd_TksKeisyoSearch
                 Timer1.Enabled = True
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub Data_Init()
@@ -657,7 +657,7 @@ Public Class Wnd_TksKeisyoSearch
                     End If
             End Select
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub VScroll1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs)
@@ -665,7 +665,7 @@ Public Class Wnd_TksKeisyoSearch
             Pt = VScroll1.Value
             DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
     Private Sub Timer1_Tick(sender As Object, e As System.EventArgs) Handles Timer1.Tick

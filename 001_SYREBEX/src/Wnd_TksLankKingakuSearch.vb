@@ -214,7 +214,7 @@ Public Class Wnd_TksLankKingakuSearch
 
             Me.ActiveControl = Me.DTxt
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
 
 
         End Try

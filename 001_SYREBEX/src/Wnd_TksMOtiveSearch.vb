@@ -543,7 +543,7 @@ Public Class Wnd_TksMOtiveSearch
             End If
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
         '===========================================================
     End Sub
@@ -763,7 +763,7 @@ Public Class Wnd_TksMOtiveSearch
                     End If
             End Select
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 
@@ -773,7 +773,7 @@ Public Class Wnd_TksMOtiveSearch
             Pt = VScroll1.Value
             DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

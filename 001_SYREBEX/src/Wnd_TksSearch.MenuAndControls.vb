@@ -254,7 +254,7 @@ Partial Public Class Wnd_TksSearch
                     End If
             End Select
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub
@@ -264,7 +264,7 @@ Partial Public Class Wnd_TksSearch
             Pt = VScroll1.Value
             Call DataView()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

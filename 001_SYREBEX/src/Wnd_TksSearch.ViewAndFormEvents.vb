@@ -626,7 +626,7 @@ Partial Public Class Wnd_TksSearch
             End If
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -318,7 +318,7 @@ Public Class Wnd_TksSendMail
             ' TextBox3.
             Me.ActiveControl = TextBox(TxtInitialize)
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 
@@ -670,7 +670,7 @@ Public Class Wnd_TksSendMail
             '----------------------------------------------------------
             Trn.Commit()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 
@@ -723,7 +723,7 @@ Public Class Wnd_TksSendMail
             '----------------------------------------------------------
             Trn.Commit()
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -156,7 +156,7 @@ Public Class Wnd_UriClassSearch
             Next
 
         Catch tmpHM5BaseException
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
         Pt = 0
@@ -583,7 +583,7 @@ Public Class Wnd_UriClassSearch
             Timer1.Enabled = True
 
         Catch tmpHM5BaseException
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 
@@ -814,7 +814,7 @@ Public Class Wnd_UriClassSearch
                     End If
             End Select
         Catch tmpHM5BaseException
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
 
     End Sub
@@ -827,7 +827,7 @@ Public Class Wnd_UriClassSearch
             DataView()
 
         Catch tmpHM5BaseException
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -447,7 +447,7 @@ Public Class Wnd_UriMonitor
 
         Catch ex As Exception
             '-- ユーザ定義エラー補足
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
 
         End Try
 

@@ -362,7 +362,7 @@ Public Class Wnd_UriMonitorDay
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

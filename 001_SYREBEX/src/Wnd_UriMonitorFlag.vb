@@ -347,7 +347,7 @@ Public Class Wnd_UriMonitorFlag
             Me.ActiveControl = TextBox(TxtInitialize)               'フォーカス
 
         Catch ex As System.Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
             Exit Sub
         End Try
 

@@ -392,7 +392,7 @@ Public Class Wnd_UriMonitorMonth
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Debugger.Break()
+            If Debugger.IsAttached Then Debugger.Break()
         End Try
 
     End Sub

@@ -384,7 +384,7 @@ Public Class Wnd_UriMonitorWeekDay
             Me.ActiveControl = TextBox(TxtInitialize)
 
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -58,7 +58,7 @@ Public Class Wnd_UriSearch_Select
                 Next
             End If
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 

@@ -360,7 +360,7 @@ Public Class Wnd_Uri_Regi
 
             Me.ActiveControl = TextBox(TxtInitialize)
         Catch ex As Exception
-            Stop
+            If System.Diagnostics.Debugger.IsAttached Then Stop
         End Try
     End Sub
 
