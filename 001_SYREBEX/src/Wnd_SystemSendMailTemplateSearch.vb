@@ -329,7 +329,7 @@ Public Class Wnd_SystemSendMailTemplateSearch
                             SSt = SSt + 1
                             DataView()
                         Else
-                            If VScroll1.Visible = True And VScroll1.Value < VScroll1.Maximum Then
+                            If VScroll1.Visible = True And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                                 Pt = Pt + 1
                                 VScroll1.Value = Pt
                                 TextBox(St).Focus()
