@@ -359,7 +359,7 @@ Partial Public Class Wnd_TksClassSearch
                     If SSt < (DATALINEMAX - 1) Then
                         SSt = SSt + 1
                         DataView()
-                    ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum Then
+                    ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                         Pt = Pt + 1
                         VScroll1.Value = Pt
                         TextBox(St).Focus()
@@ -391,11 +391,13 @@ Partial Public Class Wnd_TksClassSearch
                 TextBox(St).Focus()
 
             Case Keys.PageDown
-                Pt = Pt + DATALINEMAX
-                ' Keyboard paging clamps to Maximum, not to the last full page, so the final page
-                ' can show a single row.
-                If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
-                VScroll1.Value = Pt
+                If VScroll1.Visible Then
+                    Pt = Pt + DATALINEMAX
+                    ' Keyboard paging clamps to Maximum, not to the last full page, so the final
+                    ' page can show a single row.
+                    If Pt > VScroll1.Maximum Then Pt = VScroll1.Maximum
+                    VScroll1.Value = Pt
+                End If
                 TextBox(St).Focus()
 
             Case Keys.F1
