@@ -165,6 +165,7 @@ Partial Public Class Wnd_TksSearch
         End Try
 
     End Sub
+    Dim GotFocusSt As Integer
     Private Sub TextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim ctrlName As String
         Dim indexStr As String
@@ -189,7 +190,7 @@ Partial Public Class Wnd_TksSearch
             End Select
             ' The text and colour are saved only when focus comes from another box, so refocusing
             ' the same box never saves the highlight colour as the one to restore.
-            If St <> index Then
+            If GotFocusSt <> index Then
                 TxtBeforeStr = TextBox(index).Text
                 wkBackColor = TextBox(index).BackColor
             End If
@@ -197,6 +198,7 @@ Partial Public Class Wnd_TksSearch
             TextBox(index).SelectAll()
 
             St = index
+            GotFocusSt = index
             CEditFlag = 0
         Catch ex As Exception
 
@@ -483,7 +485,7 @@ Partial Public Class Wnd_TksSearch
         FuriKanaText = Button8.Text
         If FuriKanaText.Length > 0 Then
 
-            ' St is 2 before Focus runs, so GotFocus sees no change of box and keeps the
+            ' When box 2 already had the focus, GotFocus sees no change of box and keeps the
             ' TxtBeforeStr and wkBackColor already saved.
             St = 2
             ' Hiragana goes to katakana, then to half-width; "か" becomes "ｶ". Voiced kana typed by
