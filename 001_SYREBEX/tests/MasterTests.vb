@@ -218,6 +218,7 @@ Public Class MasterTests
             {GetType(Wnd_ItemClass1Search), "ItemClass1"},
             {GetType(Wnd_ItemClass2Search), "ItemClass2"},
             {GetType(Wnd_ItemUnitSearch), "Unit"},
+            {GetType(Wnd_TksClassSearch), "TksClass"},
             {GetType(Wnd_ItemSearch), "Item"}}
         NewDb()
         For K As Integer = 0 To Pickers.GetLength(0) - 1
