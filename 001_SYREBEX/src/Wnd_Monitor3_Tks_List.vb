@@ -839,7 +839,7 @@ Public Class Wnd_Monitor3_Tks_List
                         ListView1.Items(LIndex).SubItems.Add(.Kaisu.ToString & "回")
                         ListView1.Items(LIndex).SubItems.Add(SetNumStringTxt(.Kingaku.ToString))
                         ListView1.Items(LIndex).SubItems.Add(.ID)
-                        LIndex = CInt(LIndex + 1)
+                        LIndex = LIndex + 1
 
                         DCnt = DCnt + 1
                         TKingaku = TKingaku + Val(GetNumStr(CStr(.Kingaku)))
@@ -857,7 +857,7 @@ Public Class Wnd_Monitor3_Tks_List
                 Me.Label4.Text = DCnt.ToString & "件"
 
                 ListView1.Items.Add("", LIndex)
-                LIndex = CInt(LIndex + 1)
+                LIndex = LIndex + 1
 
                 ListView1.Items.Add("", LIndex)
                 ListView1.Items(LIndex).SubItems.Add("**")
@@ -868,7 +868,7 @@ Public Class Wnd_Monitor3_Tks_List
                 ListView1.Items(LIndex).SubItems.Add(TKaisu.ToString & "回")
                 ListView1.Items(LIndex).SubItems.Add(SetNumStringTxt(TKingaku.ToString))
                 ListView1.Items(LIndex).SubItems.Add("")
-                LIndex = CInt(LIndex + 1)
+                LIndex = LIndex + 1
 
                 ListView1.Items.Add("", LIndex)
                 ListView1.Items(LIndex).SubItems.Add("**")
