@@ -31,7 +31,7 @@ Public Class Wnd_BackUp5
     Public Overloads Function ShowDialog(ByVal Owner As IWin32Window) As DialogResult
         Timer1.Interval = 10
         Timer1.Enabled = True
-        Return ShowDialog()
+        Return MyBase.ShowDialog(Owner)
     End Function
 
 
