@@ -34,7 +34,7 @@ Public Class Wnd_Monitor2_Cond
             _p(i) = p(i)
         Next
         _m = m
-        Return Me.ShowDialog()
+        Return MyBase.ShowDialog(Owner)
     End Function
     '===================================================================================
     '   クラス内サブルーチン
