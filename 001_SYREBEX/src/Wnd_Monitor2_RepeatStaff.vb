@@ -43,7 +43,7 @@ Public Class Wnd_Monitor2_RepeatStaff
             _p(i) = p(i)
         Next
         _m = m
-        Return Me.ShowDialog()
+        Return MyBase.ShowDialog(Owner)
     End Function
     '===================================================================================
     '   クラス内サブルーチン
