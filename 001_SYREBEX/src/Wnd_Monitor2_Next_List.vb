@@ -754,11 +754,10 @@ ERR_TRAP:
     ''' Exports and printing read the same indexes, so add or move columns in all of them together.
     ''' </summary>
     Private Sub DataView()
-        ' The Int16 counters limit the rows this loop can index to 32767.
-        Dim ii As Int16
-        Dim iI_Max As Int16
+        Dim ii As Integer
+        Dim iI_Max As Integer
         Dim cnt As Integer
-        Dim iRow As Int16
+        Dim iRow As Integer
         Dim SA As Double
         cnt = 0
         SA = 0
@@ -864,6 +863,7 @@ ERR_TRAP:
         DataBase = ""
         ' The path is on the desktop and is named after the window title.
         DataBase = GetWriteFileName(DesktopFolder, Me.Text, "xls") 'パスをたす
+        Dim ExcelApp As Object = Nothing
 
         Try
             Label5.Text = "出力中・・・"
@@ -881,6 +881,7 @@ ERR_TRAP:
 
             Dim iEXCEL As Object
             iEXCEL = CreateObject("Excel.Application")
+            ExcelApp = iEXCEL
 
             Dim iExBook As Object
             Dim iWorkBook As Object
@@ -970,6 +971,7 @@ ERR_TRAP:
             MRComObject(iExBook)
             iEXCEL.Quit()
             MRComObject(iEXCEL)
+            ExcelApp = Nothing
             Try
                 System.GC.Collect()
             Catch
@@ -988,6 +990,15 @@ ERR_TRAP:
             End If
         Catch ex As Exception
 
+            If ExcelApp IsNot Nothing Then
+                Try
+                    ExcelApp.DisplayAlerts = False
+                    ExcelApp.Quit()
+                    MRComObject(ExcelApp)
+                    System.GC.Collect()
+                Catch
+                End Try
+            End If
             SX_Msgbox(ex.Message, 4, APPNAME)
 
         End Try
@@ -1055,7 +1066,7 @@ ERR_TRAP:
                         strfld = ""
                         For ii = 1 To ListView1.Columns.Count - 1
                             If strfld.Length > 0 Then strfld = strfld & ","
-                            strfld = strfld & """" & .SubItems(ii).Text & """"
+                            strfld = strfld & """" & CSVOutPutCC(.SubItems(ii).Text).Replace("""", """""") & """"
                         Next
 
                         sw.WriteLine(strfld)
