@@ -640,6 +640,7 @@ ERR_TRAP:
         DataBase = ""
         ' The path is on the desktop and is named after the window title.
         DataBase = GetWriteFileName(DesktopFolder, Me.Text, "xls") 'パスをたす
+        Dim ExcelApp As Object = Nothing
 
         Try
             Label5.Text = "出力中・・・"
@@ -657,6 +658,7 @@ ERR_TRAP:
 
             Dim iEXCEL As Object
             iEXCEL = CreateObject("Excel.Application")
+            ExcelApp = iEXCEL
 
             Dim iExBook As Object
             Dim iWorkBook As Object
@@ -746,6 +748,7 @@ ERR_TRAP:
             MRComObject(iExBook)
             iEXCEL.Quit()
             MRComObject(iEXCEL)
+            ExcelApp = Nothing
             Try
                 System.GC.Collect()
             Catch
@@ -764,6 +767,15 @@ ERR_TRAP:
             End If
         Catch ex As Exception
 
+            If ExcelApp IsNot Nothing Then
+                Try
+                    ExcelApp.DisplayAlerts = False
+                    ExcelApp.Quit()
+                    MRComObject(ExcelApp)
+                    System.GC.Collect()
+                Catch
+                End Try
+            End If
             SX_Msgbox(ex.Message, 4, APPNAME)
 
         End Try
