@@ -805,6 +805,7 @@ Public Class Wnd_Monitor2_RepeatStaff_List
         Dim FileName As String
         FileName = ""
         FileName = GetWriteFileName(DesktopFolder(), Me.Text, "xls")
+        Dim wExcel As Object = Nothing
         Try
             Dim i As Integer
             Dim j As Integer
@@ -814,7 +815,6 @@ Public Class Wnd_Monitor2_RepeatStaff_List
             Dim wWorkbooks As Object
             Dim wWorksheet As Object
             Dim wWorksheets As Object
-            Dim wExcel As Object
             Dim wCells As Object
             Dim wApplication As Object
             Label5.Text = "出力中・・・"
@@ -902,6 +902,7 @@ Public Class Wnd_Monitor2_RepeatStaff_List
             MRComObject(wApplication)
             wExcel.Quit()
             MRComObject(wExcel)
+            wExcel = Nothing
             'アプリケーション終了 
             Try
                 GC.Collect()
@@ -915,6 +916,15 @@ Public Class Wnd_Monitor2_RepeatStaff_List
                 SX_Msgbox("デスクトップに[" & GetShortFileName(FileName) & "]を作成しました" & vbCr & "(中止しました)", 4, APPNAME)
             End If
         Catch ex As Exception
+            If wExcel IsNot Nothing Then
+                Try
+                    wExcel.DisplayAlerts = False
+                    wExcel.Quit()
+                    MRComObject(wExcel)
+                    GC.Collect()
+                Catch
+                End Try
+            End If
             SX_Msgbox(ex.Message, 4, APPNAME)
         End Try
     End Sub
