@@ -630,10 +630,9 @@ Public Class Wnd_Monitor3_ItemClass_List
                                                 .SortIndex1 = "1" & (-.Kingaku).ToString("00000000") & .ID
                                             End If
                                         ' Any value other than 1, including a blank setting, ranks
-                                        ' by Kensu. The "0"/"1" prefix is still chosen by the sign
-                                        ' of Kingaku.
+                                        ' by Kensu. The "0"/"1" prefix follows the sign of Kensu.
                                         Case Else      '数量順
-                                            If .Kingaku >= 0 Then
+                                            If .Kensu >= 0 Then
                                                 .SortIndex1 = "0" & (99999999 - .Kensu).ToString("00000000") & .ID
                                             Else
                                                 .SortIndex1 = "1" & (-.Kensu).ToString("00000000") & .ID
@@ -790,7 +789,7 @@ Public Class Wnd_Monitor3_ItemClass_List
         Dim wb As String = ""
         ' The file name comes from Me.Text, which Data_Init sets.
         wb = GetWriteFileName(DesktopFolder, Me.Text, "xls")
-        Dim app As Object
+        Dim app As Object = Nothing
         Dim app2 As Object
         Dim wbs As Object
         Dim wb2 As Object
@@ -886,6 +885,7 @@ Public Class Wnd_Monitor3_ItemClass_List
             MRComObject(app2)
             app.Quit()
             MRComObject(app)
+            app = Nothing
             Try
                 GC.Collect()
             Catch
@@ -899,6 +899,15 @@ Public Class Wnd_Monitor3_ItemClass_List
                 Call SX_Msgbox("デスクトップに" & "[" & GetShortFileName(wb) & "]" & "を作成しました" & Chr(13) & "(中止しました)", 4, APPNAME)
             End If
         Catch ex As Exception
+            If app IsNot Nothing Then
+                Try
+                    app.DisplayAlerts = False
+                    app.Quit()
+                    MRComObject(app)
+                    GC.Collect()
+                Catch
+                End Try
+            End If
             Call SX_Msgbox(ex.Message, 4, APPNAME)
         End Try
     End Sub
@@ -950,7 +959,7 @@ Public Class Wnd_Monitor3_ItemClass_List
                         CSVStr = ""
                         For j = 1 To ListView1.Columns.Count - 1
                             If CSVStr.Length > 0 Then CSVStr = CSVStr & ","
-                            CSVStr = CSVStr & """" & .SubItems(j).Text & """"
+                            CSVStr = CSVStr & """" & CSVOutPutCC(.SubItems(j).Text).Replace("""", """""") & """"
                         Next j
                         sr.WriteLine(CSVStr)
                     End With
