@@ -741,11 +741,11 @@ Public Class Wnd_Monitor3_Staff_List
                                         .SortIndex1 = "1" & ((.Kingaku) * -1).ToString("00000000") & .ID
                                     End If
                                 Case Else
-                                    If .Kingaku >= 0 Then
+                                    If .Ninzu >= 0 Then
                                         ' Any value but 1 in setting 10 ranks by visit count,
                                         ' using the same padding, e.g. 37 visits gives
-                                        ' "099999962". The "0"/"1" prefix here still follows the
-                                        ' sign of Kingaku, not Ninzu.
+                                        ' "099999962". The "0"/"1" prefix here follows the
+                                        ' sign of Ninzu.
                                         .SortIndex1 = "0" & (99999999 - .Ninzu).ToString("00000000") & .ID
                                     Else
                                         .SortIndex1 = "1" & ((.Ninzu) * -1).ToString("00000000") & .ID
@@ -939,6 +939,7 @@ Public Class Wnd_Monitor3_Staff_List
 
         Dim FILENAME As String = ""
         FILENAME = GetWriteFileName(DesktopFolder(), Me.Text, "xls")
+        Dim xlApp As Object = Nothing
         Try
 
 
@@ -956,7 +957,6 @@ Public Class Wnd_Monitor3_Staff_List
 
             ExcelOutPutCreateFile(FILENAME)
 
-            Dim xlApp As Object
             Dim xlApps As Object
             Dim xlBooks As Object
             Dim xlBook As Object
@@ -1048,6 +1048,7 @@ Public Class Wnd_Monitor3_Staff_List
 
             xlApp.Quit()          'EXCELを終了
             MRComObject(xlApp)    'メモリの解放
+            xlApp = Nothing
             Try
                 System.GC.Collect()    'ガーベージコレクションを実行するようにCOMに命令
             Catch ex As Exception
@@ -1063,6 +1064,15 @@ Public Class Wnd_Monitor3_Staff_List
             End If
 
         Catch ex As Exception
+            If xlApp IsNot Nothing Then
+                Try
+                    xlApp.DisplayAlerts = False
+                    xlApp.Quit()
+                    MRComObject(xlApp)
+                    System.GC.Collect()
+                Catch
+                End Try
+            End If
             SX_Msgbox(ex.Message, SX_MsgBoxStyle.Information, APPNAME)
         End Try
 
@@ -1128,7 +1138,7 @@ Public Class Wnd_Monitor3_Staff_List
 
                         For TgtX = 1 To ListView1.Columns.Count - 1
                             If STROUT.Length > 0 Then STROUT = STROUT & ","
-                            STROUT = STROUT & Chr(34) & .SubItems(TgtX).Text & Chr(34)
+                            STROUT = STROUT & Chr(34) & CSVOutPutCC(.SubItems(TgtX).Text).Replace("""", """""") & Chr(34)
                         Next TgtX
                         sw.WriteLine(STROUT)
                     End With
