@@ -706,7 +706,7 @@ Public Class Wnd_TksPointList_List
         Dim ObjWS As Object
 
         Dim myBooks As Object
-        Dim my_app As Object
+        Dim my_app As Object = Nothing
         Dim my_sheet As Object
         Dim my_cellrange As Object
 
@@ -817,6 +817,7 @@ Public Class Wnd_TksPointList_List
             my_app.Quit()
 
             Call MRComObject(my_app)
+            my_app = Nothing
             Try
                 GC.Collect()
             Catch ex As Exception
@@ -834,6 +835,15 @@ Public Class Wnd_TksPointList_List
             End If
 
         Catch ex As Exception
+            If my_app IsNot Nothing Then
+                Try
+                    my_app.DisplayAlerts = False
+                    my_app.Quit()
+                    Call MRComObject(my_app)
+                    GC.Collect()
+                Catch
+                End Try
+            End If
             SX_Msgbox(ex.Message, 4, APPNAME)
 
         End Try
