@@ -268,12 +268,14 @@ Public Class ReportTests
         Run(L, "FunctionMenu", 4)
         Assert.Equal({"1|1|"}, Rows(L).Where(Function(X) X.Length > 0 AndAlso Char.IsDigit(X(0))).Select(Function(X) X.Substring(0, 4)))
         L.Close()
-        ' 返品で合計が負の顧客・商品も回数（数量）順に並ぶ：高橋 カラー -2 を２回（２回来店、カラーは４行）
+        ' 返品で合計が負の顧客・商品・分類・担当も回数（数量）順に並ぶ：高橋 カラー -2 を佐藤で２回（２回来店、カラーは４行、佐藤は４伝票）
         Slip("2026/12/02", "3", "1", "2", "-2")
         Slip("2026/12/03", "3", "1", "2", "-2")
         P = P.Concat({"10", "2"}).ToArray()
         Assert.Equal("山田,高橋", Col(FromMain(7, 1, P), 3))
         Assert.Equal("カラー,カット", Col(FromMain(7, 2, P), 2))
+        Assert.Equal("(カラー類),(カット類)", Col(FromMain(7, 3, P), 2))
+        Assert.Equal("佐藤,田中", Col(FromMain(7, 4, P), 2))
     End Sub
 
     ' 条件画面の検査（期間の逆・無効なコード・範囲外）と絞り込み（性別・年齢・担当）
@@ -333,6 +335,7 @@ Public Class ReportTests
         Slips()
         Cfg.PrnPublic = "PDF"
         Sql("UPDATE [Tks] SET [Name]=? WHERE [Code]='3'", "高""橋" & vbCrLf & "様")
+        Sql("UPDATE [Tks] SET [Name]=? WHERE [Code]='1'", "山""田" & vbCrLf & "様")
         Cond(New Wnd_Monitor2_Lost, "2", "20", "8", "2026/12/10")
         Dim L As New Wnd_Monitor2_Lost_List
         L.PrintDocument1.PrintController = New Printing.PreviewPrintController    '印刷は紙（PDF）に出さない
@@ -382,6 +385,16 @@ Public Class ReportTests
         Assert.True(File.Exists(Xls), String.Join(";", Msgs))
         File.Delete(Xls)
         L.Close()
+        ' 来店予想リストの CSV も同じ
+        Cond(New Wnd_Monitor2_Next, "1", "2026/12/01", "2", "2026/12/31")
+        Dim N As New Wnd_Monitor2_Next_List
+        Rows(N)
+        Csv = Path.Combine(DesktopFolder(), "来店予想リスト.csv")
+        File.Delete(Csv)
+        Run(N, "CSVOutput")
+        Assert.Contains(",""山""""田、様"",", File.ReadAllText(Csv, System.Text.Encoding.Default))
+        File.Delete(Csv)
+        N.Close()
         ' 順位表などから（k=1）は顧客リスト/ＤＭへを出さない
         Dialogs.Enqueue(Function(F)
                             Assert.False(Box(F, "Button5").Visible)
