@@ -902,7 +902,7 @@ Public Class Wnd_TksPointList_List
 
                 With TKSDMLISTDATA(i)
 
-                    B = """" + .Code + """,""" + .KarteNo + """,""" + .Name + """,""" + .LastDate + """,""" + .Point + """"
+                    B = """" + .Code + """,""" + .KarteNo + """,""" + CSVOutPutCC(.Name).Replace("""", """""") + """,""" + .LastDate + """,""" + .Point + """"
                     objReader.WriteLine(B)
                     Application.DoEvents()
                     ' The stop flag is checked after the row is written, so the file ends on a
