@@ -640,7 +640,7 @@ ERR_TRAP:
         DataBase = ""
         ' The path is on the desktop and is named after the window title.
         DataBase = GetWriteFileName(DesktopFolder, Me.Text, "xls") 'パスをたす
-        Dim ExcelApp As Object = Nothing
+        Dim iEXCEL As Object = Nothing
 
         Try
             Label5.Text = "出力中・・・"
@@ -656,9 +656,7 @@ ERR_TRAP:
             ' The workbook file is created first and then opened through Excel automation.
             ExcelOutPutCreateFile(DataBase)
 
-            Dim iEXCEL As Object
             iEXCEL = CreateObject("Excel.Application")
-            ExcelApp = iEXCEL
 
             Dim iExBook As Object
             Dim iWorkBook As Object
@@ -748,7 +746,7 @@ ERR_TRAP:
             MRComObject(iExBook)
             iEXCEL.Quit()
             MRComObject(iEXCEL)
-            ExcelApp = Nothing
+            iEXCEL = Nothing
             Try
                 System.GC.Collect()
             Catch
@@ -767,11 +765,11 @@ ERR_TRAP:
             End If
         Catch ex As Exception
 
-            If ExcelApp IsNot Nothing Then
+            If iEXCEL IsNot Nothing Then
                 Try
-                    ExcelApp.DisplayAlerts = False
-                    ExcelApp.Quit()
-                    MRComObject(ExcelApp)
+                    iEXCEL.DisplayAlerts = False
+                    iEXCEL.Quit()
+                    MRComObject(iEXCEL)
                     System.GC.Collect()
                 Catch
                 End Try
