@@ -306,27 +306,27 @@ Module Bas_600Mail
 
             Dim vi As Text.Encoding = System.Text.Encoding.GetEncoding("iso-2022-jp")
             Using Message As New System.Net.Mail.MailMessage(SenderMailAddress, ToMailAddress, String.Format("=?{0}?B?{1}?=", vi.HeaderName, Convert.ToBase64String(vi.GetBytes(SubjectStr), Base64FormattingOptions.None)), BodyStr)
-            If SenderMailName.Length > 0 Then Message.From = New System.Net.Mail.MailAddress(SenderMailAddress, SenderMailName)
+                If SenderMailName.Length > 0 Then Message.From = New System.Net.Mail.MailAddress(SenderMailAddress, SenderMailName)
 
-            Using cl As New System.Net.Mail.SmtpClient
-            cl.Host = SmtpHost
-            If SmtpAcceptMode = 1 Then
-                cl.Credentials = New System.Net.NetworkCredential(SmtpAcceptUser, SmtpAcceptPass)
-            End If
-            cl.EnableSsl = False
-            If SmtpHost = "smtp.gmail.com" Then
-                cl.EnableSsl = True
-            ElseIf SmtpHost = "smtp.live.com" Then
-                cl.EnableSsl = True
-            End If
-            cl.Timeout = 100000
-            cl.Port = SmtpPort
+                Using cl As New System.Net.Mail.SmtpClient
+                    cl.Host = SmtpHost
+                    If SmtpAcceptMode = 1 Then
+                        cl.Credentials = New System.Net.NetworkCredential(SmtpAcceptUser, SmtpAcceptPass)
+                    End If
+                    cl.EnableSsl = False
+                    If SmtpHost = "smtp.gmail.com" Then
+                        cl.EnableSsl = True
+                    ElseIf SmtpHost = "smtp.live.com" Then
+                        cl.EnableSsl = True
+                    End If
+                    cl.Timeout = 100000
+                    cl.Port = SmtpPort
 
 
-            cl.Send(Message)
-            End Using
-            Message.Dispose()
-            bl = True
+                    cl.Send(Message)
+                End Using
+                Message.Dispose()
+                bl = True
             End Using
         Catch ex As Exception
         End Try
@@ -356,43 +356,43 @@ Module Bas_600Mail
         Try
             'POP3サーバーに接続
             Using tcp As New System.Net.Sockets.TcpClient
-            tcp.Connect(POP3Host, POP3Port) 'POP3サーバーのホスト名とポート番号を指定
+                tcp.Connect(POP3Host, POP3Port) 'POP3サーバーのホスト名とポート番号を指定
 
-            Using stm As System.Net.Sockets.NetworkStream = tcp.GetStream()
+                Using stm As System.Net.Sockets.NetworkStream = tcp.GetStream()
 
-            Dim Res As String
+                    Dim Res As String
 
-            '接続時のレスポンスを受信
-            Res = StreamWriteAndRead(stm, "", CharSet) '受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    '接続時のレスポンスを受信
+                    Res = StreamWriteAndRead(stm, "", CharSet) '受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            'ユーザー名を送信--------------------
-            Res = StreamWriteAndRead(stm, "USER " & UserAccount & vbCrLf, CharSet) '送受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    'ユーザー名を送信--------------------
+                    Res = StreamWriteAndRead(stm, "USER " & UserAccount & vbCrLf, CharSet) '送受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            'パスワードを送信--------------------
-            Res = StreamWriteAndRead(stm, "PASS " & PassWD & vbCrLf, CharSet) '送受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    'パスワードを送信--------------------
+                    Res = StreamWriteAndRead(stm, "PASS " & PassWD & vbCrLf, CharSet) '送受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            'STAT（統計情報）を要求
-            Res = StreamWriteAndRead(stm, "STAT" & vbCrLf, CharSet) '送受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    'STAT（統計情報）を要求
+                    Res = StreamWriteAndRead(stm, "STAT" & vbCrLf, CharSet) '送受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            'QUITでPOP3サーバーと切断
-            Res = StreamWriteAndRead(stm, "QUIT" & vbCrLf, CharSet) '送受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    'QUITでPOP3サーバーと切断
+                    Res = StreamWriteAndRead(stm, "QUIT" & vbCrLf, CharSet) '送受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            End Using
+                End Using
             End Using
         Catch ex As Exception
             IsServerConnect = -1
@@ -409,47 +409,47 @@ Module Bas_600Mail
         Try
             'POP3サーバーに接続
             Using tcp As New System.Net.Sockets.TcpClient
-            tcp.Connect(POP3Host, POP3Port) 'POP3サーバーのホスト名とポート番号を指定
+                tcp.Connect(POP3Host, POP3Port) 'POP3サーバーのホスト名とポート番号を指定
 
-            'SslStream を取得 サーバー証明書を要求する
-            Using stm As New System.Net.Security.SslStream(tcp.GetStream())
+                'SslStream を取得 サーバー証明書を要求する
+                Using stm As New System.Net.Security.SslStream(tcp.GetStream())
 
-            'SSL で通信開始
-            stm.AuthenticateAsClient(POP3Host)
+                    'SSL で通信開始
+                    stm.AuthenticateAsClient(POP3Host)
 
-            Dim Res As String
+                    Dim Res As String
 
-            '接続時のレスポンスを受信
-            Res = StreamWriteAndRead(stm, "", CharSet) '受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    '接続時のレスポンスを受信
+                    Res = StreamWriteAndRead(stm, "", CharSet) '受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            'ユーザー名を送信--------------------
-            Res = StreamWriteAndRead(stm, "USER " & UserAccount & vbCrLf, CharSet) '送受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    'ユーザー名を送信--------------------
+                    Res = StreamWriteAndRead(stm, "USER " & UserAccount & vbCrLf, CharSet) '送受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            'パスワードを送信--------------------
-            Res = StreamWriteAndRead(stm, "PASS " & PassWD & vbCrLf, CharSet) '送受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    'パスワードを送信--------------------
+                    Res = StreamWriteAndRead(stm, "PASS " & PassWD & vbCrLf, CharSet) '送受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            'STAT（統計情報）を要求
-            Res = StreamWriteAndRead(stm, "STAT" & vbCrLf, CharSet) '送受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    'STAT（統計情報）を要求
+                    Res = StreamWriteAndRead(stm, "STAT" & vbCrLf, CharSet) '送受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            'QUITでPOP3サーバーと切断
-            Res = StreamWriteAndRead(stm, "QUIT" & vbCrLf, CharSet) '送受信
-            If Res.StartsWith("+") = False Then
-                Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
-            End If
+                    'QUITでPOP3サーバーと切断
+                    Res = StreamWriteAndRead(stm, "QUIT" & vbCrLf, CharSet) '送受信
+                    If Res.StartsWith("+") = False Then
+                        Throw New Exception("エラー:" & Res) 'エラーの場合は例外をスロー
+                    End If
 
-            End Using
+                End Using
             End Using
         Catch ex As Exception
             IsServerConnect = -1
