@@ -33,7 +33,6 @@ Public Class Wnd_POS_UriClassSearch
     Private CObject() As Object
     Private Cx1() As Integer, Cx2() As Integer, Cy1() As Integer, Cy2() As Integer
     Private CFont() As System.Drawing.Font
-    Private DFont() As System.Drawing.Font, DRegion() As Region
     Private ObjectSize As Integer
 
     Private Color_A As Color = Color.White
@@ -395,7 +394,6 @@ Public Class Wnd_POS_UriClassSearch
             ObjectSize = Me.Controls.Count
             ReDim CObject(ObjectSize)
             ReDim Cx1(ObjectSize), Cx2(ObjectSize), Cy1(ObjectSize), Cy2(ObjectSize), CFont(ObjectSize)
-            ReDim DFont(ObjectSize), DRegion(ObjectSize)
             CountIndex = 0
 
             Try
@@ -690,9 +688,9 @@ Public Class Wnd_POS_UriClassSearch
                 CObject(i).Width = wx2
                 CObject(i).Height = wy2
                 Try
+                    Dim OldFont As Font = CObject(i).Font
                     CObject(i).font = wf
-                    If DFont(i) IsNot Nothing Then DFont(i).Dispose()
-                    DFont(i) = wf
+                    If OldFont IsNot CFont(i) Then OldFont.Dispose()
                 Catch ex As Exception
                     wf.Dispose()
                 End Try
@@ -712,10 +710,10 @@ Public Class Wnd_POS_UriClassSearch
                     path.AddLine(CObject(i).Width - ROUNDNESS, CObject(i).Height, ROUNDNESS, CObject(i).Height)
                     path.AddArc(New Rectangle(0, CObject(i).Height - ROUNDNESS, ROUNDNESS, ROUNDNESS), 90, 90)
                     path.CloseFigure()
+                    Dim OldRegion As Region = CObject(i).Region
                     CObject(i).Region = New Region(path)
                     path.Dispose()
-                    If DRegion(i) IsNot Nothing Then DRegion(i).Dispose()
-                    DRegion(i) = CObject(i).Region
+                    If OldRegion IsNot Nothing Then OldRegion.Dispose()
 
                 End If
             Catch ex As Exception
