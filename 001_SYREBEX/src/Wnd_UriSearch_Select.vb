@@ -428,9 +428,9 @@ Public Class Wnd_UriSearch_Select
         Me.Refresh()
         System.Windows.Forms.Application.DoEvents()
 
+        Dim rd As OleDbDataReader = Nothing
         Try
             Dim MCmd As OleDbCommand
-            Dim rd As OleDbDataReader
             Dim UriRecCount As Integer
             Dim Where As String
             Dim Params As New List(Of String)
@@ -537,7 +537,6 @@ Public Class Wnd_UriSearch_Select
                     MCmd.Parameters.AddWithValue("?", p)
                 Next
                 rd = MCmd.ExecuteReader
-                Try
 
                 Dim YesNo2 As Integer
 
@@ -597,12 +596,11 @@ Public Class Wnd_UriSearch_Select
                     ' a stopped load still shows the slips read so far.
                     If BunsekiStop <> 0 Then Exit Do
                 Loop
-                Finally
                 rd.Close()
-                End Try
             End If
 
         Catch ex As Exception
+            If rd IsNot Nothing Then rd.Close()
             Call SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
         End Try
 
