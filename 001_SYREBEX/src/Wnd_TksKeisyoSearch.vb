@@ -287,7 +287,7 @@ Public Class Wnd_TksKeisyoSearch
                             SSt += 1
                             DataView()
                         Else
-                            If VScroll1.Visible And VScroll1.Value < TksKeisyoDataSize - DATALINEMAX Then
+                            If VScroll1.Visible And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                                 Pt += 1
                                 VScroll1.Value = Pt
                                 TextBox(St).Focus()

@@ -314,7 +314,7 @@ Public Class Wnd_TksMOtiveSearch
                 ElseIf SSt < DATALINEMAX - 1 Then
                     SSt = SSt + 1
                     DataView()
-                ElseIf VScroll1.Visible And VScroll1.Value < TksMotiveDataSize - DATALINEMAX Then
+                ElseIf VScroll1.Visible And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                     Pt = Pt + 1
                     VScroll1.Value = Pt
                     TextBox(St).Focus()

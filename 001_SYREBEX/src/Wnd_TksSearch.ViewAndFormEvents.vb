@@ -285,7 +285,7 @@ Partial Public Class Wnd_TksSearch
                     SSt = SSt + 1
                     DataView()
                 ElseIf VScroll1.Visible Then
-                    If VScroll1.Value < TksDataSize - DATALINEMAX Then
+                    If VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                         Pt = Pt + 1
                         VScroll1.Value = Pt
                         TextBox(St).Focus()

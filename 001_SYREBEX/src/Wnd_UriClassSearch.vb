@@ -352,7 +352,7 @@ Public Class Wnd_UriClassSearch
                             SSt = SSt + 1
                             DataView()
                         Else
-                            If VScroll1.Visible And VScroll1.Value < UriClassDataSize - DATALINEMAX Then
+                            If VScroll1.Visible And VScroll1.Value < VScroll1.Maximum - VScroll1.LargeChange + 1 Then
                                 Pt = Pt + 1
                                 VScroll1.Value = Pt : TextBox(St).Focus()
                             End If
