@@ -1368,6 +1368,7 @@ ERR_TRAP:
                 PrnLine = PrnLine + 1
             End If
         Next
+        e.HasMorePages = (PrnLine < PrnMax)
 
 
         Pn.Dispose()

@@ -1226,6 +1226,7 @@ Public Class Wnd_Monitor2_New_List
                 End If
                 H = H + 1
             Loop
+            e.HasMorePages = (PrnLine < PrnMax)
             objPen.Dispose()
 
             pFont.Dispose()

@@ -1150,6 +1150,7 @@ Public Class Wnd_Monitor3_ItemClass_List
             End If
             i = i + 1
         Loop
+        e.HasMorePages = (PrnLine < PrnMax)
 
         lPen.Dispose()
         wkF.Dispose()

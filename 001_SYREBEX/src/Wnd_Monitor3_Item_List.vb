@@ -1304,6 +1304,7 @@ Public Class Wnd_Monitor3_Item_List
             End If
 
         Next
+        e.HasMorePages = (PrnLine < PrnMax)
 
         shectbrush.Dispose()
         pFont1.Dispose()

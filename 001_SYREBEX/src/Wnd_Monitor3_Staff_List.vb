@@ -1354,6 +1354,7 @@ Public Class Wnd_Monitor3_Staff_List
 
             行 = 行 + 1
         End While
+        e.HasMorePages = (PrnLine < PrnMax)
         '---
         PN.Dispose()
         PF_GOTHIC.Dispose()

@@ -1311,6 +1311,7 @@ Public Class Wnd_Monitor3_Tks_List
 
             Lin = Lin + 1
         Loop
+        e.HasMorePages = (PrnLine < PrnMax)
 
         P.Dispose()
         MS_Gothic.Dispose()

@@ -1111,6 +1111,7 @@ Public Class Wnd_TksPointList_List
 
             j = j + 1
         Loop
+        e.HasMorePages = (PrnLine < PrnMax)
 
         PenBlack.Dispose()
         Font1.Dispose()

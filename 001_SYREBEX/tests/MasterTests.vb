@@ -175,19 +175,23 @@ Public Class MasterTests
         Assert.StartsWith("""101"",", L(0))
         Assert.Contains("""割引""", L(1))
 
-        ' 印刷：40 件の一覧は 1 ページに収まらず、2 ページ目で終わる
+        ' 印刷：35 件の一覧はちょうど 1 ページで終わり、40 件は 2 ページ目で終わる
+        Dim Pages = Function() As Boolean()
+                        Run(W, "OutputDataList")
+                        W.GetType().GetField("PrnMax", NP).SetValue(W, W.GetType().GetField("DSize", NP).GetValue(W))
+                        Dim More As New List(Of Boolean)
+                        Do
+                            Dim Pg As New Printing.PrintPageEventArgs(Graphics.FromImage(New Bitmap(1169, 827)), New Rectangle(0, 0, 1169, 827), New Rectangle(0, 0, 1169, 827), New Printing.PageSettings)
+                            Run(W, "PrintDocument1_PrintPage", W.PrintDocument1, Pg)
+                            More.Add(Pg.HasMorePages)
+                        Loop While More.Last() AndAlso More.Count < 3
+                        Return More.ToArray()
+                    End Function
         For N As Integer = 1 To 38
+            If N = 34 Then Assert.Equal({False}, Pages())
             Sql("INSERT INTO [Item]([Index],[Code],[Name],[Flag],[CODEINDEX]) VALUES (?,?,?,'1',?)", (N + 10).ToString("00000000"), (N + 200).ToString, "品" & N, (N + 200).ToString("00000000"))
         Next
-        Run(W, "OutputDataList")
-        W.GetType().GetField("PrnMax", NP).SetValue(W, W.GetType().GetField("DSize", NP).GetValue(W))
-        Dim More As New List(Of Boolean)
-        For P As Integer = 1 To 2
-            Dim Pg As New Printing.PrintPageEventArgs(Graphics.FromImage(New Bitmap(1169, 827)), New Rectangle(0, 0, 1169, 827), New Rectangle(0, 0, 1169, 827), New Printing.PageSettings)
-            Run(W, "PrintDocument1_PrintPage", W.PrintDocument1, Pg)
-            More.Add(Pg.HasMorePages)
-        Next
-        Assert.Equal({True, False}, More.ToArray())
+        Assert.Equal({True, False}, Pages())
 
         ' 技術分類を検索画面で選んでも種別は消えない
         Sql("INSERT INTO [ItemClass1]([Index],[Code],[Name],[CODEINDEX]) VALUES ('00000001','1','カット','00000001')")
