@@ -99,7 +99,7 @@ Public Class Wnd_BackUp5
                         End While
                     Catch ex As Exception
                     End Try
-                    If LenDir(TPath) = True Then
+                    If DownloadComplete = 1 And LenDir(TPath) = True Then
                         PBLbl.Text = "修復中・・・"
                         PBLbl.Visible = True
                         PB1.Visible = False
@@ -146,6 +146,7 @@ Public Class Wnd_BackUp5
                 End Try
             Case 2
                 DownloadStop = -1
+                DownloadClient.CancelAsync()
         End Select
     End Sub
 
@@ -154,9 +155,9 @@ Public Class Wnd_BackUp5
     End Sub
 
     Private Sub downloadClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
-        If Not e.Error Is Nothing Then
-            'エラーが発生した時の処理
-            DownloadComplete = 1
+        If Not e.Error Is Nothing Or e.Cancelled Then
+            'エラーが発生した時・中止した時の処理
+            DownloadComplete = -1
         Else
             'エラーが発生しなかった時の処理
             DownloadComplete = 1

@@ -193,7 +193,7 @@ Public Class Wnd_FTPSupport2
 
                     End Try
 
-                    If LenDir(DownloadFileStr) = True Then
+                    If DownloadComplete = 1 And LenDir(DownloadFileStr) = True Then
                         'プログレスバー初期設定
                         Call PanelWaitSettingParts(Panel1, PBLbl, "起動中・・・", PB1)
                         PBLbl.Visible = True
@@ -227,6 +227,7 @@ Public Class Wnd_FTPSupport2
             Case 2
                 If Panel1.Visible = True Then
                     DownloadStop = -1
+                    DownloadClient.CancelAsync()
                 Else
                     Me.DialogResult = Windows.Forms.DialogResult.Cancel
                     Me.Close()
@@ -344,8 +345,8 @@ Public Class Wnd_FTPSupport2
 
     Private Sub downloadClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
         'ダウンロードの完了後
-        If Not e.Error Is Nothing Then
-            DownloadComplete = 1
+        If Not e.Error Is Nothing Or e.Cancelled Then
+            DownloadComplete = -1
         Else
             DownloadComplete = 1
         End If

@@ -71,6 +71,13 @@ Public Class DataModuleTests
         JetComp(Cfg.DataPath & "SYREBEX.MDB", Cfg.DataPath & "DB1.MDB")
         Assert.Equal(0, MDB_Open(Nothing))
         Assert.Equal("山田7", Tks_GetName("7"))
+        ' 修復用のプログラムを落とせない（サーバに無い）ときは修復せずに知らせる
+        Dim B5 As New Wnd_BackUp5
+        B5.GetType().GetField("SupportFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(B5, "NOFILE.exe")
+        StartCloser()
+        B5.GetType().GetMethod("FunctionMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B5, {1})
+        EndTest()
+        Assert.Equal({"エラーが発生しました" & Chr(13) & "修復用のプログラムをダウンロードできませんでした"}, Msgs)
     End Sub
 
     <Fact>
