@@ -9,7 +9,7 @@ Partial Module Bas_200MDB
 
     ''' <summary>
     ''' Builds SYREBEX.MDB under Cfg.DataPath with every table the program uses, then opens it once as a
-    ''' check. Errors are not raised to the caller; every exception is caught inside.
+    ''' check. Errors are not raised to the caller; every exception is caught inside. 0:成功 -1:失敗
     ''' </summary>
     Function MDB_Create() As Short
 
@@ -20,6 +20,7 @@ Partial Module Bas_200MDB
         ' released.
         Dim cn As New OleDbConnection
 
+        MDB_Create = -1
         Try
             '2015/09/18 Version定義
             Dim arg01 As String
@@ -32,15 +33,15 @@ Partial Module Bas_200MDB
 
 
             Cat = New ADOX.Catalog
-            ' Catalog.Create raises an error if SYREBEX.MDB already exists. The outer Catch swallows
-            ' it and skips every step, so an existing file is never overwritten or extended.
+            ' Catalog.Create raises an error if SYREBEX.MDB already exists. The outer Catch takes
+            ' it, skips every step and leaves -1, so an existing file is never overwritten or extended.
             ' Callers must remove or rename the old file first if a fresh one is wanted.
             Cat.Create(arg01)
 
             'システム
             Tbl = New ADOX.Table
             ' This and every later name must be distinct. Appending a second table with the same
-            ' name fails and ends the run through the outer Catch.
+            ' name fails and ends the run through the outer Catch with -1.
             Tbl.Name = "System"
             ' ParentCatalog is set before any column is added. ADOX needs it set before
             ' provider-specific column properties can be read or written.

@@ -8,7 +8,7 @@ Public Class DataModuleTests
         CfgRead(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".ini"))
         Cfg.DataPath = Path.Combine(Path.GetTempPath(), "syrebex_" & Guid.NewGuid().ToString("N")) & "/"
         Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
+        Assert.Equal(0, CInt(MDB_Create()))
         Assert.Equal(0, MDB_Open(Nothing))
     End Sub
 
@@ -174,6 +174,7 @@ Public Class DataModuleTests
         Assert.Equal("", Tks_GetLankChar("11"))
         Assert.Equal("0901234", Tks_GetTelNum("090-1234"))
         Assert.Equal("1234", Tks_GetTelNumLast4("090-1234"))
+        Assert.Equal(-1, CInt(MDB_Create()))                        '既にあるファイルには作れない（失敗を返す）
         MDB_Close()
         Cfg.DataPath = Cfg.DataPath & "none/"
         Assert.NotEqual(0, MDB_Open(Nothing))
