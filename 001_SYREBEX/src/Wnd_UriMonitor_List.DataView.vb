@@ -65,11 +65,10 @@ Partial Public Class Wnd_UriMonitor_List
         Week(6) = "土曜日"
         Week(7) = "*合計*"
 
-        ' Any exception inside this Try lands in the empty Catch and skips the EndUpdate line
-        ' at the end. ListView1 then is not repainted and Label4 keeps its previous text.
+        ' Any exception inside this Try lands in the Catch, which redraws ListView1 with the rows
+        ' added so far and reports the error. Label4 keeps its previous text.
         Try
-            ' Not repainted while rows are added; it is drawn again only when the normal path
-            ' reaches the end.
+            ' Not repainted while rows are added; it is drawn again at the end or in the Catch.
             Me.ListView1.BeginUpdate()     '再描画を止める（Visible を切り替えると Mono では見出しが消える）
             Me.ListView1.Items.Clear()          'Listviewのクリア
             ' Items.Add(text, imageIndex) always appends at the end, and GS is passed only as the
@@ -1029,7 +1028,8 @@ DataView_NoData:
 DataView_End:
             Me.ListView1.EndUpdate() 'Listviewの更新開始
         Catch ex As Exception
-
+            Me.ListView1.EndUpdate()
+            Call SX_Msgbox("エラーが発生しました" & vbCr & Err.Description, 8, APPNAME)
         End Try
     End Sub
 

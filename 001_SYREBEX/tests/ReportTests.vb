@@ -175,6 +175,15 @@ Public Class ReportTests
         R = FromMain(3, 7, {"1", "1", "2", "1"})                    '保有ポイント一覧（失客・0P も出す）
         Assert.Equal({"1", "2", "3"}, R.Skip(1).Select(Function(X) X.Split("|"c)(0)))
         Assert.Empty(Msgs)
+        ' 日付が "2026/11/2" の伝票は日計表の日計が作れない：エラーを出す（一覧は途中まで）
+        Sql("UPDATE [Uri_Main] SET [Date]='2026/11/2' WHERE [Date]='2026/11/02'")
+        Cfg.UriMonitorStr(1) = "2026/11/2" : Cfg.UriMonitorStr(2) = "2026/11/2" : Cfg.UriMonitorStr(11) = "1"
+        U = New Wnd_UriMonitor_List
+        U.Show()
+        Dim T As Date = Now.AddSeconds(30)
+        Do : Application.DoEvents() : Loop Until Not Box(U, "Panel1").Visible Or Now > T
+        U.Close()
+        Assert.Contains(Msgs, Function(M) M.StartsWith("エラーが発生しました"))
     End Sub
 
     ' 売上モニタの一覧：CSV は値の「"」を二重にする。行がちょうど１頁を埋めると印刷は１頁
