@@ -501,9 +501,11 @@ Public Class Wnd_TksSendMail
         FileName = TmpNow & ".txt"
         '本文書き込み
         Try
-            ' Write errors are ignored. The queued rows store only FileName, not the folder.
+            ' On a write error nothing is queued. The queued rows store only FileName, not the folder.
             System.IO.File.WriteAllText(FileID & FileName, Bikou1.Text)
         Catch ex As Exception
+            SX_Msgbox("本文を保存できません" & vbCr & ex.Message, 8, APPNAME)
+            Exit Sub
         End Try
         '
         Call MDBWriteWait()

@@ -76,6 +76,32 @@ Public Class MailTests
         End Using
     End Sub
 
+    ' 一括メール（Wnd_TksSendMail）：作業フォルダに SendMail が無く本文を書けないときは、エラーを出して何も積まない
+    <Fact>
+    Public Sub BulkMailWithoutBodyFileQueuesNothing()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        Environment.CurrentDirectory = Cfg.DataPath            'SendMail フォルダは無い
+        Dim Cmd = Db.CreateCommand()
+        Cmd.CommandText = "INSERT INTO [Tks]([Index],[Code],[Name],[Mail1],[Mail1Resign],[CODEINDEX]) VALUES ('00000001','1','山田','a@example.jp','1','00000001')"
+        Cmd.ExecuteNonQuery()
+        StartCloser()
+        YesToAll = True
+        Dim W As New Wnd_TksSendMail
+        W.Show(0, 0, 0, {"1"}, 1, "", 0)
+        Application.DoEvents()
+        W.Controls.Find("TextBox3", True)(0).Text = "お知らせ"
+        W.Controls.Find("Bikou1", True)(0).Text = "本文です"
+        W.GetType().GetMethod("FunctionMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(W, New Object() {1})
+        Cfg.SendMailNow = 0
+        Assert.Contains(Msgs, Function(M) M.StartsWith("本文を保存できません"))
+        Cmd.CommandText = "SELECT (SELECT COUNT(*) FROM [SendMail]) + (SELECT COUNT(*) FROM [SendMailLog])"
+        Assert.Equal(0, CInt(Cmd.ExecuteScalar()))
+    End Sub
+
     ' POP before SMTP の確認：受け手が何も返さずに切ると、待ち続けずに失敗で返る
     <Fact>
     Public Sub PopCheckFailsWhenServerCloses()
