@@ -1083,16 +1083,20 @@ Public Class Wnd_Reserve
                         lx = StaffData(w).x0 + (Wk * xc)
                         .x0 = lx
                         .x1 = CInt(.x0 + FontSizeWk2 / yc)
+                        ' Minutes before the first slot, when the span does not start on a
+                        ' multiple of ParTime, keep the top of the grid.
+                        .y0 = yi + Y0
                         For I = 0 To TimeDataSize - 1
                             KI = TimeData(I).Time1h * 60 + TimeData(I).Time1m
                             KE = TimeData(I).Time2h * 60 + TimeData(I).Time2m
                             ' The top snaps to the start of the ParTime slot holding the start
-                            ' minute. The y1 taken here is replaced just below, so the height
-                            ' follows the booking's length from that snapped top.
-                            If KI <= xswkh And xswkh < KE Then
+                            ' minute; KE is the slot's last minute, inclusive. The y1 taken here
+                            ' is replaced just below, so the height follows the booking's length
+                            ' from that snapped top.
+                            If KI <= xswkh And xswkh <= KE Then
                                 .y0 = TimeData(I).y0
                             End If
-                            If KI <= xswkm And xswkm < KE Then
+                            If KI <= xswkm And xswkm <= KE Then
                                 .y1 = TimeData(I).y1
                             End If
                         Next

@@ -401,7 +401,7 @@ Public Class SalesTests
         R.Close()
     End Sub
 
-    ' 予約表の表示設定：グリッド0分は登録しない、登録すると [System] と Cfg に入る
+    ' 予約表の表示設定：グリッド0分は登録しない、登録すると [System] と Cfg に入り、予約表の予約はその枠に置かれる
     <Fact>
     Public Sub ReserveDisplaySettingsSaved()
         NewDb()
@@ -411,11 +411,35 @@ Public Class SalesTests
         Box(S, "TextBox3").Text = "0"
         Run(S, "FunctionMenu", 1)
         Assert.Contains(Msgs, Function(M) M.Contains("グリッド"))
+        Box(S, "TextBox1").Text = "10"
         Box(S, "TextBox3").Text = "15"
         Box(S, "TextBox5").Text = "20"
         Run(S, "FunctionMenu", 1)
         Assert.Equal("15", SystemValueGet("予約表示グリッド"))
         Assert.Equal(20.0F, Cfg.PrnReserveTopM)
+
+        ' 予約表は 9:50（10:00 開店の10分前）から15分の枠。枠の最後の分 11:14 の予約は 11:00 の枠の上端に、
+        ' 最初の枠 10:00 より前の 9:52 の予約は表の上端（10:00 の枠より上）に描かれる
+        Dim D As String = Date.Today.ToString("yyyy/MM/dd")
+        Sql("INSERT INTO [Reserve]([Index],[Date],[Time],[WorkTime],[TksCode],[TksName],[StaffCode]) VALUES ('A',?,'11:14','11:44','1','山田','1')", D)
+        Sql("INSERT INTO [Reserve]([Index],[Date],[Time],[WorkTime],[TksCode],[TksName],[StaffCode]) VALUES ('B',?,'09:52','09:58','1','山田','1')", D)
+        Dim R As New Wnd_Reserve
+        R.Show()
+        Application.DoEvents()
+        R.Refresh()
+        Dim Slots As Array = R.GetType().GetField("TimeData", NP).GetValue(R)
+        Dim Top11 As Integer = -2
+        For Each T As Object In Slots
+            If T.Time1h = 11 And T.Time1m = 0 Then Top11 = T.y0
+        Next
+        Dim Books As Array = R.GetType().GetField("D", NP).GetValue(R)
+        Dim Y As New Dictionary(Of String, Integer)
+        For I As Integer = 0 To R.GetType().GetField("DSize", NP).GetValue(R) - 1
+            Y(Books(I).IndexCode) = Books(I).y0
+        Next
+        Assert.Equal(Top11, Y("A"))
+        Assert.InRange(Y("B"), 1, CInt(Slots(0).y0) - 1)
+        R.Close()
     End Sub
 
     ' 画面の PrintDocument1 を紙に出さずにページの絵に受ける
