@@ -1057,6 +1057,10 @@ Public Class Wnd_Reserve
 
         For c = 0 To DSize - 1
             With D(c)
+                ' A booking whose staff is hidden is not drawn, so its box from an earlier paint
+                ' must not be hit by Pic_MouseDown.
+                .x0 = -1
+                .x1 = -1
                 For w = 0 To StaffDataSize - 1
                     If .Date1 = StaffData(w).Date1 And .StaffCode = StaffData(w).Code Then
                         ' StartTime and EndTime must be "HH:MM" strings. Hours come from

@@ -426,7 +426,7 @@ Public Class SalesTests
         Dim R As New Wnd_Reserve
         R.Show()
         Application.DoEvents()
-        R.Refresh()
+        Box(R, "Pic").Refresh()
         Dim Slots As Array = R.GetType().GetField("TimeData", NP).GetValue(R)
         Dim Top11 As Integer = -2
         For Each T As Object In Slots
@@ -439,6 +439,13 @@ Public Class SalesTests
         Next
         Assert.Equal(Top11, Y("A"))
         Assert.InRange(Y("B"), 1, CInt(Slots(0).y0) - 1)
+        ' 担当を隠すと、その予約があったところをクリックしても（見えない）予約は開かない
+        Dim X As Integer = (Books(0).x0 + Books(0).x1) \ 2
+        Dim YA As Integer = (Books(0).y0 + Books(0).y1) \ 2
+        CType(Box(R, "StaffLV"), ListView).Items(0).Text = ""
+        Box(R, "Pic").Refresh()
+        Run(R, "Pic_MouseDown", Box(R, "Pic"), New MouseEventArgs(MouseButtons.Left, 1, X, YA, 0))
+        Assert.Equal(0, CInt(R.GetType().GetField("EditWndOpen", NP).GetValue(R)))
         R.Close()
     End Sub
 
