@@ -315,6 +315,7 @@ Partial Public Class Wnd_Tks
                     End With
                     LV1DataSize = LV1DataSize + 1
                 Loop
+                rd.Close()
             Catch ex As Exception
 
             End Try

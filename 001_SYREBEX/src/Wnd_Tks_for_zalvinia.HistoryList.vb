@@ -388,6 +388,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                     LV1DataSize = LV1DataSize + 1
 
                 Loop
+                MyRd1.Close()
 
             Catch EX As System.Exception
 
