@@ -405,6 +405,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                                     BackgroundWorker2.RunWorkerAsync()
 
                                 End If
+                                dtr.Close()
 
                             Catch ex As Exception
 
