@@ -652,20 +652,24 @@ Public Class Wnd_POS_Regi2
         Me.Refresh()
         System.Windows.Forms.Application.DoEvents()
 
-        If Cfg.CashDrawer = 1 And _
-            Cfg.CashDrawer_Pos = 1 Then
-            CashDrawerOpen(SerialPort2, _
-                                    Cfg.CashDrawer_Connect, _
-                                    Cfg.CashDrawer_Com, _
-                                    Cfg.CashDrawer_Baudrate, _
-                                    Cfg.CashDrawer_ParityBit, _
-                                    Cfg.CashDrawer_DataBit, _
-                                    Cfg.CashDrawer_StopBit, _
-                                    Cfg.CashDrawer_HandShake, _
-                                    Cfg.CashDrawer_Command, _
-                                    1)
-        End If
-        ResheetPrn(ID, RefTxt1.Text, TextBox(3).Text, RefTxt2.Text)
+        Try
+            If Cfg.CashDrawer = 1 And _
+                Cfg.CashDrawer_Pos = 1 Then
+                CashDrawerOpen(SerialPort2, _
+                                        Cfg.CashDrawer_Connect, _
+                                        Cfg.CashDrawer_Com, _
+                                        Cfg.CashDrawer_Baudrate, _
+                                        Cfg.CashDrawer_ParityBit, _
+                                        Cfg.CashDrawer_DataBit, _
+                                        Cfg.CashDrawer_StopBit, _
+                                        Cfg.CashDrawer_HandShake, _
+                                        Cfg.CashDrawer_Command, _
+                                        1)
+            End If
+            ResheetPrn(ID, RefTxt1.Text, TextBox(3).Text, RefTxt2.Text)
+        Catch ex As Exception
+            POSSX_Msgbox(ex.Message, 8, APPNAME)
+        End Try
 
         ' This text is what FunctionMenu(99) compares to decide between OK and Cancel; it marks
         ' that at least one checkout has run.

@@ -341,6 +341,25 @@ Public Class SalesTests
         Dialogs.Enqueue(Function(F) Run(F, "FunctionMenu", 99) Is Nothing)
         Run(W, "ResheetRegi", Sql("SELECT [Index] FROM [Uri_Main]"))
         Assert.Equal(1100L, Cfg.PosChange)
+
+        ' ドロアの設定が壊れている（ボーレート 0）→ エラーを出し、印刷中の表示は消えて精算は済む
+        Cfg.CashDrawer_Baudrate = "0"
+        Dim Panel As String = ""
+        Dim Until As Date = Date.MaxValue
+        Dialogs.Enqueue(Function(F)
+                            If Until = Date.MaxValue Then
+                                Box(F, "TextBox3").Text = "2000"
+                                Run(F, "FunctionMenu", 90)
+                                Until = Now.AddSeconds(5)
+                            End If
+                            If Box(F, "Button1").Text <> "F7:再精算" And Now < Until Then Return False
+                            Panel = Box(F, "Panel2").Visible.ToString() & " " & Box(F, "Button1").Text
+                            Run(F, "FunctionMenu", 99)
+                            Return True
+                        End Function)
+        Run(W, "ResheetRegi", Sql("SELECT [Index] FROM [Uri_Main]"))
+        Assert.Single(Msgs)
+        Assert.Equal("False F7:再精算", Panel)
         W.Close()
     End Sub
 
