@@ -600,10 +600,10 @@ Public Class Wnd_POS
             Try
                 ' 大きさが前回と同じならグラデーションだけ描く（配置し直すと再描画が続き、描画が止まらない）
                 If Me.Size = DrawnSize Then
-                    Call DrawMapForm()
+                    Call DrawMapForm(e.Graphics)
                 Else
                     DrawnSize = Me.Size
-                    Call DrawControlsForm()
+                    Call DrawControlsForm(e.Graphics)
                 End If
             Catch ex As Exception
 
@@ -617,7 +617,7 @@ Public Class Wnd_POS
     ''' コントロールサイズ
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub DrawControlsForm()
+    Private Sub DrawControlsForm(ByVal g As Graphics)
         Dim f2 As Font
         Dim newLeft As Integer
         Dim newWidth As Integer
@@ -698,7 +698,7 @@ Public Class Wnd_POS
                 End Try
             Next
 
-            Call DrawMapForm()
+            Call DrawMapForm(g)
 
         End If
 
@@ -708,16 +708,13 @@ Public Class Wnd_POS
     ''' グラデーション描画
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub DrawMapForm()
-
-        '描画用Graphicsオブジェクトの作成
-        Dim g As Graphics = Me.CreateGraphics()
+    Private Sub DrawMapForm(ByVal g As Graphics)
 
         '白から背景色へのグラデーション
-        Dim gb As New Drawing2D.LinearGradientBrush(g.VisibleClipBounds, Color_A, Color_B, Drawing2D.LinearGradientMode.Vertical)
+        Dim gb As New Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color_A, Color_B, Drawing2D.LinearGradientMode.Vertical)
 
         '四角を描く
-        g.FillRectangle(gb, g.VisibleClipBounds)
+        g.FillRectangle(gb, Me.ClientRectangle)
 
         '---------------------------------------------
 
@@ -750,7 +747,6 @@ Public Class Wnd_POS
 
         'リソースを解放する
         gb.Dispose()
-        g.Dispose()
 
     End Sub
 

@@ -363,6 +363,36 @@ Public Class SalesTests
         W.Close()
     End Sub
 
+    ' POS メニュー：日付はラベルを隠してグラデーションの上に白で描く文字。描き直し（毎分の時計の更新）でも画面に残る
+    <Fact>
+    Public Sub PosMenuKeepsClockOnRepaint()
+        NewDb()
+        Dim W As New Wnd_POS
+        W.Show()
+        For I As Integer = 1 To 2                   '開いた時の描画の後にもう一度描き直す
+            Dim T As Date = Now.AddSeconds(1)
+            Do While Now < T
+                Application.DoEvents()
+            Loop
+            W.Invalidate()
+        Next
+        Application.DoEvents()
+        Dim R As Rectangle = W.RectangleToScreen(Box(W, "Label1").Bounds)
+        Dim White As Integer = 0
+        Using B As New Bitmap(R.Width, R.Height)
+            Using G As Graphics = Graphics.FromImage(B)
+                G.CopyFromScreen(R.Location, Point.Empty, R.Size)
+            End Using
+            For X As Integer = 0 To B.Width - 1
+                For Y As Integer = 0 To B.Height - 1
+                    If B.GetPixel(X, Y).ToArgb() = Color.White.ToArgb() Then White += 1
+                Next
+            Next
+        End Using
+        Assert.NotEqual(0, White)
+        W.Close()
+    End Sub
+
     ' F6 の予約：編集画面で追加 → 予約表に登録 → 時間を移して訂正 → 一覧 → 削除
     <Fact>
     Public Sub ReservationAddedMovedListedDeleted()
