@@ -152,52 +152,48 @@ Module Bas_570_CTI
             cm.CommandText = "SELECT * FROM [CTI]"
             Dim dr As OleDb.OleDbDataReader = cm.ExecuteReader()
             While dr.Read() = True
-                With CTID(CTIDSize)
-
-                    Dim TelStr As String = SRtrim(dr.Item("Tel"))
-                    Flg = -1
-                    Dim NumStr As String = Bas_900VB6ConvenienceModule.GetNumStr2(Tel1)
-                    ' A blank number gives an empty NumStr and is skipped, so it matches nothing
-                    ' rather than every row.
-                    If NumStr.Length > 0 Then
-                        If TelStr.Length >= NumStr.Length Then
-                            If RightStr(TelStr, NumStr.Length) = NumStr Then
-                                Flg = 0
-                            End If
+                Dim TelStr As String = SRtrim(dr.Item("Tel"))
+                Flg = -1
+                Dim NumStr As String = Bas_900VB6ConvenienceModule.GetNumStr2(Tel1)
+                ' A blank number gives an empty NumStr and is skipped, so it matches nothing
+                ' rather than every row.
+                If NumStr.Length > 0 Then
+                    If TelStr.Length >= NumStr.Length Then
+                        If RightStr(TelStr, NumStr.Length) = NumStr Then
+                            Flg = 0
                         End If
                     End If
+                End If
 
-                    NumStr = Bas_900VB6ConvenienceModule.GetNumStr2(Tel2)
-                    If NumStr.Length > 0 Then
-                        If TelStr.Length >= NumStr.Length Then
-                            If RightStr(TelStr, NumStr.Length) = NumStr Then
-                                Flg = 0
-                            End If
+                NumStr = Bas_900VB6ConvenienceModule.GetNumStr2(Tel2)
+                If NumStr.Length > 0 Then
+                    If TelStr.Length >= NumStr.Length Then
+                        If RightStr(TelStr, NumStr.Length) = NumStr Then
+                            Flg = 0
                         End If
                     End If
+                End If
 
-                    NumStr = Bas_900VB6ConvenienceModule.GetNumStr2(Tel3)
-                    If NumStr.Length > 0 Then
-                        If TelStr.Length >= NumStr.Length Then
-                            If RightStr(TelStr, NumStr.Length) = NumStr Then
-                                Flg = 0
-                            End If
+                NumStr = Bas_900VB6ConvenienceModule.GetNumStr2(Tel3)
+                If NumStr.Length > 0 Then
+                    If TelStr.Length >= NumStr.Length Then
+                        If RightStr(TelStr, NumStr.Length) = NumStr Then
+                            Flg = 0
                         End If
                     End If
+                End If
 
-                    If Flg = 0 Then
-                        If TksCode = SRtrim(dr.Item("Tks")) Or Tks_ChkEnabled(SRtrim(dr.Item("Tks"))) = False Then
-                            Wk1(j) = SRtrim(dr.Item("DateTimeIndex"))
-                            j += 1
-                        End If
-                    Else
-                        If TksCode = SRtrim(dr.Item("Tks")) Then
-                            Wk2(Cnt) = SRtrim(dr.Item("DateTimeIndex"))
-                            Cnt += 1
-                        End If
+                If Flg = 0 Then
+                    If TksCode = SRtrim(dr.Item("Tks")) Or Tks_ChkEnabled(SRtrim(dr.Item("Tks"))) = False Then
+                        Wk1(j) = SRtrim(dr.Item("DateTimeIndex"))
+                        j += 1
                     End If
-
-                End With
+                Else
+                    If TksCode = SRtrim(dr.Item("Tks")) Then
+                        Wk2(Cnt) = SRtrim(dr.Item("DateTimeIndex"))
+                        Cnt += 1
+                    End If
+                End If
 
             End While
             dr.Close()
@@ -476,9 +472,11 @@ Module Bas_570_CTI
                 End With
             Next
             ' When the key is not found, every entry moves up one slot and the new one goes into
-            ' slot 0. This keeps the array newest-first, like the DESC load in CTI_Read, but it
-            ' only works while CTIDSize is below the array's 10001 slots.
+            ' slot 0. This keeps the array newest-first, like the DESC load in CTI_Read. When all
+            ' 10001 slots are in use, the oldest entry (the last slot) drops out of the list; its
+            ' row stays in the table.
             If Flg = -1 Then
+                If CTIDSize > UBound(CTID) Then CTIDSize = UBound(CTID)
                 For i = CTIDSize - 1 To 0 Step -1
                     CTID(i + 1) = CTID(i)
                 Next

@@ -97,4 +97,43 @@ Public Class CtiTests
         End Try
     End Sub
 
+    ' 一覧が満杯（[CTI] から 10001件読んだ）ときに来た着信も、一覧の先頭と [CTI] に入る（いちばん古いものが一覧から外れる）。
+    ' 満杯の一覧のまま顧客の電話番号を登録しても、その番号の着信は [CTI] でもこの顧客のものになる
+    <Fact>
+    Public Sub NewCallIsListedWhenTheListIsFull()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        Try
+            Dim Ins = Db.CreateCommand()
+            Ins.Transaction = Db.BeginTransaction()
+            Ins.CommandText = "INSERT INTO [CTI]([DateTimeIndex],[Flag],[Status],[P],[Tel],[Tks]) VALUES (?,'1','','0','0999999999','不明')"
+            Dim Past As Date = Now.AddDays(-1)
+            For i As Integer = 0 To UBound(CTID) + 1
+                Ins.Parameters.Clear()
+                Ins.Parameters.AddWithValue("?", Past.AddSeconds(-i).ToString("yyyyMMddHHmmss") & PrnRightStr("不明", 8))
+                Ins.ExecuteNonQuery()
+            Next
+            Ins.Transaction.Commit()
+            CTI_Read()
+            Assert.Equal(UBound(CTID) + 1, CTIDSize)
+            Dim Oldest As String = CTID(UBound(CTID)).DateTimeIndex
+            CTI_WriteStr("TEL10312345678", Now.ToString("yyyyMMddHHmmss"))
+            Assert.Equal("0312345678", CTID(0).Tel)
+            Assert.Equal(UBound(CTID) + 1, CTIDSize)
+            Assert.DoesNotContain(CTID.Take(CTIDSize), Function(D) D.DateTimeIndex = Oldest)
+            CTI_TksDataSet("00000001", "0312345678", "", "")
+            Dim Cmd = Db.CreateCommand()
+            Cmd.CommandText = "SELECT [Tks] FROM [CTI] WHERE [Tel]=?"
+            Cmd.Parameters.AddWithValue("?", "0312345678")
+            Assert.Equal("00000001", CStr(Cmd.ExecuteScalar()).Trim())
+        Finally
+            CTIDSize = 0
+            EndTest()
+            MDB_Close()
+        End Try
+    End Sub
+
 End Class
