@@ -763,10 +763,11 @@ Module Bas_570_CTI
         CTI_SendMessage = False
         If CTI_ChkProcess() = False Then
             If LenDir(Application.StartupPath & "\NJCCTI.exe") = True Then
-                System.Diagnostics.Process.Start(Application.StartupPath & "\NJCCTI.exe")
+                Dim prc As System.Diagnostics.Process = System.Diagnostics.Process.Start(Application.StartupPath & "\NJCCTI.exe")
                 ' There is no time limit here. The loop polls every 100 ms, with DoEvents keeping
-                ' the forms responsive, until the helper process is found.
-                Do While CTI_ChkProcess() = False
+                ' the forms responsive, until the started helper is found by its name or has ended.
+                ' CTI_ChkProcess is not polled: it stays False while ONOFF is not 1.
+                Do While prc.HasExited = False AndAlso System.Diagnostics.Process.GetProcessesByName("NJCCTI").Length = 0
                     Application.DoEvents()
                     Try
                         System.Threading.Thread.Sleep(100)

@@ -136,4 +136,42 @@ Public Class CtiTests
         End Try
     End Sub
 
+    ' 着信を切（ONOFF が 1 でない）にした状態で発信すると、補助プログラムを立ち上げたあと待ち続けずに戻る
+    <Fact>
+    Public Sub DialWithCtiOffDoesNotHang()
+        CfgRead(Path.GetTempFileName())
+        Cfg.ClientAllFunctionEnabled = 0
+        Dim Key As String = "HKEY_CURRENT_USER\SOFTWARE\MITEBEX\CTI"
+        Dim OnOff As Object = Microsoft.Win32.Registry.GetValue(Key, "ONOFF", Nothing)
+        Microsoft.Win32.Registry.SetValue(Key, "ONOFF", "2")
+        Dim Hung As Boolean = False
+        Dim Limit As New Timer With {.Interval = 10000}
+        AddHandler Limit.Tick, Sub()
+                                   Limit.Stop()
+                                   Hung = True
+                                   Microsoft.Win32.Registry.SetValue(Key, "ONOFF", "1")   '待ち続けるのをここで終わらせる
+                               End Sub
+        Dim Helper As String = Path.Combine(Application.StartupPath, "NJCCTI.exe")   '発信はプログラムのフォルダの補助プログラムを立ち上げる
+        Dim Copied As Boolean = Not File.Exists(Helper)
+        If Copied Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NJCCTI.exe"), Helper)
+        Try
+            Limit.Start()
+            CTI_SendMessage("DAL:""0312345678""", Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".TXT"))
+            Assert.False(Hung)
+        Finally
+            Limit.Dispose()
+            For Each P As Process In Process.GetProcessesByName("NJCCTI")      'このテストが立ち上げたもの（親がこのプロセス）だけ終わらせる
+                Try
+                    If File.ReadAllText("/proc/" & P.Id & "/stat").Split(" "c)(3) = CStr(Process.GetCurrentProcess().Id) Then
+                        P.Kill()
+                        P.WaitForExit()
+                    End If
+                Catch ex As IOException
+                End Try
+            Next
+            If Copied Then File.Delete(Helper)
+            Microsoft.Win32.Registry.SetValue(Key, "ONOFF", If(OnOff, ""))
+        End Try
+    End Sub
+
 End Class
