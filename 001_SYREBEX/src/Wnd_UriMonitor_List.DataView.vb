@@ -14,7 +14,7 @@ Partial Public Class Wnd_UriMonitor_List
         '********************************************************************************
         '   機能：売上データリストの表示を行う
         '*********************************************************************************
-        Dim i, j, k As Short
+        Dim i, j, k As Integer
         Dim KakulItemName() As String
         Dim WTotal() As Double
         Dim WNum() As Double
@@ -24,7 +24,7 @@ Partial Public Class Wnd_UriMonitor_List
         ' Per-slip marks, one per class slot except the overall slot, cleared before each slip.
         Dim SFlg() As Integer
         Dim mDateKei As String
-        Dim GS As Short
+        Dim GS As Integer
         Dim Uchi As Integer
         Dim sTotal() As Double
         Dim SNum() As Double
