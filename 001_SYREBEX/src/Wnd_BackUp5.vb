@@ -1,6 +1,6 @@
 Public Class Wnd_BackUp5
     Private DownloadClient As Net.WebClient = Nothing
-    Private DownloadUri As String = "http://support.example/DL/QuickSupport/"
+    Private DownloadUri As String = "https://support.example/DL/QuickSupport/"
     Private SupportFile As String = "JETCOMP.exe"
     Private DownloadStop As Integer = 0
     Private DownloadComplete As Integer = 0

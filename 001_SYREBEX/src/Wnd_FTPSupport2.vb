@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Threading
 Public Class Wnd_FTPSupport2
     Dim DownloadClient As System.Net.WebClient = Nothing
-    Dim DownloadUri As String = "http://support.example/DL/QuickSupport/"
+    Dim DownloadUri As String = "https://support.example/DL/QuickSupport/"
     Dim SupportFile As String = ProductMode_GetSupportProgramName()
     Dim DownloadStop As Integer = 0
     Dim DownloadComplete As Integer = 0

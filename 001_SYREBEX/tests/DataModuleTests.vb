@@ -71,13 +71,17 @@ Public Class DataModuleTests
         JetComp(Cfg.DataPath & "SYREBEX.MDB", Cfg.DataPath & "DB1.MDB")
         Assert.Equal(0, MDB_Open(Nothing))
         Assert.Equal("山田7", Tks_GetName("7"))
-        ' 修復用のプログラムを落とせない（サーバに無い）ときは修復せずに知らせる
-        Dim B5 As New Wnd_BackUp5
-        B5.GetType().GetField("SupportFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(B5, "NOFILE.exe")
+        ' 修復用のプログラムを（https で）落としてから修復する。落とせない（サーバに無い）ときは修復せずに知らせる
         StartCloser()
-        B5.GetType().GetMethod("FunctionMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B5, {1})
+        For Each F As String In {"JETCOMP.exe", "NOFILE.exe"}
+            Dim B5 As New Wnd_BackUp5
+            B5.GetType().GetField("SupportFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(B5, F)
+            B5.GetType().GetMethod("FunctionMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(B5, {1})
+            File.Delete(Path.Combine(Application.StartupPath, F))
+        Next
         EndTest()
-        Assert.Equal({"エラーが発生しました" & Chr(13) & "修復用のプログラムをダウンロードできませんでした"}, Msgs)
+        Assert.Equal({"修復しました。", "エラーが発生しました" & Chr(13) & "修復用のプログラムをダウンロードできませんでした"}, Msgs)
+        Assert.Equal("山田7", Tks_GetName("7"))
     End Sub
 
     <Fact>

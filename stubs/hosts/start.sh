@@ -8,7 +8,7 @@
 #                    with $STUBS_RUN/libserialstub.so (stubs/serial/serialstub.c) in LD_PRELOAD for the
 #                    modem lines a pty lacks.
 #   mail servers     SMTP 127.0.0.1:2525 (each message a file in $STUBS_RUN/mail/new), POP3 127.0.0.1:2110
-#   download server  http://127.0.0.1/ and http://support.example/ (hosts entry):
+#   download server  http://127.0.0.1/ and https://support.example/ (hosts entry, a certificate Mono trusts):
 #                    DL/QuickSupport/njcsupport.exe (remote support), DL/QuickSupport/JETCOMP.exe
 #                    (database repair), update/hm6.txt + update/salon6upg.zip
 #                    (hm6's update server: HKCU\SOFTWARE\MITEBEX\UPDATE URL = http://127.0.0.1/update/)
@@ -35,6 +35,8 @@ command -v socat >/dev/null || need+=(socat)
 fc-list 2>/dev/null | grep IPAGothic >/dev/null || need+=(fontconfig fonts-ipafont-gothic)
 fc-list 2>/dev/null | grep IPAMincho >/dev/null || need+=(fonts-ipafont-mincho)
 command -v gcc >/dev/null || need+=(gcc libc6-dev)
+command -v openssl >/dev/null || need+=(openssl)
+command -v cert-sync >/dev/null || need+=(ca-certificates-mono)
 command -v mcs >/dev/null || need+=(mono-devel)
 if [ ${#need[@]} -gt 0 ]; then
   export DEBIAN_FRONTEND=noninteractive
@@ -80,9 +82,19 @@ echo 999 > "$www/update/hm6.txt"
   "$www/update/salon6upg.zip" "$STUBS_RUN/salon6upg.exe"
 if [ -w /etc/hosts ]; then grep -q "support.example" /etc/hosts || echo "127.0.0.1 support.example" >> /etc/hosts; fi
 /usr/bin/python3 -m http.server 80 --bind 127.0.0.1 --directory "$www" >> "$STUBS_RUN/http.log" 2>&1 & pids+=($!)
+# https://support.example/ (support and repair downloads): the same folder over TLS, with a certificate made once on
+# this machine and added to Mono's trusted certificates
+tls=/var/tmp/syrebex-support-tls
+[ -f "$tls/cert.pem" ] || { mkdir -p "$tls"; openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=support.example \
+  -addext subjectAltName=DNS:support.example -addext basicConstraints=critical,CA:TRUE \
+  -keyout "$tls/key.pem" -out "$tls/cert.pem" 2>/dev/null; cert-sync "$tls/cert.pem" >/dev/null 2>&1 || cert-sync --user "$tls/cert.pem" >/dev/null; }
+/usr/bin/python3 -c 'import sys, ssl, functools, http.server as h
+s = h.ThreadingHTTPServer(("127.0.0.1", 443), functools.partial(h.SimpleHTTPRequestHandler, directory=sys.argv[1]))
+c = ssl.SSLContext(ssl.PROTOCOL_TLS_SERVER); c.load_cert_chain(sys.argv[2] + "/cert.pem", sys.argv[2] + "/key.pem")
+s.socket = c.wrap_socket(s.socket, server_side=True); s.serve_forever()' "$www" "$tls" >> "$STUBS_RUN/http.log" 2>&1 & pids+=($!)
 
 # the servers are up when their ports answer
-for port in 2525 2110 80; do
+for port in 2525 2110 80 443; do
   for i in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/$port) 2>/dev/null && break; sleep 0.1; done
 done
 
