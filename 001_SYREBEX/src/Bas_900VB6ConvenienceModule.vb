@@ -1007,10 +1007,10 @@ Module Bas_900VB6ConvenienceModule
         Dim T2 As String
         Dim J As Integer
         For J = 0 To Str.Length - 1
-            ' A voiced full-width kana narrows to two characters. That pair passes only if it
-            ' appears together in Check.
+            ' A voiced full-width kana narrows to two characters. That pair passes when both of
+            ' them are in Check.
             T2 = ToWEBEDIEbcdic_ChangeString(StrConv(Str.Substring(J, 1).ToUpper, vbNarrow), H, E)
-            If Check.Contains(T2) Then
+            If T2.All(Function(C) Check.Contains(C)) Then
                 T = T & T2
             Else
                 T = T & " "

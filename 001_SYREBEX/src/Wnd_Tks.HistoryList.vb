@@ -317,7 +317,7 @@ Partial Public Class Wnd_Tks
                 Loop
                 rd.Close()
             Catch ex As Exception
-
+                If rd IsNot Nothing Then rd.Close()
             End Try
         End If
 

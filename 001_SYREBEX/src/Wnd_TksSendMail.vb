@@ -402,8 +402,8 @@ Public Class Wnd_TksSendMail
     Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
         ' Focus moves first so that St and the Esc snapshot point at the template field before the
         ' lookup opens.
+        TextBox(4).Focus()
         St = 4
-        TextBox(St).Focus()
         Call RefarenceInput(St)
     End Sub
 

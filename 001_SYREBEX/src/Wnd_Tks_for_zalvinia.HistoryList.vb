@@ -391,7 +391,7 @@ Partial Public Class Wnd_Tks_for_zalvinia
                 MyRd1.Close()
 
             Catch EX As System.Exception
-
+                If MyRd1 IsNot Nothing Then MyRd1.Close()
             End Try
 
         End If

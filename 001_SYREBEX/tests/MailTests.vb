@@ -102,6 +102,25 @@ Public Class MailTests
         Assert.Equal(0, CInt(Cmd.ExecuteScalar()))
     End Sub
 
+    ' 一括メール：件名からテンプレート参照ボタンを押して閉じたあとの Esc は、テンプレート欄を押す前の値に戻す
+    <Fact>
+    Public Sub TemplateLookupThenEscKeepsTemplateField()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        StartCloser(Sub(F As Form) F.Close())                  'テンプレート選択は取り消す
+        Dim W As New Wnd_TksSendMail
+        W.Show(0, 0, 0, {"1"}, 1, "", 0)
+        Application.DoEvents()
+        W.Controls.Find("TextBox3", True)(0).Text = "お知らせ"
+        W.Controls.Find("TextBox3", True)(0).Focus()
+        CType(W.Controls.Find("Button16", True)(0), Button).PerformClick()
+        W.GetType().GetMethod("Wnd_TksSendMail_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(W, New Object() {W, New KeyEventArgs(Keys.Escape)})
+        Assert.Equal("", W.Controls.Find("TextBox4", True)(0).Text)
+    End Sub
+
     ' POP before SMTP の確認：受け手が何も返さずに切ると、待ち続けずに失敗で返る
     <Fact>
     Public Sub PopCheckFailsWhenServerCloses()
