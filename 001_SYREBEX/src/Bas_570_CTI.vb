@@ -106,15 +106,17 @@ Module Bas_570_CTI
     Public Sub CTI_PopUpTks_Ed(ByVal TksCode As String)
         ' Sets P to "1" on every call of this customer, both in the table and in memory. It then
         ' sets CTIWndReDraw so the call list is redrawn.
+        Dim tr As OleDb.OleDbTransaction = Nothing
         Try
             Dim cm As OleDb.OleDbCommand = Db.CreateCommand()
-            Dim tr As OleDb.OleDbTransaction = Db.BeginTransaction()
+            tr = Db.BeginTransaction()
             cm.Transaction = tr
             cm.CommandText = "UPDATE [CTI] SET[P]='" & "1" & "' WHERE [Tks]=?"
             cm.Parameters.AddWithValue("?", TksCode)
             cm.ExecuteNonQuery()
             tr.Commit()
         Catch ex As Exception
+            Try : tr.Rollback() : Catch ex2 As Exception : End Try
         End Try
 
         Dim i As Integer
@@ -205,9 +207,10 @@ Module Bas_570_CTI
         Bas_900VB6ConvenienceModule.MDBWriteWait()
 
 
+        Dim tr As OleDb.OleDbTransaction = Nothing
         Try
             Dim cm As OleDb.OleDbCommand = Db.CreateCommand()
-            Dim tr As OleDb.OleDbTransaction = Db.BeginTransaction()
+            tr = Db.BeginTransaction()
             cm.Transaction = tr
 
             ' Both update loops share one transaction and are committed together by the single
@@ -229,6 +232,7 @@ Module Bas_570_CTI
 
             tr.Commit()
         Catch ex As Exception
+            Try : tr.Rollback() : Catch ex2 As Exception : End Try
         End Try
 
         Bas_900VB6ConvenienceModule.MDBWriteWaitEnd()
@@ -506,28 +510,31 @@ Module Bas_570_CTI
 
         ' AddNew is 0 when CTI_WriteStr_Sub found no table row for the key, so the row is
         ' inserted. Otherwise the row with the same key is updated.
+        Dim tr As OleDb.OleDbTransaction = Nothing
         If AddNew = 0 Then
             Try
                 Dim cm As OleDb.OleDbCommand = Db.CreateCommand()
-                Dim tr As OleDb.OleDbTransaction = Db.BeginTransaction()
+                tr = Db.BeginTransaction()
                 cm.Transaction = tr
                 cm.CommandText = "INSERT INTO [CTI]([DateTimeIndex],[Flag],[Status],[P],[Tel],[Tks]) VALUES ('" & Bas_900VB6ConvenienceModule.GetSQLDD(DateTimeIndex & Bas_900VB6ConvenienceModule.PrnRightStr(Tks, "00000000".Length)) & "','" & Bas_900VB6ConvenienceModule.GetSQLDD(Flag) & "','" & Bas_900VB6ConvenienceModule.GetSQLDD(Status) & "','" & Bas_900VB6ConvenienceModule.GetSQLDD(P) & "','" & Bas_900VB6ConvenienceModule.GetSQLDD(Tel) & "','" & Bas_900VB6ConvenienceModule.GetSQLDD(Tks) & "')"
                 cm.ExecuteNonQuery()
                 tr.Commit()
             Catch ex As Exception
+                Try : tr.Rollback() : Catch ex2 As Exception : End Try
             End Try
         Else
             Try
 
 
                 Dim cm As OleDb.OleDbCommand = Db.CreateCommand()
-                Dim tr As OleDb.OleDbTransaction = Db.BeginTransaction()
+                tr = Db.BeginTransaction()
                 cm.Transaction = tr
                 cm.CommandText = "UPDATE [CTI] SET[Flag]='" & Bas_900VB6ConvenienceModule.GetSQLDD(Flag) & "',[Status]='" & Bas_900VB6ConvenienceModule.GetSQLDD(Status) & "',[P]='" & Bas_900VB6ConvenienceModule.GetSQLDD(P) & "',[Tel]='" & Bas_900VB6ConvenienceModule.GetSQLDD(Tel) & "',[Tks]='" & Bas_900VB6ConvenienceModule.GetSQLDD(Tks) & "' WHERE [DateTimeIndex]=?"
                 cm.Parameters.AddWithValue("?", DateTimeIndex & Bas_900VB6ConvenienceModule.PrnRightStr(Tks, "00000000".Length))
                 cm.ExecuteNonQuery()
                 tr.Commit()
             Catch ex As Exception
+                Try : tr.Rollback() : Catch ex2 As Exception : End Try
             End Try
 
 
@@ -568,10 +575,11 @@ Module Bas_570_CTI
         '書き込み
         Bas_900VB6ConvenienceModule.MDBWriteWait()
 
+        Dim tr As OleDb.OleDbTransaction = Nothing
         Try
 
             Dim cm As OleDb.OleDbCommand = Db.CreateCommand()
-            Dim tr As OleDb.OleDbTransaction = Db.BeginTransaction()
+            tr = Db.BeginTransaction()
             cm.Transaction = tr
             cm.CommandText = "DELETE FROM [CTI] WHERE [DateTimeIndex]=?"
             cm.Parameters.AddWithValue("?", Did)
@@ -580,6 +588,7 @@ Module Bas_570_CTI
 
 
         Catch ex As Exception
+            Try : tr.Rollback() : Catch ex2 As Exception : End Try
         End Try
 
         Bas_900VB6ConvenienceModule.MDBWriteWaitEnd()
@@ -591,10 +600,11 @@ Module Bas_570_CTI
         Dim dt As DateTime = DateTime.Now
         Dim tmpP As String = dt.AddDays(-365).ToString("yyyyMMddHHmmss")
 
+        Dim tr As OleDb.OleDbTransaction = Nothing
         Try
 
             Dim cm As OleDb.OleDbCommand = Db.CreateCommand()
-            Dim tr As OleDb.OleDbTransaction = Db.BeginTransaction()
+            tr = Db.BeginTransaction()
             cm.Transaction = tr
             ' The cutoff is 14 digits of yyyyMMddHHmmss plus eight zeros, so plain string
             ' comparison orders keys by time. Every key from before now minus 365 days is deleted,
@@ -603,6 +613,7 @@ Module Bas_570_CTI
             cm.ExecuteNonQuery()
             tr.Commit()
         Catch ex As Exception
+            Try : tr.Rollback() : Catch ex2 As Exception : End Try
         End Try
 
         CTIDSize = 0

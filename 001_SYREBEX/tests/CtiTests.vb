@@ -174,4 +174,38 @@ Public Class CtiTests
         End Try
     End Sub
 
+    ' 着信の記録（[CTI] への追加）や既読（更新）がロックなどで失敗しても、その後の同じ接続への書き込みは失われない
+    <Fact>
+    Public Sub FailedCallWriteKeepsLaterWrites()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+        Try
+            Dim Cmd = Db.CreateCommand()
+            Cmd.CommandText = "CREATE TRIGGER NoCall BEFORE INSERT ON [CTI] WHEN NEW.[Tel]='0312345678' BEGIN SELECT RAISE(ABORT,'locked'); END"
+            Cmd.ExecuteNonQuery()
+            Cmd.CommandText = "CREATE TRIGGER NoSeen BEFORE UPDATE ON [CTI] BEGIN SELECT RAISE(ABORT,'locked'); END"
+            Cmd.ExecuteNonQuery()
+            Cmd.CommandText = "INSERT INTO [CTI]([DateTimeIndex],[Flag],[Status],[P],[Tel],[Tks]) VALUES (?,'1','','0','0999999999','00000001')"
+            Dim N As Integer = 0
+            For Each Job As Action In {Sub() CTI_WriteStr("TEL20312345678", "20260101120000"), Sub() CTI_PopUpTks_Ed("00000001")}
+                Job()
+                N += 1
+                Cmd.Parameters.Clear()
+                Cmd.Parameters.AddWithValue("?", "2026010111000" & N)
+                Cmd.ExecuteNonQuery()
+            Next
+            MDB_Close()
+            Assert.Equal(0, MDB_Open(Nothing))
+            Cmd = Db.CreateCommand()
+            Cmd.CommandText = "SELECT COUNT(*) FROM [CTI] WHERE [Tel]='0999999999'"
+            Assert.Equal(2, CInt(Cmd.ExecuteScalar()))
+        Finally
+            CTIDSize = 0
+            MDB_Close()
+        End Try
+    End Sub
+
 End Class
