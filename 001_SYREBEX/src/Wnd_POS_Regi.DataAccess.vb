@@ -284,6 +284,8 @@ Partial Public Class Wnd_POS_Regi
                 If RetNum = 0 Then
 
                     Data_Save(IndexCode)
+                    ' Data_Save clears EditFlag only once the slip is written.
+                    If EditFlag <> 0 Then Return -1
 
                     CEditFlag = 0
                     EditFlag = 0
@@ -315,7 +317,7 @@ Partial Public Class Wnd_POS_Regi
     Private Sub Data_Save(ByVal ID As String)
         Dim Cmd As OleDb.OleDbCommand
         Dim ErrMsg As String = ""
-        Dim Tran As OleDb.OleDbTransaction
+        Dim Tran As OleDb.OleDbTransaction = Nothing
         Dim Code As String = ""
         Dim NewCode As Integer = SetNew
         Label14.Text = "登録中・・・"
@@ -472,8 +474,15 @@ Partial Public Class Wnd_POS_Regi
                 AddTextParameter(Cmd, Cfg.ClientNo)
                 AddTextParameter(Cmd, DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss"))
                 AddTextParameter(Cmd, ID)
-                Cmd.ExecuteNonQuery()
-                Tran.Commit()
+                Try
+                    Cmd.ExecuteNonQuery()
+                    Tran.Commit()
+                Catch ex As Exception
+                    ' The row still holds the old slip, so its points and change go back.
+                    If DefPointMode <> 0 Then Tks_PointPlus(BeforeTksCode, CInt(Val(BeforePoint)))
+                    Cfg.PosChange = CLng(Cfg.PosChange - Val(GetNumStr(BeforeTsurisen)) + Val(GetNumStr(BeforeAZukari)))
+                    Throw
+                End Try
 
             End If
             If DefPointMode <> 0 Then
@@ -544,6 +553,8 @@ Partial Public Class Wnd_POS_Regi
                         NewNo += 1
 
                     Catch ex As Exception
+                        Try : Tran.Rollback() : Catch ex2 As Exception : End Try
+                        POSSX_Msgbox("登録できませんでした" & Chr(13) & ex.Message, 8, MSGBOXAPPNAME)
                     End Try
                 End With
             Next
@@ -572,7 +583,10 @@ Partial Public Class Wnd_POS_Regi
             SetNew = 0
 
         Catch ex As Exception
+            Try : Tran.Rollback() : Catch ex2 As Exception : End Try
             MDBWriteWaitEnd()
+            POSSX_Msgbox("登録できませんでした" & Chr(13) & ex.Message, 8, MSGBOXAPPNAME)
+            Exit Sub
         End Try
 
         AddNewLbl.Visible = False
@@ -595,10 +609,12 @@ Partial Public Class Wnd_POS_Regi
     ''' <summary>
     ''' A slip that was never saved (SetNew -1) is only cleared. Otherwise its points and change are
     ''' taken back, the header and lines are deleted, and the old customer's totals are
-    ''' recalculated. Either way the form is reset and focus returns to the TxtInitialize field.
+    ''' recalculated. Either way the form is reset and focus returns to the TxtInitialize field,
+    ''' unless the header delete fails: then the points and change go back and the slip stays shown.
     ''' </summary>
     Private Sub Data_Delete(ByVal ID As String)
         If SetNew <> -1 Then
+            Dim Tran As OleDb.OleDbTransaction = Nothing
             Try
                 If DefPointMode <> 0 Then
                     Tks_PointMinus(BeforeTksCode, CInt(Val(BeforePoint)))
@@ -606,7 +622,6 @@ Partial Public Class Wnd_POS_Regi
                 Cfg.PosChange = CLng(Cfg.PosChange + Val(GetNumStr(BeforeTsurisen)) - Val(GetNumStr(BeforeAZukari)))
 
                 Dim Cmd As OleDb.OleDbCommand
-                Dim Tran As OleDb.OleDbTransaction
                 Cmd = Db.CreateCommand()
                 Tran = Db.BeginTransaction()
                 Cmd.Transaction = Tran
@@ -618,7 +633,12 @@ Partial Public Class Wnd_POS_Regi
                 Data_Delete_LineMemo(ID)
 
             Catch ex As Exception
-
+                ' The slip stays, so its points and change go back and the form keeps it.
+                Try : Tran.Rollback() : Catch ex2 As Exception : End Try
+                If DefPointMode <> 0 Then Tks_PointPlus(BeforeTksCode, CInt(Val(BeforePoint)))
+                Cfg.PosChange = CLng(Cfg.PosChange - Val(GetNumStr(BeforeTsurisen)) + Val(GetNumStr(BeforeAZukari)))
+                POSSX_Msgbox("削除できませんでした" & Chr(13) & ex.Message, 8, MSGBOXAPPNAME)
+                Exit Sub
             End Try
             UriCalcTks(BeforeTksCode, BeforeDate) '2015/06/23
 

@@ -240,6 +240,9 @@ Partial Public Class Wnd_POS_Regi
                 Catch
                 End Try
             End If
+            ' The slip keeps no record of this payment, so the drawer total drops it again.
+            Cfg.PosChange = Cfg.PosChange - Val(GetNumStr(Azukari)) + Val(GetNumStr(Tsurisen))
+            POSSX_Msgbox("登録できませんでした" & Chr(13) & ex.Message, 8, MSGBOXAPPNAME)
         End Try
         ' This sits outside the Try, so it runs whether or not the update throws.
         MDBWriteWaitEnd()

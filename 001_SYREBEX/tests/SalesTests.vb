@@ -363,6 +363,69 @@ Public Class SalesTests
         W.Close()
     End Sub
 
+    ' POS：表がロックされて書けないとき（トリガーで失敗させる）は「登録できませんでした」を出す。明細の１行は飛ばして残りを書き、
+    ' 精算・修正・削除が書けなければ、つり銭の残高とポイントは書けた伝票のまま。修正と削除はレシートも初期化もしない
+    <Fact>
+    Public Sub PosWriteFailuresKeepChangeAndPoints()
+        NewDb()
+        Cfg.ClientAllFunctionEnabled = 0
+        Cfg.PosChange = 0
+        Cfg.ResheetPrn = 1 : Cfg.ResheetPrn_Connect = 2 : Cfg.ResheetPrn_Printer = Cfg.DataPath & "receipt.bin"
+        Dim Pay As Func(Of Form, Boolean) = Function(F)
+                                                Box(F, "TextBox3").Text = "3000"
+                                                Run(F, "regiProc")
+                                                Run(F, "FunctionMenu", 99)
+                                                Return True
+                                            End Function
+        Dim W As New Wnd_POS_Regi
+        W.Show(0, 0, 600, 800, 1, Color.Black)
+        Application.DoEvents()
+        Box(W, "TextBox9").Text = "1"
+        Box(W, "TextBox11").Text = "2"
+        Box(W, "TextBox1").Text = "1"
+        Box(W, "TextBox2").Text = "1"
+        ' 明細「カット」の行と精算の書き込みが失敗 → 行は飛ばし、預り・釣銭はつり銭の残高に入らない
+        Sql("CREATE TRIGGER L BEFORE INSERT ON [Uri_Sub] WHEN NEW.[ItemCode]='1' BEGIN SELECT RAISE(ABORT,'locked'); END")
+        Sql("CREATE TRIGGER U BEFORE UPDATE ON [Uri_Main] BEGIN SELECT RAISE(ABORT,'locked'); END")
+        Dialogs.Enqueue(Pay)
+        Run(W, "FunctionMenu", 1)
+        Assert.Equal(2, Msgs.Where(Function(M) M.StartsWith("登録できませんでした")).Count)     '明細の１行と精算
+        Assert.Equal("シャンプー", Sql("SELECT [ItemName] FROM [Uri_Sub]"))
+        Assert.Equal(0L, Cfg.PosChange)
+        Dim ID As String = Sql("SELECT [Index] FROM [Uri_Main]")
+        Sql("DROP TRIGGER U")
+        Run(W, "Data_Set", ID)
+        Dialogs.Enqueue(Pay)
+        Run(W, "ResheetRegi", ID)
+        Assert.Equal(1100L, Cfg.PosChange)
+        Dim Pts As Object = Sql("SELECT [Point] FROM [Tks] WHERE [Code]='1'")
+
+        ' 修正の書き込みが失敗 → 戻したポイントと残高を元に戻し、精算画面は出さず、画面もそのまま
+        Run(W, "Data_Set", ID)
+        Box(W, "TextBox5").Text = "10"
+        Sql("CREATE TRIGGER U BEFORE UPDATE ON [Uri_Main] BEGIN SELECT RAISE(ABORT,'locked'); END")
+        Msgs.Clear()
+        Dialogs.Enqueue(Pay)
+        Run(W, "FunctionMenu", 1)
+        Assert.StartsWith("登録できませんでした", Msgs.Single)
+        Assert.Single(Dialogs)
+        Dialogs.Clear()
+        Assert.Equal("10", Box(W, "TextBox5").Text)
+        Assert.Equal(1100L, Cfg.PosChange)
+        Assert.Equal(Pts, Sql("SELECT [Point] FROM [Tks] WHERE [Code]='1'"))
+
+        ' 削除が失敗 → 伝票は残り、ポイントと残高も元のまま、画面もそのまま
+        Sql("CREATE TRIGGER D BEFORE DELETE ON [Uri_Main] BEGIN SELECT RAISE(ABORT,'locked'); END")
+        Msgs.Clear()
+        Run(W, "Data_Delete", ID)
+        Assert.StartsWith("削除できませんでした", Msgs.Single)
+        Assert.Equal(1, Sql("SELECT COUNT(*) FROM [Uri_Main]"))
+        Assert.Equal("10", Box(W, "TextBox5").Text)
+        Assert.Equal(1100L, Cfg.PosChange)
+        Assert.Equal(Pts, Sql("SELECT [Point] FROM [Tks] WHERE [Code]='1'"))
+        W.Close()
+    End Sub
+
     ' POS メニュー：日付はラベルを隠してグラデーションの上に白で描く文字。描き直し（毎分の時計の更新）でも画面に残る
     <Fact>
     Public Sub PosMenuKeepsClockOnRepaint()
