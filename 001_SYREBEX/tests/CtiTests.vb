@@ -4,11 +4,7 @@ Public Class CtiTests
 
     <Fact>
     Public Sub CallRecordReachesMainAndIsLogged()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
 
         Dim Logged As Object = 0
         Using M As New Wnd_Main
@@ -36,11 +32,7 @@ Public Class CtiTests
     ' その着信がこの顧客のものになる（補助プログラムが動いていて ONOFF=1 のときだけ一覧から開ける）
     <Fact>
     Public Sub UnknownCallerRegisteredTakesTheCall()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Cfg.ClientAllFunctionEnabled = 0      '無料期間内（FREE版の期間外は着信を使えない）
         Dim Key As String = "HKEY_CURRENT_USER\SOFTWARE\MITEBEX\CTI"
         Dim OnOff As Object = Microsoft.Win32.Registry.GetValue(Key, "ONOFF", Nothing)
@@ -79,11 +71,7 @@ Public Class CtiTests
     ' 着信が一画面に収まる（スクロールバーなし）ときに PageDown を押しても、一覧の行は消えない
     <Fact>
     Public Sub CallListKeepsRowsOnPageDown()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Try
             CTI_Read()
             CTI_WriteStr("TEL20312345678", Now.ToString("yyyyMMddHHmmss"))
@@ -101,11 +89,7 @@ Public Class CtiTests
     ' 満杯の一覧のまま顧客の電話番号を登録しても、その番号の着信は [CTI] でもこの顧客のものになる
     <Fact>
     Public Sub NewCallIsListedWhenTheListIsFull()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Try
             Dim Ins = Db.CreateCommand()
             Ins.Transaction = Db.BeginTransaction()
@@ -177,11 +161,7 @@ Public Class CtiTests
     ' 着信の記録（[CTI] への追加）や既読（更新）がロックなどで失敗しても、その後の同じ接続への書き込みは失われない
     <Fact>
     Public Sub FailedCallWriteKeepsLaterWrites()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Try
             Dim Cmd = Db.CreateCommand()
             Cmd.CommandText = "CREATE TRIGGER NoCall BEFORE INSERT ON [CTI] WHEN NEW.[Tel]='0312345678' BEGIN SELECT RAISE(ABORT,'locked'); END"

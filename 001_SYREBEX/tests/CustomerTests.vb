@@ -34,11 +34,7 @@ Public Class CustomerTests
 
     ' 新しいデータベースと設定
     Private Shared Sub NewDb()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         OnDialog = Nothing
         StartCloser(AddressOf Dialog)
     End Sub

@@ -24,11 +24,7 @@ Public Class ImportTests
     ' CSV（CP932）を全削除して読込、Excel のブックを追記で読込
     <Fact>
     Public Sub CsvAndExcelCustomersImported()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         StartCloser()
         YesToAll = True
         Dim Csv As String = Cfg.DataPath & "tks.csv", Xls As String = Cfg.DataPath & "tks.xls"

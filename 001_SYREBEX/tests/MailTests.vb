@@ -79,11 +79,7 @@ Public Class MailTests
     ' 一括メール（Wnd_TksSendMail）：作業フォルダに SendMail が無く本文を書けないときは、エラーを出して何も積まない
     <Fact>
     Public Sub BulkMailWithoutBodyFileQueuesNothing()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Environment.CurrentDirectory = Cfg.DataPath            'SendMail フォルダは無い
         Dim Cmd = Db.CreateCommand()
         Cmd.CommandText = "INSERT INTO [Tks]([Index],[Code],[Name],[Mail1],[Mail1Resign],[CODEINDEX]) VALUES ('00000001','1','山田','a@example.jp','1','00000001')"
@@ -105,11 +101,7 @@ Public Class MailTests
     ' 一括メール：件名からテンプレート参照ボタンを押して閉じたあとの Esc は、テンプレート欄を押す前の値に戻す
     <Fact>
     Public Sub TemplateLookupThenEscKeepsTemplateField()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         StartCloser(Sub(F As Form) F.Close())                  'テンプレート選択は取り消す
         Dim W As New Wnd_TksSendMail
         W.Show(0, 0, 0, {"1"}, 1, "", 0)

@@ -23,11 +23,7 @@ Public Class MasterTests
     End Sub
 
     Private Shared Sub NewDb()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Dialogs.Clear()
         StartCloser(Dialogs)
     End Sub

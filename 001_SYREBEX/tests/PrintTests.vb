@@ -149,11 +149,7 @@ Public Class PrintTests
 
     ' 伝票 1（番号 000123、明細 Cut 1 件）のある新しいデータベースと現金の精算画面
     Private Shared Function NewSale() As Wnd_POS_Regi2
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Dim Cmd = Db.CreateCommand()
         Cmd.CommandText = "INSERT INTO [Uri_Main] ([Index],[Code],[Date],[TksCode],[StaffCode],[Total]) VALUES (?,?,?,?,?,?)"
         For Each V As String In {"00000001", "000123", "2026/12/15", "00000001", "001", "3280"}

@@ -57,11 +57,7 @@ Public Class PrinterSettingTests
     End Class
 
     Private Shared Sub NewDb()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Dialogs.Clear()
         StartCloser(Dialogs)
         YesToAll = True                         'メッセージボックスは「はい」で閉じる

@@ -34,11 +34,7 @@ Public Class ReportTests
     ' 新しいデータベース：顧客1 山田（女・1990生）2 鈴木（男・1970生）3 高橋（伝票なし）、
     ' 担当1 佐藤（部門1）2 田中（部門2）、商品1 カット1000（分類1）2 カラー3000（分類2）
     Private Shared Sub NewDb()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Dialogs.Clear()
         StartCloser(Dialogs)
         For Each T As String() In {New String() {"1", "山田", "2", "1990", "1"}, New String() {"2", "鈴木", "1", "1970", "2"}, New String() {"3", "高橋", "2", "2000", "1"}}

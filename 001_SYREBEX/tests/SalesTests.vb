@@ -25,11 +25,7 @@ Public Class SalesTests
 
     ' 新しいデータベースと設定、顧客1・担当1・商品（1:外税1000 2:内税1100 3:非課税500 4:税抜10%引 5:税込10%引 6:100P=100円）
     Private Shared Sub NewDb()
-        CfgRead(Path.GetTempFileName())
-        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(Cfg.DataPath)
-        MDB_Create()
-        Assert.Equal(0, MDB_Open(Nothing))
+        OpenNewDatabase()
         Dialogs.Clear()
         StartCloser(Dialogs)
         Sql("INSERT INTO [Tks]([Index],[Code],[Name],[Kana],[Point]) VALUES ('00000001','1','山田','ﾔﾏﾀﾞ','0')")

@@ -8,6 +8,15 @@ Public Module TestEnd
     Private OnModal As Action(Of Form)          'メッセージボックスでないモーダル画面に呼ぶ
     Private WithEvents Closer As Timer
 
+    ' 一時フォルダに新しい設定とデータベースを作って開く
+    Public Sub OpenNewDatabase()
+        CfgRead(Path.GetTempFileName())
+        Cfg.DataPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Cfg.DataPath)
+        MDB_Create()
+        Assert.Equal(0, MDB_Open(Nothing))
+    End Sub
+
     ' Msgs を空にしてタイマーを始める。タイマーは画面を開くスレッドで作る
     Public Sub StartCloser(Optional ByVal Modal As Action(Of Form) = Nothing)
         If Closer IsNot Nothing Then Closer.Dispose()
